@@ -1,0 +1,422 @@
+Imports Microsoft.Office.Interop
+Imports Microsoft.Office.Core
+Imports MyCustomControl
+Imports PowerTalk.PowerToolCenter
+
+Partial Public Class pridetoRibbon
+    Implements IRibbonExtensibility
+
+#Region "pridetoRibbon.coding"
+
+    Dim frmbig5 As frmTransCode
+
+#End Region
+
+#Region "快速編號儲存起來"
+
+    ''' <summary>
+    ''' Converts the active document to the current format. It first works out the new format and
+    ''' file name from the document's SaveFormat and whether it holds a VB project. It then saves
+    ''' under that name in the same folder, closes the document and reopens the new file. Last, it
+    ''' sends the original file to the Recycle Bin.
+    ''' </summary>
+    Sub btnSaveAsNew_Click(ByVal control As IRibbonControl)
+        ' Nothing happens, not even the protected-view message, unless the prideto authority check
+        ' passes.
+        If MyTools.Cls.Authority.Authority_Control(Welmenex_Type.prideto) = False Then Exit Sub
+        System.Windows.Forms.Application.DoEvents()
+
+        Dim curDoc As Word.Document
+        Dim NATName As String = ""
+        Dim FullPath As String
+
+        ' Only a normally opened document is handled; a protected-view window gets message 43534
+        ' and the Sub exits.
+        If CurrentApplication.ActiveProtectedViewWindow Is Nothing Then
+            curDoc = CurrentApplication.ActiveDocument
+
+            ' Path is empty for a document that was never saved, so FullPath stays "" and the
+            ' later deletion of the original is skipped.
+            FullPath = curDoc.Path
+            If FullPath <> "" Then
+                FullPath = curDoc.FullName
+            End If
+
+            ' Despite its name this is a Boolean flag. It is set only when an already current
+            ' format carries no macros, and it picks message 43478 instead of 43506.
+            Dim ErrorCount = False
+
+            Dim mySaveFormat As Word.WdSaveFormat
+            Dim MyState As MsgBoxResult
+
+            ' Each branch either replaces the marker substring in the name when InStr finds it, or
+            ' appends the new extension to the whole current name.
+            Select Case curDoc.SaveFormat
+                Case Word.WdSaveFormat.wdFormatDocument 'Word文件格式(.doc)
+                    If curDoc.HasVBProject = True Then
+                        '儲存文件 內含巨集 \n\n文件將會儲存為.docm檔\n\n是否要繼續?
+                        MyState = modPublicFun.MsgBox_Run(LoadResString(43370), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        ' Cancel ends without saving and before ScreenUpdating is touched. Yes
+                        ' picks the macro-enabled format, and any other answer falls through to
+                        ' the macro-free format.
+                        If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
+                        If MyState = MsgBoxResult.Yes Then
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
+                            If InStr(curDoc.Name, "Doc.") <> 0 Then
+                                NATName = curDoc.Name.Replace("Doc.", "docm.")
+                            Else
+                                NATName = curDoc.Name + ".docm"
+                            End If
+                        Else
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
+                            If InStr(curDoc.Name, "doc.") <> 0 Then
+                                NATName = curDoc.Name.Replace("doc.", "docx.")
+                            Else
+                                NATName = curDoc.Name + ".docx"
+                            End If
+                        End If
+                    Else
+                        mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
+                        If InStr(curDoc.Name, "doc.") <> 0 Then
+                            NATName = curDoc.Name.Replace("doc.", "docx.")
+                        Else
+                            NATName = curDoc.Name + ".docx"
+                        End If
+                    End If
+                Case Word.WdSaveFormat.wdFormatTemplate 'Word範本(.dot)
+                    If curDoc.HasVBProject = True Then
+                        '儲存文件 內含巨集 \n\n文件將會儲存為.dotm檔\n\n是否要繼續?
+                        MyState = modPublicFun.MsgBox_Run(LoadResString(43398), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
+                        If MyState = MsgBoxResult.Yes Then
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
+                            If InStr(curDoc.Name, "Dot.") <> 0 Then
+                                NATName = curDoc.Name.Replace("Dot.", "dotm.")
+                            Else
+                                NATName = curDoc.Name + ".dotm"
+                            End If
+                        Else
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
+                            If InStr(curDoc.Name, "dot.") <> 0 Then
+                                NATName = curDoc.Name.Replace("dot.", "dotx.")
+                            Else
+                                NATName = curDoc.Name + ".dotx"
+                            End If
+                        End If
+                    Else
+                        mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
+                        If InStr(curDoc.Name, "dot.") <> 0 Then
+                            NATName = curDoc.Name.Replace("dot.", "dotx.")
+                        Else
+                            NATName = curDoc.Name + ".dotx"
+                        End If
+                    End If
+                ' The To range matches every WdSaveFormat value from XMLDocument through
+                ' XMLDocumentMacroEnabled. These files are already current, so without a VB
+                ' project there is nothing to convert and ErrorCount is set.
+                Case Word.WdSaveFormat.wdFormatXMLDocument To Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled 'Word文件格式 (.docx)
+                    If curDoc.HasVBProject = True Then
+                        '儲存文件 內含巨集 \n\n'文件將會儲存為.docm檔\n\n是否要繼續?
+                        MyState = modPublicFun.MsgBox_Run(LoadResString(43422), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
+                        If MyState = MsgBoxResult.Yes Then
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
+                            If InStr(curDoc.Name, "Doc.") <> 0 Then
+                                ' The name is kept as it is here, so the new path can equal the
+                                ' current one; the FullPath comparison below then prevents
+                                ' deleting the file just written.
+                                NATName = curDoc.Name
+                            Else
+                                NATName = curDoc.Name + ".docm"
+                            End If
+                        Else
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
+                            If InStr(curDoc.Name, "doc.") <> 0 Then
+                                NATName = curDoc.Name.Replace("doc.", "docx.")
+                            Else
+                                NATName = curDoc.Name + ".docx"
+                            End If
+                        End If
+                    Else
+                        ErrorCount = True
+                    End If
+                Case Word.WdSaveFormat.wdFormatXMLTemplate To Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled 'Word範本 (.dotx)
+                    If curDoc.HasVBProject = True Then
+                        '儲存文件 內含巨集 \n\n'文件將會儲存為.dotm檔\n\n是否要繼續?
+                        MyState = modPublicFun.MsgBox_Run(LoadResString(43450), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
+                        If MyState = MsgBoxResult.Yes Then
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
+                            If InStr(curDoc.Name, "Dot.") <> 0 Then
+                                NATName = curDoc.Name
+                            Else
+                                NATName = curDoc.Name + ".dotm"
+                            End If
+                        Else
+                            mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
+                            If InStr(curDoc.Name, "dot.") <> 0 Then
+                                NATName = curDoc.Name.Replace("dot.", "dotx.")
+                            Else
+                                NATName = curDoc.Name + ".dotx"
+                            End If
+                        End If
+                    Else
+                        ErrorCount = True
+                    End If
+
+                ' Any other format leaves NATName empty, which leads to message 43506 with no
+                ' save.
+                Case Else
+                    NATName = ""
+            End Select
+
+            ' Screen updating stays off through save, close and reopen, and is turned back on at
+            ' the end of this branch.
+            CurrentApplication.ScreenUpdating = False
+
+            If NATName <> "" Then
+                ' ReadOnly is captured before Close, because the same value is reused both as the
+                ' read-only recommendation for SaveAs2 and as the ReadOnly flag when reopening.
+                Dim MyReadOnlyValue As Boolean = curDoc.ReadOnly
+                Dim myNewFileName As String = curDoc.Path + "\" + NATName
+
+                ' Alerts are suppressed only around SaveAs2 and Close so no prompt interrupts the
+                ' conversion; they are restored immediately after.
+                CurrentApplication.DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
+                curDoc.SaveAs2(myNewFileName, FileFormat:=mySaveFormat, ReadOnlyRecommended:=MyReadOnlyValue, CompatibilityMode:=14)
+                curDoc.Close()
+                CurrentApplication.DisplayAlerts = Word.WdAlertLevel.wdAlertsAll
+
+                CurrentApplication.Documents.Open(myNewFileName, ReadOnly:=MyReadOnlyValue) '開啟新儲存的檔案
+                ' The name is read back from the reopened active document so the comparison below
+                ' uses the path as Word reports it.
+                myNewFileName = CurrentApplication.ActiveDocument.FullName
+
+                ' The original is deleted only if it had been saved and its path differs from the
+                ' new file. It goes to the Recycle Bin, and both paths are then passed to
+                ' Files_Folder_chk.
+                If FullPath <> "" And FullPath <> myNewFileName Then
+                    My.Computer.FileSystem.DeleteFile(FullPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+
+                    Files_Folder_chk(FullPath, myNewFileName, False)
+                End If
+
+            Else
+                If ErrorCount Then
+                    modPublicFun.MsgBox_Run(LoadResString(43478), MsgBoxStyle.Information, Fun.MsgBox_Set_Default())
+                Else
+                    modPublicFun.MsgBox_Run(LoadResString(43506), MsgBoxStyle.Information, Fun.MsgBox_Set_Default())
+                End If
+            End If
+
+            CurrentApplication.ScreenUpdating = True
+            curDoc = Nothing
+        Else
+            modPublicFun.MsgBox_Run(LoadResString(43534), MsgBoxStyle.Information, Fun.MsgBox_Set_Default())
+            Exit Sub
+        End If
+lineEnd:
+    End Sub
+
+#End Region
+
+#Region "複製上一段編號"
+    ''' <summary>
+    ''' frmAP is created on the first click and reused afterwards. The Finally block resets its
+    ''' progress bar to 0 and shows it modally after the creation attempt, whether or not that
+    ''' attempt threw.
+    ''' </summary>
+    Sub btnSuperPaste_Click(ByVal control As IRibbonControl)
+        System.Windows.Forms.Application.DoEvents()
+        Try
+            If frmAP Is Nothing Then
+                frmAP = New frmAutoPaste
+            End If
+        Catch ex As Exception
+            MsgBox_Run(ex.Message, MsgBoxStyle.Critical, Fun.MsgBox_Set_Default())
+        Finally
+            frmAP.ProgressBar1.Value = 0
+
+            frmAP.ShowDialog()
+        End Try
+    End Sub
+
+
+#End Region
+
+#Region "AS BIG5 複製內容 "
+
+    ''' <summary>
+    ''' One converter window is kept in frmbig5 and reused. Show plus Activate opens it modelessly
+    ''' and brings an already open instance to the front.
+    ''' </summary>
+    Sub btnCopyAsBig5_Click(ByVal control As IRibbonControl)
+        '開新選轉檔案
+        If isNothing(frmbig5) Then '非物件
+            frmbig5 = New frmTransCode
+        End If
+        frmbig5.Show()
+        frmbig5.Activate()
+
+    End Sub
+
+#End Region
+
+#Region "產出會議標籤 "
+    Sub btnMeetingLabel_Click(ByVal control As IRibbonControl)
+        ' A blank document is created first and handed to the label form, which works on it while
+        ' shown modally; Word is activated afterwards to take focus back.
+        Dim newDoc As Word.Document = (CurrentApplication.Documents).Add(DocumentType:=Word.WdNewDocumentType.wdNewBlankDocument)
+
+        Dim newfrm As New frmMeetingLabel(newDoc)
+
+        newfrm.ShowDialog()
+        CurrentApplication.Activate()
+
+    End Sub
+
+#End Region
+
+#Region "F19 上標"
+    ''' <summary>
+    ''' 取得上一個相對按鈕狀態
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private getScriptIdPress As String
+
+    ''' <summary>
+    ''' Handles three buttons by Id and remembers the last explicit choice in getScriptIdPress.
+    ''' btnScript repeats that choice, meaning superscript when nothing or btnSuperscript was chosen
+    ''' and subscript otherwise; btnSuperscript records itself and applies superscript; any other Id
+    ''' records itself and applies subscript. Example: clicking btnSubscript and then btnScript
+    ''' gives ValueMode 1, so subscript.
+    ''' </summary>
+    Sub btnSuperscript_Click(ByVal control As IRibbonControl, ByVal value As Boolean)
+        If MyTools.Cls.Authority.Authority_Control(Welmenex_Type.prideto) = False Then Exit Sub
+        Dim ValueMode As Integer = 0
+        Select Case control.Id
+            Case "btnScript"
+                Select Case getScriptIdPress
+                    Case "", "btnSuperscript"
+                        ValueMode = 0
+                    Case Else
+                        ValueMode = 1
+                End Select
+
+            Case "btnSuperscript"
+                getScriptIdPress = control.Id
+                ValueMode = 0
+            Case Else
+                getScriptIdPress = control.Id
+                ValueMode = 1
+        End Select
+
+        If ValueMode = 0 Then
+            ' The opposite property is cleared first when set, so the selection is not left both
+            ' superscript and subscript.
+            If CurrentApplication.Selection.Font.Subscript = True Then
+                CurrentApplication.Selection.Font.Subscript = False
+            End If
+
+            CurrentApplication.Selection.Font.Superscript = 9999998
+        Else
+            If CurrentApplication.Selection.Font.Superscript = True Then
+                CurrentApplication.Selection.Font.Superscript = False
+            End If
+
+            CurrentApplication.Selection.Font.Subscript = 9999998
+        End If
+
+        ' Invalidating makes the ribbon query the image and pressed callbacks again, so the split
+        ' button shows the newly remembered direction.
+        SetScriptPress1()
+    End Sub
+
+    ''' <summary>
+    ''' Uses the same rule as btnScript in the click handler: empty or btnSuperscript shows the
+    ''' superscript image, and anything else shows the subscript image.
+    ''' </summary>
+    Function btnScript_getImage(control As IRibbonControl) As String
+        Select Case getScriptIdPress
+            Case "", "btnSuperscript"
+                Return "new_script_sup.png"
+            Case Else
+                Return "new_script_sub.png"
+        End Select
+    End Function
+
+    Sub SetScriptPress1()
+        ribbon.InvalidateControl("btnScript")
+        ribbon.InvalidateControl("btnSuperscript")
+        ribbon.InvalidateControl("btnSubscript")
+    End Sub
+
+    ''' <summary>
+    ''' 取得目前狀態
+    ''' </summary>
+    ''' <param name="control"></param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Function btnScript_getPressed(control As IRibbonControl) As Boolean
+        ' The pressed state is taken from Word's built-in Subscript or Superscript command via
+        ' GetPressedMso, chosen by the remembered Id. Here an empty value maps to Subscript.
+        Select Case getScriptIdPress
+            Case "btnSubscript", ""
+                Return CurrentApplication.CommandBars.GetPressedMso("Subscript")
+            Case Else
+                Return CurrentApplication.CommandBars.GetPressedMso("Superscript")
+        End Select
+    End Function
+
+    Function btnSuperscript_getPressed(control As IRibbonControl) As Boolean
+        ' Pressed only when the selection's Superscript property compares equal to True.
+        Return CurrentApplication.Selection.Font.Superscript = True
+
+    End Function
+
+
+    Function btnSubscript_getPressed(control As IRibbonControl) As Boolean
+        ' Pressed only when the selection's Subscript property compares equal to True.
+        Return CurrentApplication.Selection.Font.Subscript = True
+
+    End Function
+
+#End Region
+
+#Region "呈現圖檔及Button文字與框線交錯變換"
+    ''' <summary>
+    ''' Chooses which of two resource-string pairs the shading labels use; in this code it is only
+    ''' read, never assigned.
+    ''' </summary>
+    Dim CsBtnIsTextLabel As Boolean '註記SAYSBUTTON的呈現方式
+
+    ''' <summary>
+    ''' Returns Nothing before choosing any label when ChkControl_ver fails for this control style.
+    ''' Otherwise btnCharShading gets 44200 or 44232, and every other Id gets 44264 or 44296, picked
+    ''' by CsBtnIsTextLabel.
+    ''' </summary>
+    Function btnCharShading_getLabel(control As IRibbonControl) As String
+        If Not ChkControl_ver(Control_Style.字型底線改變) Then Return Nothing
+
+        Select Case control.Id
+            Case "btnCharShading"
+                If CsBtnIsTextLabel Then
+                    Return LoadResString(44200)
+                Else
+                    '呈現所有字帶底線
+                    Return LoadResString(44232)
+                End If
+            Case Else
+                If CsBtnIsTextLabel Then
+                    Return LoadResString(44264)
+                Else
+                    '框線清除
+                    Return LoadResString(44296)
+                End If
+        End Select
+    End Function
+
+#End Region
+
+
+End Class
