@@ -73,7 +73,6 @@ Public Class CommonFunctions
     Public Declare Function GetWindowText Lib "user32.dll" Alias "GetWindowTextA" (ByVal hWnd As IntPtr, ByVal prmstrString As String, ByVal nMaxCount As Integer) As Long
 
     Private Shared WithEvents currentTaskPane As Microsoft.Office.Tools.CustomTaskPane
-    Shared wordAppForCommon As Word.Application = Globals.ThisAddIn.Application
     '关闭文件
     Public Shared Sub CloseDocument(ByVal hDocument As Word.Window, ByVal hSave As Boolean)
         Dim wordApp As Word.Application = Globals.ThisAddIn.Application
@@ -100,22 +99,22 @@ Public Class CommonFunctions
         Dim strResult As String = ""
         Dim strPreChar As String = ""
         Select Case hPos
-            Case EncodedString(148) '前向检查
+            Case StringProtection.StringTable.GetString(148) '前向检查
                 Try
                     strPreChar = wordApp.Selection.Range.Previous(Word.WdUnits.wdCharacter, 1).Text
                 Catch ex As Exception
                     strPreChar = ""
                 End Try
                 Select Case strPreChar
-                    Case EncodedString(162), EncodedString(168), EncodedString(176), EncodedString(182), EncodedString(188), EncodedString(194), EncodedString(200), EncodedString(206)
+                    Case StringProtection.StringTable.GetString(162), StringProtection.StringTable.GetString(168), StringProtection.StringTable.GetString(176), StringProtection.StringTable.GetString(182), StringProtection.StringTable.GetString(188), StringProtection.StringTable.GetString(194), StringProtection.StringTable.GetString(200), StringProtection.StringTable.GetString(206)
                         strResult = Mid(hStr, 2)
                     Case Else
                         strResult = hStr
                 End Select
-            Case EncodedString(212) '后向检查
+            Case StringProtection.StringTable.GetString(212) '后向检查
                 strPreChar = wordApp.Selection.Text
                 Select Case strPreChar
-                    Case EncodedString(224), EncodedString(230), EncodedString(238), EncodedString(244), EncodedString(250), EncodedString(256), EncodedString(262), EncodedString(268)
+                    Case StringProtection.StringTable.GetString(224), StringProtection.StringTable.GetString(230), StringProtection.StringTable.GetString(238), StringProtection.StringTable.GetString(244), StringProtection.StringTable.GetString(250), StringProtection.StringTable.GetString(256), StringProtection.StringTable.GetString(262), StringProtection.StringTable.GetString(268)
                         strResult = Left(hStr, Len(hStr) - 1)
                     Case Else
                         strResult = hStr
@@ -128,7 +127,7 @@ Public Class CommonFunctions
         Dim wordApp As Word.Application = Globals.ThisAddIn.Application
         GetPageRange = wordApp.ActiveDocument.Range(0, 0)
         GetPageRange = GetPageRange.GoTo(Word.WdGoToItem.wdGoToPage, , , iPage)
-        GetPageRange = GetPageRange.GoTo(Word.WdGoToItem.wdGoToBookmark, , , EncodedString(274))
+        GetPageRange = GetPageRange.GoTo(Word.WdGoToItem.wdGoToBookmark, , , StringProtection.StringTable.GetString(274))
     End Function
     ''' <summary>
     ''' MSWORD获取Dpi
@@ -137,7 +136,7 @@ Public Class CommonFunctions
     ''' <remarks></remarks>
     Public Shared Function GetWindowsDpi() As Integer
         Dim realdpi As Single
-        Dim DefaultDPI As Integer = My.Computer.Registry.GetValue(EncodedString(288), EncodedString(398), 96)
+        Dim DefaultDPI As Integer = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(288), StringProtection.StringTable.GetString(398), 96)
         realdpi = DefaultDPI / 96
         Return CInt(realdpi)
     End Function
@@ -148,69 +147,69 @@ Public Class CommonFunctions
             Case RegexType.Custom
                 Invalid = True
             Case RegexType.Number '数字
-                Invalid = Validation(text, EncodedString(422))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(422))
             Case RegexType.CNString '汉字
-                Invalid = Validation(text, EncodedString(436))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(436))
             Case RegexType.Zip 'ZIP 编码
-                Invalid = Validation(text, EncodedString(474))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(474))
             Case RegexType.Email 'E-mail
-                Invalid = Validation(text, EncodedString(502))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(502))
             Case RegexType.Phone '固定电话
-                Invalid = Validation(text, EncodedString(596))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(596))
             Case RegexType.CNPhone '中文格式固定电话
-                Invalid = Validation(text, EncodedString(754))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(754))
             Case RegexType.Mobile '手机号码
-                Invalid = Validation(text, EncodedString(808))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(808))
             Case RegexType.iInteger '整数或负整数
-                Invalid = Validation(text, EncodedString(876))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(876))
             Case RegexType.NInteger '非负数
-                Invalid = Validation(text, EncodedString(894))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(894))
             Case RegexType.Float '浮点数
-                Invalid = Validation(text, EncodedString(938))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(938))
             Case RegexType.NNFloat '非负浮点数
-                Invalid = Validation(text, EncodedString(976))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(976))
             Case RegexType.PFloat '正浮点数
-                Invalid = Validation(text, EncodedString(1006))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1006))
             Case RegexType.NPFloat '非正浮点数
-                Invalid = Validation(text, EncodedString(1168))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1168))
             Case RegexType.NFloat '负浮点数
-                Invalid = Validation(text, EncodedString(1232))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1232))
             Case RegexType.ENChar '英文字母
-                Invalid = Validation(text, EncodedString(1400))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1400))
             Case RegexType.ENUChar '大写字母
-                Invalid = Validation(text, EncodedString(1426))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1426))
             Case RegexType.ENLChar '小写字母
-                Invalid = Validation(text, EncodedString(1446))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1446))
             Case RegexType.MixChar '英文字母和数字
-                Invalid = Validation(text, EncodedString(1466))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1466))
             Case RegexType.MixLineChar '英文字母, 数字和下划线
-                Invalid = Validation(text, EncodedString(1498))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1498))
             Case RegexType.Url 'URL
-                Invalid = Validation(text, EncodedString(1512))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(1512))
             Case RegexType.QQ 'QQ号码
-                Invalid = Validation(text, EncodedString(2336))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(2336))
             Case RegexType.DCard '身份证
-                Invalid = Validation(text, EncodedString(2372))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(2372))
             Case RegexType.IP 'IP地址
-                Invalid = Validation(text, EncodedString(2844))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(2844))
             Case RegexType.DateTime '日期 时间
-                Invalid = Validation(text, EncodedString(3120))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(3120))
             Case RegexType.iDate '一般日期
-                Invalid = Validation(text, EncodedString(3768))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(3768))
             Case RegexType.Year '年
-                Invalid = Validation(text, EncodedString(4334))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(4334))
             Case RegexType.Month '月
-                Invalid = Validation(text, EncodedString(4388))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(4388))
             Case RegexType.Day '日
-                Invalid = Validation(text, EncodedString(4440))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(4440))
             Case RegexType.Time '时间
-                Invalid = Validation(text, EncodedString(4492))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(4492))
             Case RegexType.DateTimeAm '时间 上下午标记 XP
-                Invalid = Validation(text, EncodedString(4580))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(4580))
             Case RegexType.Date2 '日期，使用-、/、.分隔符 XP
-                Invalid = Validation(text, EncodedString(5628))
+                Invalid = Validation(text, StringProtection.StringTable.GetString(5628))
             Case RegexType.FileName '文件名 XP
-                Invalid = (Validation(text, EncodedString(6200)) = False)
+                Invalid = (Validation(text, StringProtection.StringTable.GetString(6200)) = False)
         End Select
         Return Invalid
     End Function
@@ -285,9 +284,9 @@ Public Class CommonFunctions
     Public Shared Function GetFilePath(Optional ByVal InitFolder As String = "", Optional ByVal Title As String = "", Optional ByVal isFolder As Boolean = False) As String
         Dim dia As Office.FileDialog
         If isFolder = True Then
-            dia = wordAppForCommon.FileDialog(Office.MsoFileDialogType.msoFileDialogFolderPicker)
+            dia = Globals.ThisAddIn.Application.FileDialog(Office.MsoFileDialogType.msoFileDialogFolderPicker)
         Else
-            dia = wordAppForCommon.FileDialog(Office.MsoFileDialogType.msoFileDialogFilePicker)
+            dia = Globals.ThisAddIn.Application.FileDialog(Office.MsoFileDialogType.msoFileDialogFilePicker)
         End If
         With dia
             .InitialFileName = InitFolder
@@ -312,7 +311,7 @@ Public Class CommonFunctions
     ''' <remarks></remarks>
     Public Shared Function GetFileSavePath2(Optional ByVal InitFolder As String = "", Optional ByVal Title As String = "") As String
         Dim dia As Office.FileDialog
-        dia = wordAppForCommon.FileDialog(Office.MsoFileDialogType.msoFileDialogSaveAs)
+        dia = Globals.ThisAddIn.Application.FileDialog(Office.MsoFileDialogType.msoFileDialogSaveAs)
         With dia
             .InitialFileName = InitFolder
             .Title = Title
@@ -337,9 +336,9 @@ Public Class CommonFunctions
         With mdiallog
             .InitialDirectory = System.IO.Path.GetDirectoryName(InitFolder)
             .FileName = System.IO.Path.GetFileName(InitFolder)
-            .DefaultExt = EncodedString(6238)
+            .DefaultExt = StringProtection.StringTable.GetString(6238)
             .AddExtension = True
-            .Filter = EncodedString(6248)
+            .Filter = StringProtection.StringTable.GetString(6248)
             dlgResult = .ShowDialog()
             If dlgResult = System.Windows.Forms.DialogResult.OK Then
                 Return .FileName
@@ -370,18 +369,18 @@ Public Class CommonFunctions
         Dim tmp As String
         Dim sDec As String
         tmp = ""
-        If Len(sIn) - Len(Replace(sIn, EncodedString(6286), "")) > 1 Or Len(sIn) - Len(Replace(sIn, EncodedString(6292), "")) > 1 Or Microsoft.VisualBasic.Right(sIn, 1) = EncodedString(6298) Or Microsoft.VisualBasic.Left(sIn, 1) = EncodedString(6304) Or Microsoft.VisualBasic.Left(sIn, 1) = EncodedString(6310) Or Microsoft.VisualBasic.Left(sIn, 1) = EncodedString(6316) Or Microsoft.VisualBasic.Left(sIn, 1) = EncodedString(6322) Or Microsoft.VisualBasic.Left(sIn, 1) = EncodedString(6328) Then
+        If Len(sIn) - Len(Replace(sIn, StringProtection.StringTable.GetString(6286), "")) > 1 Or Len(sIn) - Len(Replace(sIn, StringProtection.StringTable.GetString(6292), "")) > 1 Or Microsoft.VisualBasic.Right(sIn, 1) = StringProtection.StringTable.GetString(6298) Or Microsoft.VisualBasic.Left(sIn, 1) = StringProtection.StringTable.GetString(6304) Or Microsoft.VisualBasic.Left(sIn, 1) = StringProtection.StringTable.GetString(6310) Or Microsoft.VisualBasic.Left(sIn, 1) = StringProtection.StringTable.GetString(6316) Or Microsoft.VisualBasic.Left(sIn, 1) = StringProtection.StringTable.GetString(6322) Or Microsoft.VisualBasic.Left(sIn, 1) = StringProtection.StringTable.GetString(6328) Then
             ChiStr2FloatStr = False
             Exit Function
         End If
 
-        If Microsoft.VisualBasic.Left(sIn, 1) = EncodedString(6334) Then
-            sIn = EncodedString(6340) & sIn
+        If Microsoft.VisualBasic.Left(sIn, 1) = StringProtection.StringTable.GetString(6334) Then
+            sIn = StringProtection.StringTable.GetString(6340) & sIn
         End If
 
-        If InStr(sIn, EncodedString(6346)) = 0 And InStr(sIn, EncodedString(6352)) = 0 And InStr(sIn, EncodedString(6358)) = 0 And InStr(sIn, EncodedString(6364)) = 0 And InStr(sIn, EncodedString(6370)) = 0 Then
+        If InStr(sIn, StringProtection.StringTable.GetString(6346)) = 0 And InStr(sIn, StringProtection.StringTable.GetString(6352)) = 0 And InStr(sIn, StringProtection.StringTable.GetString(6358)) = 0 And InStr(sIn, StringProtection.StringTable.GetString(6364)) = 0 And InStr(sIn, StringProtection.StringTable.GetString(6370)) = 0 Then
             sOut = ""
-            nPos = InStr(sIn, EncodedString(6376))
+            nPos = InStr(sIn, StringProtection.StringTable.GetString(6376))
             If nPos = 0 Then
                 For i = 1 To Len(sIn)
                     sOut = sOut & OneChiStr2One(Mid(sIn, i, 1))
@@ -390,23 +389,23 @@ Public Class CommonFunctions
                 For i = 1 To nPos - 1
                     sOut = sOut & OneChiStr2One(Mid(sIn, i, 1))
                 Next
-                sOut = sOut & EncodedString(6382)
+                sOut = sOut & StringProtection.StringTable.GetString(6382)
                 For i = nPos + 1 To Len(sIn)
                     sOut = sOut & OneChiStr2One(Mid(sIn, i, 1))
                 Next
             End If
             ChiStr2FloatStr = True
             Exit Function
-        ElseIf InStr(sIn, EncodedString(6388)) > 0 Then
-            If Not ChiInt2FloatInt(Split(sIn, EncodedString(6394))(0), x) Then
+        ElseIf InStr(sIn, StringProtection.StringTable.GetString(6388)) > 0 Then
+            If Not ChiInt2FloatInt(Split(sIn, StringProtection.StringTable.GetString(6394))(0), x) Then
                 ChiStr2FloatStr = False
                 Exit Function
             End If
-            sDec = Split(sIn, EncodedString(6400))(1)
+            sDec = Split(sIn, StringProtection.StringTable.GetString(6400))(1)
             For i = 1 To Len(sDec)
                 tmp = tmp & OneChiStr2One(Mid(sDec, i, 1))
             Next
-            tmp = EncodedString(6406) & tmp
+            tmp = StringProtection.StringTable.GetString(6406) & tmp
         Else
             If Not ChiInt2FloatInt(sIn, x) Then
                 ChiStr2FloatStr = False
@@ -421,12 +420,12 @@ Public Class CommonFunctions
     Private Shared Function ChiInt2FloatInt(ByVal c As String, ByRef x As Double) As Boolean
         Dim j As Double
         Dim yy As Double
-        If InStr(c, EncodedString(6412)) > 0 Then
-            If Not ChiInt2FloatInt2(Split(c, EncodedString(6418))(0), j) Then
+        If InStr(c, StringProtection.StringTable.GetString(6412)) > 0 Then
+            If Not ChiInt2FloatInt2(Split(c, StringProtection.StringTable.GetString(6418))(0), j) Then
                 ChiInt2FloatInt = False
                 Exit Function
             End If
-            If Not ChiInt2FloatInt2(Split(c, EncodedString(6424))(1), yy) Then
+            If Not ChiInt2FloatInt2(Split(c, StringProtection.StringTable.GetString(6424))(1), yy) Then
                 ChiInt2FloatInt = False
                 Exit Function
             End If
@@ -444,16 +443,16 @@ Public Class CommonFunctions
     Private Shared Function ChiInt2FloatInt2(ByVal c As String, ByRef x As Double) As Boolean
         Dim j As Double
         Dim yy As Double
-        If Microsoft.VisualBasic.Left(c, 1) = EncodedString(6430) Or Len(c) - Len(Replace(c, EncodedString(6436), "")) > 1 Then
+        If Microsoft.VisualBasic.Left(c, 1) = StringProtection.StringTable.GetString(6430) Or Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6436), "")) > 1 Then
             ChiInt2FloatInt2 = False
             Exit Function
         End If
-        If InStr(c, EncodedString(6442)) > 0 Then
-            If Not ChiInt2FloatInt3(Split(c, EncodedString(6448))(0), j) Then
+        If InStr(c, StringProtection.StringTable.GetString(6442)) > 0 Then
+            If Not ChiInt2FloatInt3(Split(c, StringProtection.StringTable.GetString(6448))(0), j) Then
                 ChiInt2FloatInt2 = False
                 Exit Function
             End If
-            If Not ChiInt2FloatInt3(Split(c, EncodedString(6454))(1), yy) Then
+            If Not ChiInt2FloatInt3(Split(c, StringProtection.StringTable.GetString(6454))(1), yy) Then
                 ChiInt2FloatInt2 = False
                 Exit Function
             End If
@@ -481,7 +480,7 @@ Public Class CommonFunctions
         Shi = ""
         Ge = ""
 
-        If Len(c) - Len(Replace(c, EncodedString(6460), "")) > 1 Or Len(c) - Len(Replace(c, EncodedString(6466), "")) > 1 Or Len(c) - Len(Replace(c, EncodedString(6472), "")) > 1 Or Microsoft.VisualBasic.Left(c, 1) = EncodedString(6478) Or Microsoft.VisualBasic.Left(c, 1) = EncodedString(6484) Then
+        If Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6460), "")) > 1 Or Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6466), "")) > 1 Or Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6472), "")) > 1 Or Microsoft.VisualBasic.Left(c, 1) = StringProtection.StringTable.GetString(6478) Or Microsoft.VisualBasic.Left(c, 1) = StringProtection.StringTable.GetString(6484) Then
             ChiInt2FloatInt3 = False
             Exit Function
         End If
@@ -497,30 +496,30 @@ Public Class CommonFunctions
                 Exit Function
             End If
         Next
-        If InStr(c, EncodedString(6490)) > 0 Then
-            If InStr(Split(c, EncodedString(6496))(0), EncodedString(6502)) > 0 Or InStr(Split(c, EncodedString(6508))(0), EncodedString(6514)) > 0 Then
+        If InStr(c, StringProtection.StringTable.GetString(6490)) > 0 Then
+            If InStr(Split(c, StringProtection.StringTable.GetString(6496))(0), StringProtection.StringTable.GetString(6502)) > 0 Or InStr(Split(c, StringProtection.StringTable.GetString(6508))(0), StringProtection.StringTable.GetString(6514)) > 0 Then
                 ChiInt2FloatInt3 = False
                 Exit Function
             End If
-            Qian = Mid(c, InStr(c, EncodedString(6520)) - 1, 1)
+            Qian = Mid(c, InStr(c, StringProtection.StringTable.GetString(6520)) - 1, 1)
         End If
-        If InStr(c, EncodedString(6526)) > 0 Then
-            If InStr(Split(c, EncodedString(6532))(0), EncodedString(6538)) > 0 Then
+        If InStr(c, StringProtection.StringTable.GetString(6526)) > 0 Then
+            If InStr(Split(c, StringProtection.StringTable.GetString(6532))(0), StringProtection.StringTable.GetString(6538)) > 0 Then
                 ChiInt2FloatInt3 = False
                 Exit Function
             End If
-            If Mid(c, InStr(c, EncodedString(6544)) - 1, 1) = EncodedString(6550) Then
+            If Mid(c, InStr(c, StringProtection.StringTable.GetString(6544)) - 1, 1) = StringProtection.StringTable.GetString(6550) Then
                 ChiInt2FloatInt3 = False
                 Exit Function
             End If
-            Bai = Mid(c, InStr(c, EncodedString(6556)) - 1, 1)
+            Bai = Mid(c, InStr(c, StringProtection.StringTable.GetString(6556)) - 1, 1)
         End If
-        If InStr(c, EncodedString(6562)) > 0 Then
-            If Mid(c, InStr(c, EncodedString(6568)) - 1, 1) = EncodedString(6574) Or Mid(c, InStr(c, EncodedString(6580)) - 1, 1) = EncodedString(6586) Then
+        If InStr(c, StringProtection.StringTable.GetString(6562)) > 0 Then
+            If Mid(c, InStr(c, StringProtection.StringTable.GetString(6568)) - 1, 1) = StringProtection.StringTable.GetString(6574) Or Mid(c, InStr(c, StringProtection.StringTable.GetString(6580)) - 1, 1) = StringProtection.StringTable.GetString(6586) Then
                 ChiInt2FloatInt3 = False
                 Exit Function
             End If
-            Shi = Mid(c, InStr(c, EncodedString(6592)) - 1, 1)
+            Shi = Mid(c, InStr(c, StringProtection.StringTable.GetString(6592)) - 1, 1)
         End If
         Ge = Microsoft.VisualBasic.Right(c, 1)
         x = OneChiStr2One(Qian) * 1000 + OneChiStr2One(Bai) * 100 + OneChiStr2One(Shi) * 10 + OneChiStr2One(Ge)
@@ -530,7 +529,7 @@ Public Class CommonFunctions
         If c = "" Then
             OneChiStr2One = 0
         Else
-            OneChiStr2One = InStr(EncodedString(6598), c)
+            OneChiStr2One = InStr(StringProtection.StringTable.GetString(6598), c)
         End If
     End Function
     ''' <summary>
@@ -541,10 +540,10 @@ Public Class CommonFunctions
     Public Shared Function GetUserAuthLevel() As String
         Dim vLong As Integer
         Dim RegInfo As String
-        RegInfo = Register.GetRegInfo
-        If RegInfo.Length > 1 And RegInfo <> EncodedString(6620) Then
+        RegInfo = PowerToolCenter.Register.GetRegInfo
+        If RegInfo.Length > 1 And RegInfo <> StringProtection.StringTable.GetString(6620) Then
             Dim serial_number As Int32
-            serial_number = RegInfo.IndexOf(EncodedString(6628))
+            serial_number = RegInfo.IndexOf(StringProtection.StringTable.GetString(6628))
             If serial_number >= 0 And serial_number < RegInfo.Length Then
                 RegInfo = RegInfo.Substring(serial_number + 1, 1)
                 If Int32.TryParse(RegInfo, vLong) Then
@@ -573,7 +572,7 @@ Public Class CommonFunctions
         Dim s As String
         Try
             s = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-            s = s & EncodedString(6634)
+            s = s & StringProtection.StringTable.GetString(6634)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -583,50 +582,50 @@ Public Class CommonFunctions
         Dim sb As New StringBuilder
         Dim x As String
         Try
-            sb = New StringBuilder(My.Resources.ResourceManager.GetObject(EncodedString(6672)).ToString())
-            sb = sb.Replace(EncodedString(6688), "")
-            sb = sb.Replace(EncodedString(6750), "")
+            sb = New StringBuilder(My.Resources.ResourceManager.GetObject(StringProtection.StringTable.GetString(6672)).ToString())
+            sb = sb.Replace(StringProtection.StringTable.GetString(6688), "")
+            sb = sb.Replace(StringProtection.StringTable.GetString(6750), "")
         Catch ex As Exception
             Exit Sub
         End Try
         Try
             '是否存在模板 
-            If Not My.Computer.FileSystem.FileExists(s & EncodedString(6812)) Then
+            If Not My.Computer.FileSystem.FileExists(s & StringProtection.StringTable.GetString(6812)) Then
                 boo = True
             End If
-            x = My.Computer.Registry.GetValue(EncodedString(6844), EncodedString(6954), "") '是否已设置
-            If x <> EncodedString(6968) Then
+            x = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(6844), StringProtection.StringTable.GetString(6954), "") '是否已设置
+            If x <> StringProtection.StringTable.GetString(6968) Then
                 boo = True
             Else
                 boo = False
             End If
             If boo Then
                 Dim eatAll As MsgBoxResult
-                eatAll = ShowMessage(LangText(EncodedString(6974)), MsgBoxStyle.YesNo + MsgBoxStyle.Question, AppTitle()) 'Question标记
+                eatAll = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(6974)), MsgBoxStyle.YesNo + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                 If eatAll = MsgBoxResult.Yes Then '可以自动设置
                     boo = True
                 Else
                     boo = False
-                    My.Computer.Registry.SetValue(EncodedString(7000), EncodedString(7110), EncodedString(7124))
+                    My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7000), StringProtection.StringTable.GetString(7110), StringProtection.StringTable.GetString(7124))
                 End If
             End If
             If boo Then
                 Dim LastScreenOn As String = ""
                 Dim node As XElement = Nothing
                 Dim fInfo As FileInfo
-                fInfo = New System.IO.FileInfo(s & EncodedString(7130))
+                fInfo = New System.IO.FileInfo(s & StringProtection.StringTable.GetString(7130))
                 If fInfo.Exists = True Then fInfo.IsReadOnly = False
-                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & EncodedString(7162), System.IO.FileMode.Create)
+                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & StringProtection.StringTable.GetString(7162), System.IO.FileMode.Create)
                 Dim sw As System.IO.StreamWriter = New System.IO.StreamWriter(fs, System.Text.Encoding.Default)
                 sw.Write(sb)
                 sw.Close()
                 sw.Dispose()
                 fs.Close()
                 fs.Dispose()
-                My.Computer.Registry.SetValue(EncodedString(7194), EncodedString(7304), EncodedString(7318))
+                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7194), StringProtection.StringTable.GetString(7304), StringProtection.StringTable.GetString(7318))
             End If
         Catch ex As Exception
-            Call ShowMessage(LangText(EncodedString(7324)) + EncodedString(7350) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, AppTitle())
+            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7324)) + StringProtection.StringTable.GetString(7350) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>
@@ -638,7 +637,7 @@ Public Class CommonFunctions
         Dim s As String
         Try
             s = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-            s = s & EncodedString(7358)
+            s = s & StringProtection.StringTable.GetString(7358)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -648,19 +647,19 @@ Public Class CommonFunctions
         Dim OldSb As New StringBuilder '默认保存的模板
         Dim NowSb As New StringBuilder '当前的模板信息
         Try
-            OldSb = New StringBuilder(My.Resources.ResourceManager.GetObject(EncodedString(7396)).ToString())
-            OldSb = OldSb.Replace(EncodedString(7412), "")
-            OldSb = OldSb.Replace(EncodedString(7474), "")
+            OldSb = New StringBuilder(My.Resources.ResourceManager.GetObject(StringProtection.StringTable.GetString(7396)).ToString())
+            OldSb = OldSb.Replace(StringProtection.StringTable.GetString(7412), "")
+            OldSb = OldSb.Replace(StringProtection.StringTable.GetString(7474), "")
         Catch ex As Exception
             Exit Sub
         End Try
         Try
             '是否存在模板
-            If My.Computer.FileSystem.FileExists(s & EncodedString(7536)) Then
+            If My.Computer.FileSystem.FileExists(s & StringProtection.StringTable.GetString(7536)) Then
                 Dim fInfo As FileInfo
-                fInfo = New System.IO.FileInfo(s & EncodedString(7568))
+                fInfo = New System.IO.FileInfo(s & StringProtection.StringTable.GetString(7568))
                 fInfo.IsReadOnly = False
-                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & EncodedString(7600), System.IO.FileMode.Open)
+                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & StringProtection.StringTable.GetString(7600), System.IO.FileMode.Open)
                 Dim sr As System.IO.StreamReader = New System.IO.StreamReader(fs, System.Text.Encoding.Default)
                 NowSb = New StringBuilder(sr.ReadToEnd)
                 sr.Close()
@@ -669,12 +668,12 @@ Public Class CommonFunctions
                 fs.Dispose()
                 If OldSb.ToString().CompareTo(NowSb.ToString()) <> 0 Then '现在的信息和默认的信息不匹配
                     Dim eatAll As MsgBoxResult
-                    eatAll = ShowMessage(LangText(EncodedString(7632)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, AppTitle())
+                    eatAll = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7632)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                     If eatAll = MsgBoxResult.Ok Then
                         boo = True
                     End If
                 Else
-                    Call ShowMessage(LangText(EncodedString(7658)), MsgBoxStyle.Information, AppTitle())
+                    Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7658)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     Exit Sub
                 End If
             Else
@@ -684,21 +683,21 @@ Public Class CommonFunctions
                 Dim LastScreenOn As String = ""
                 Dim node As XElement = Nothing
                 Dim fInfo As FileInfo
-                fInfo = New System.IO.FileInfo(s & EncodedString(7684))
+                fInfo = New System.IO.FileInfo(s & StringProtection.StringTable.GetString(7684))
                 If fInfo.Exists = True Then fInfo.IsReadOnly = False
-                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & EncodedString(7716), System.IO.FileMode.Create)
+                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & StringProtection.StringTable.GetString(7716), System.IO.FileMode.Create)
                 Dim sw As System.IO.StreamWriter = New System.IO.StreamWriter(fs, System.Text.Encoding.Default)
                 sw.Write(OldSb)
                 sw.Close()
                 sw.Dispose()
                 fs.Close()
                 fs.Dispose()
-                Call ShowMessage(LangText(EncodedString(7748)), MsgBoxStyle.OkOnly + MsgBoxStyle.Information, AppTitle())
-                My.Computer.Registry.SetValue(EncodedString(7774) + wordAppForCommon.Version + EncodedString(7866), EncodedString(7912), 1)
-                My.Computer.Registry.SetValue(EncodedString(7962), EncodedString(8072), EncodedString(8086))
+                Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7748)), MsgBoxStyle.OkOnly + MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7774) + Globals.ThisAddIn.Application.Version + StringProtection.StringTable.GetString(7866), StringProtection.StringTable.GetString(7912), 1)
+                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7962), StringProtection.StringTable.GetString(8072), StringProtection.StringTable.GetString(8086))
             End If
         Catch ex As Exception
-            Call ShowMessage(LangText(EncodedString(8092)) + EncodedString(8118) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, AppTitle())
+            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(8092)) + StringProtection.StringTable.GetString(8118) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>
@@ -709,7 +708,7 @@ Public Class CommonFunctions
         Dim s As String
         Try
             s = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-            s = s & EncodedString(8126)
+            s = s & StringProtection.StringTable.GetString(8126)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -720,20 +719,20 @@ Public Class CommonFunctions
         Dim NowSb As New StringBuilder '当前的模板信息
         Dim x As Object
         Try
-            OldSb = New StringBuilder(My.Resources.ResourceManager.GetObject(EncodedString(8164)).ToString())
-            OldSb = OldSb.Replace(EncodedString(8180), "")
-            OldSb = OldSb.Replace(EncodedString(8242), "")
+            OldSb = New StringBuilder(My.Resources.ResourceManager.GetObject(StringProtection.StringTable.GetString(8164)).ToString())
+            OldSb = OldSb.Replace(StringProtection.StringTable.GetString(8180), "")
+            OldSb = OldSb.Replace(StringProtection.StringTable.GetString(8242), "")
         Catch ex As Exception
             Exit Sub
         End Try
         Try
-            x = My.Computer.Registry.GetValue(EncodedString(8304), EncodedString(8414), "") '是否已设置
-            If x = EncodedString(8428) Then
-                If My.Computer.FileSystem.FileExists(s & EncodedString(8434)) Then
+            x = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(8304), StringProtection.StringTable.GetString(8414), "") '是否已设置
+            If x = StringProtection.StringTable.GetString(8428) Then
+                If My.Computer.FileSystem.FileExists(s & StringProtection.StringTable.GetString(8434)) Then
                     Dim fInfo As FileInfo
-                    fInfo = New System.IO.FileInfo(s & EncodedString(8466))
+                    fInfo = New System.IO.FileInfo(s & StringProtection.StringTable.GetString(8466))
                     fInfo.IsReadOnly = False
-                    Dim fs As System.IO.FileStream = New System.IO.FileStream(s & EncodedString(8498), System.IO.FileMode.Open)
+                    Dim fs As System.IO.FileStream = New System.IO.FileStream(s & StringProtection.StringTable.GetString(8498), System.IO.FileMode.Open)
                     Dim sr As System.IO.StreamReader = New System.IO.StreamReader(fs, System.Text.Encoding.Default)
                     NowSb = New StringBuilder(sr.ReadToEnd)
                     sr.Close()
@@ -756,16 +755,16 @@ Public Class CommonFunctions
                 Dim LastScreenOn As String = ""
                 Dim node As XElement = Nothing
                 Dim fInfo As FileInfo
-                fInfo = New System.IO.FileInfo(s & EncodedString(8530))
+                fInfo = New System.IO.FileInfo(s & StringProtection.StringTable.GetString(8530))
                 If fInfo.Exists = True Then fInfo.IsReadOnly = False
-                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & EncodedString(8562), System.IO.FileMode.Create)
+                Dim fs As System.IO.FileStream = New System.IO.FileStream(s & StringProtection.StringTable.GetString(8562), System.IO.FileMode.Create)
                 Dim sw As System.IO.StreamWriter = New System.IO.StreamWriter(fs, System.Text.Encoding.Default)
                 sw.Write(OldSb)
                 sw.Close()
                 sw.Dispose()
                 fs.Close()
                 fs.Dispose()
-                My.Computer.Registry.SetValue(EncodedString(8594), EncodedString(8704), EncodedString(8718))
+                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(8594), StringProtection.StringTable.GetString(8704), StringProtection.StringTable.GetString(8718))
             End If
         Catch ex As Exception
         End Try
@@ -775,29 +774,29 @@ Public Class CommonFunctions
     ''' </summary>
     Public Shared Sub ResetDefaultQAT()
         Try
-            Dim s As String = My.Computer.Registry.GetValue(EncodedString(8724), EncodedString(8834), "")
-            If s = EncodedString(8848) Then
-                Dim eatAll As MsgBoxResult = ShowMessage(LangText(EncodedString(8854)), MsgBoxStyle.OkCancel + MsgBoxStyle.Question, AppTitle()) 'Question标记
+            Dim s As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(8724), StringProtection.StringTable.GetString(8834), "")
+            If s = StringProtection.StringTable.GetString(8848) Then
+                Dim eatAll As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(8854)), MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                 If eatAll = MsgBoxResult.Ok Then
                     Dim folderPath As String
                     folderPath = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-                    folderPath = folderPath & EncodedString(8880)
-                    If (My.Computer.FileSystem.FileExists(folderPath & EncodedString(8918))) Then
+                    folderPath = folderPath & StringProtection.StringTable.GetString(8880)
+                    If (My.Computer.FileSystem.FileExists(folderPath & StringProtection.StringTable.GetString(8918))) Then
                         Dim fInfo As FileInfo
-                        fInfo = New System.IO.FileInfo(folderPath & EncodedString(8950))
+                        fInfo = New System.IO.FileInfo(folderPath & StringProtection.StringTable.GetString(8950))
                         If fInfo.Exists = True Then fInfo.IsReadOnly = False
                         fInfo = Nothing
-                        My.Computer.FileSystem.DeleteFile(folderPath & EncodedString(8982))
+                        My.Computer.FileSystem.DeleteFile(folderPath & StringProtection.StringTable.GetString(8982))
                     End If
-                    My.Computer.Registry.SetValue(EncodedString(9014) + wordAppForCommon.Version + EncodedString(9106), EncodedString(9152), 0)
-                    Call ShowMessage(LangText(EncodedString(9202)), MsgBoxStyle.Information, AppTitle())
+                    My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(9014) + Globals.ThisAddIn.Application.Version + StringProtection.StringTable.GetString(9106), StringProtection.StringTable.GetString(9152), 0)
+                    Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9202)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 End If
-                My.Computer.Registry.SetValue(EncodedString(9228), EncodedString(9338), "")
+                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(9228), StringProtection.StringTable.GetString(9338), "")
             Else
-                Call ShowMessage(LangText(EncodedString(9352)), MsgBoxStyle.Information, AppTitle())
+                Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9352)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
         Catch ex As Exception
-            Call ShowMessage(LangText(EncodedString(9378)) + EncodedString(9404) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, AppTitle())
+            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9378)) + StringProtection.StringTable.GetString(9404) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
 
@@ -814,7 +813,7 @@ Public Class CommonFunctions
         Dim NewVersion As String = "" '服务器方传过来的新版本号
         Dim ServerVer As String = "" '服务器最新版本
         Dim UpdateUrl As String
-        Dim UserRegNumber As String = Register.GetMachineNumber()
+        Dim UserRegNumber As String = PowerToolCenter.Register.GetMachineNumber()
         Dim RegAuths = New melvavan.RegAuthV2.AddinRegAuthV2
         System.Windows.Forms.Application.DoEvents()
         Try
@@ -828,21 +827,21 @@ Public Class CommonFunctions
                     ribbon.Invalidate()
                     Return False
                 End If
-                Dim UpdateState As String = My.Computer.Registry.GetValue(EncodedString(9412), EncodedString(9504), "")
-                If GetUserAuthLevel() <= 0 Then UpdateState = EncodedString(9528)
-                If UpdateState.ToLower = EncodedString(9542) Or ShowNotTip Then
+                Dim UpdateState As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(9412), StringProtection.StringTable.GetString(9504), "")
+                If GetUserAuthLevel() <= 0 Then UpdateState = StringProtection.StringTable.GetString(9528)
+                If UpdateState.ToLower = StringProtection.StringTable.GetString(9542) Or ShowNotTip Then
                     '获取当前软件的版本号
                     Dim CurVer As String = GetCurrentVersion()
                     System.Net.ServicePointManager.Expect100Continue = False
                     '网络代理设定
                     RegAuths.Proxy = System.Net.WebRequest.GetSystemWebProxy()
-                    UserRegNumber = Register.GetMachineNumber()
+                    UserRegNumber = PowerToolCenter.Register.GetMachineNumber()
                     Dim ta As melvavan.RegAuthV2.UpdateNoteItem = RegAuths.GetUpdateState(UserRegNumber, Val(GetUserAuthLevel()), CurVer)
                     If ta Is Nothing Then
-                        If ShowNotTip Then Call ShowMessage(LangText(EncodedString(9554)) & EncodedString(9580) & GetCurrentVersion() & LangText(EncodedString(9600)), MsgBoxStyle.Information, AppTitle())
+                        If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9554)) & StringProtection.StringTable.GetString(9580) & GetCurrentVersion() & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9600)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                         Return False
                     End If
-                    UpdateUrl = LangText(EncodedString(9626))
+                    UpdateUrl = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9626))
                     If CurVer = "" Then
                         noBD = False
                     ElseIf noBD Then
@@ -854,16 +853,16 @@ Public Class CommonFunctions
                                 Dim uList As melvavan.RegAuthV2.UpdateNoteItem()
                                 uList = RegAuths.GetUpdateNoteRecord(UserRegNumber, Val(GetUserAuthLevel()), CurVer)
                                 ServerVer = ""
-                                If lang = EncodedString(9648) Then
+                                If lang = StringProtection.StringTable.GetString(9648) Then
                                     UpdateUrl = ta.UpdateUrlCHT
                                     For Each u As melvavan.RegAuthV2.UpdateNoteItem In uList
-                                        ServerVer += u.NoteCHT.Replace(EncodedString(9658), EncodedString(9666)) + EncodedString(9674)
+                                        ServerVer += u.NoteCHT.Replace(StringProtection.StringTable.GetString(9658), StringProtection.StringTable.GetString(9666)) + StringProtection.StringTable.GetString(9674)
                                     Next
                                 Else
                                     UpdateUrl = ta.UpdateUrlCHS
 
                                     For Each u As melvavan.RegAuthV2.UpdateNoteItem In uList
-                                        ServerVer += u.NoteCHS.Replace(EncodedString(9686), EncodedString(9694)) + EncodedString(9702)
+                                        ServerVer += u.NoteCHS.Replace(StringProtection.StringTable.GetString(9686), StringProtection.StringTable.GetString(9694)) + StringProtection.StringTable.GetString(9702)
                                     Next
                                 End If
                                 If ServerVer <> "" Then
@@ -875,7 +874,7 @@ Public Class CommonFunctions
                         noBD = True
                     End If
                     If noBD = False Then
-                        Dim msgver As String = EncodedString(9714) + NewVersion.Substring(0, 2) + EncodedString(9722) + NewVersion.Substring(2, 2) + EncodedString(9728) + NewVersion.Substring(4, 2)
+                        Dim msgver As String = StringProtection.StringTable.GetString(9714) + NewVersion.Substring(0, 2) + StringProtection.StringTable.GetString(9722) + NewVersion.Substring(2, 2) + StringProtection.StringTable.GetString(9728) + NewVersion.Substring(4, 2)
                         Dim frm = New PowerToolCenter.frmUpdateNote
                         frm.NewVersion = msgver
                         Dim DlgResult As DialogResult = frm.ShowDialog()
@@ -895,8 +894,8 @@ Public Class CommonFunctions
                                 Catch ex As Exception
                                 End Try
                                 Dim StrTempPath As String
-                                StrTempPath = My.Computer.Registry.GetValue(EncodedString(9734), EncodedString(9800), "")
-                                StrTempPath = StrTempPath & EncodedString(9820)
+                                StrTempPath = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(9734), StringProtection.StringTable.GetString(9800), "")
+                                StrTempPath = StrTempPath & StringProtection.StringTable.GetString(9820)
                                 If (StrTempPath <> "") And My.Computer.FileSystem.FileExists(StrTempPath) Then
                                     System.Diagnostics.Process.Start(StrTempPath, UpdateUrl)
                                 Else
@@ -904,7 +903,7 @@ Public Class CommonFunctions
                                     Dim AddTempPath As String
                                     RegexBytes = My.Resources.AutoUpdater
                                     AddTempPath = System.IO.Path.GetTempPath()
-                                    StrTempPath = AddTempPath & EncodedString(9856)
+                                    StrTempPath = AddTempPath & StringProtection.StringTable.GetString(9856)
                                     Try
                                         Dim RegexStream As System.IO.FileStream
                                         RegexStream = New System.IO.FileStream(StrTempPath, System.IO.FileMode.Create, System.IO.FileAccess.Write)
@@ -921,16 +920,16 @@ Public Class CommonFunctions
                                 End If
                                 bRet = True
                             Else
-                                If ShowNotTip Then Call ShowMessage(LangText(EncodedString(9892)), MsgBoxStyle.Information, AppTitle())
+                                If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9892)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                             End If
                         End If
 
                     Else
-                        If ShowNotTip Then Call ShowMessage(LangText(EncodedString(9918)), MsgBoxStyle.Information, AppTitle())
+                        If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9918)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     End If
                 End If
             Else
-                If ShowNotTip Then Call ShowMessage(LangText(EncodedString(9944)), MsgBoxStyle.Critical, AppTitle())
+                If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9944)), MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
             End If
             Return bRet
         Catch ex As Exception
@@ -941,13 +940,13 @@ Public Class CommonFunctions
         Dim CurVer As String
         CurVer = Assembly.GetExecutingAssembly().GetName().Version.ToString()
         Dim strs() As String = CurVer.Split("."c)
-        CurVer = strs(1) + Right(EncodedString(9970) + strs(2), 2) + Right(EncodedString(9976) + strs(3), 2)
+        CurVer = strs(1) + Right(StringProtection.StringTable.GetString(9970) + strs(2), 2) + Right(StringProtection.StringTable.GetString(9976) + strs(3), 2)
         Return CurVer
     End Function
     Public Shared Sub CheckSetAppOptions()
         Dim wordapp As Word.Application = Globals.ThisAddIn.Application
         Dim flas As String
-        flas = My.Computer.Registry.GetValue(EncodedString(9982), EncodedString(10084), EncodedString(10114))
+        flas = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(9982), StringProtection.StringTable.GetString(10084), StringProtection.StringTable.GetString(10114))
         If flas = 1 Then
             Try
                 With wordapp
@@ -964,13 +963,13 @@ Public Class CommonFunctions
         Try
             For intPos As Integer = 0 To Globals.ThisAddIn.CustomTaskPanes.Count - 1
                 currentTaskPane = Globals.ThisAddIn.CustomTaskPanes.Item(intPos)
-                If Not (currentTaskPane.Title = v) And Not (currentTaskPane.Window Is wordAppForCommon.ActiveWindow) Then
+                If Not (currentTaskPane.Title = v) And Not (currentTaskPane.Window Is Globals.ThisAddIn.Application.ActiveWindow) Then
                     currentTaskPane.Visible = False
                 End If
             Next
-            If Globals.ThisAddIn.CustomTaskPanes.Where(Function(c) (c.Title = v) And (c.Window Is wordAppForCommon.ActiveWindow)).Count = 0 Then
+            If Globals.ThisAddIn.CustomTaskPanes.Where(Function(c) (c.Title = v) And (c.Window Is Globals.ThisAddIn.Application.ActiveWindow)).Count = 0 Then
                 If value Then
-                    currentTaskPane = Globals.ThisAddIn.CustomTaskPanes.Add(newPane, v, wordAppForCommon.ActiveWindow)
+                    currentTaskPane = Globals.ThisAddIn.CustomTaskPanes.Add(newPane, v, Globals.ThisAddIn.Application.ActiveWindow)
                     With currentTaskPane
                         .Width = 220
                         .Visible = value
@@ -979,7 +978,7 @@ Public Class CommonFunctions
                     End With
                 End If
             Else
-                currentTaskPane = Globals.ThisAddIn.CustomTaskPanes.SingleOrDefault(Function(c) (c.Title = v) And (c.Window Is wordAppForCommon.ActiveWindow))
+                currentTaskPane = Globals.ThisAddIn.CustomTaskPanes.SingleOrDefault(Function(c) (c.Title = v) And (c.Window Is Globals.ThisAddIn.Application.ActiveWindow))
                 currentTaskPane.Visible = value
             End If
             Return currentTaskPane
@@ -991,8 +990,8 @@ Public Class CommonFunctions
         Dim v As String = PaneName
         Dim xtp As Microsoft.Office.Tools.CustomTaskPane
         Try
-            If Globals.ThisAddIn.CustomTaskPanes.Where(Function(c) (c.Title = v) And (c.Window Is wordAppForCommon.ActiveWindow)).Count > 0 Then
-                xtp = Globals.ThisAddIn.CustomTaskPanes.SingleOrDefault(Function(c) (c.Title = v) And (c.Window Is wordAppForCommon.ActiveWindow))
+            If Globals.ThisAddIn.CustomTaskPanes.Where(Function(c) (c.Title = v) And (c.Window Is Globals.ThisAddIn.Application.ActiveWindow)).Count > 0 Then
+                xtp = Globals.ThisAddIn.CustomTaskPanes.SingleOrDefault(Function(c) (c.Title = v) And (c.Window Is Globals.ThisAddIn.Application.ActiveWindow))
                 Return xtp.Visible
             Else
                 Return False
@@ -1018,31 +1017,31 @@ Public Class CommonFunctions
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function AutoLogon() As Boolean
-        If System.Diagnostics.Process.GetProcessesByName(EncodedString(10120)).Count > 1 Then
+        If System.Diagnostics.Process.GetProcessesByName(StringProtection.StringTable.GetString(10120)).Count > 1 Then
             Return True
         End If
         Dim dwFlags As UInteger
         If Not InternetGetConnectedState(dwFlags, 0) Then
             Return True
         End If
-        Dim a As String = My.Computer.Registry.GetValue(EncodedString(10138), EncodedString(10230), "")
-        If a.ToLower = EncodedString(10252) Then
-            Dim username As String = My.Computer.Registry.GetValue(EncodedString(10264), EncodedString(10356), "")
-            Dim userpassword As String = My.Computer.Registry.GetValue(EncodedString(10374), EncodedString(10466), "")
+        Dim a As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(10138), StringProtection.StringTable.GetString(10230), "")
+        If a.ToLower = StringProtection.StringTable.GetString(10252) Then
+            Dim username As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(10264), StringProtection.StringTable.GetString(10356), "")
+            Dim userpassword As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(10374), StringProtection.StringTable.GetString(10466), "")
             If userpassword.Length > 0 Then
-                userpassword = Register.DecryptPassword(userpassword)
+                userpassword = PowerToolCenter.Register.DecryptPassword(userpassword)
             End If
             Try
 
                 Dim RegAuths = New melvavan.RegAuth.AddinRegAuth
                 Dim RegResult As Integer = 1
-                Dim UserRegNumber As String = Register.GetMachineNumber()
+                Dim UserRegNumber As String = PowerToolCenter.Register.GetMachineNumber()
                 System.Net.ServicePointManager.Expect100Continue = False
                 RegResult = RegAuths.RegAuth(username, userpassword, UserRegNumber)
                 Select Case RegResult
                     Case 1 '注册成功
                         Dim b As Boolean
-                        b = Register.SetRegInfo(username, userpassword, "", "", "", "", "", "")
+                        b = PowerToolCenter.Register.SetRegInfo(username, userpassword, "", "", "", "", "", "")
                         If b Then
                             Return True '真的注册成功啦 
                         Else
@@ -1061,32 +1060,32 @@ Public Class CommonFunctions
     Public Shared Sub SetCustomSettings()
         Try
             Try
-                Dim a As String = My.Computer.Registry.GetValue(EncodedString(10482), EncodedString(10584), EncodedString(10614))
-                If a = EncodedString(10620) Then
-                    wordAppForCommon.TaskPanes(Word.WdTaskPanes.wdTaskPaneFormatting).Visible = True
-                    wordAppForCommon.Options.AutoFormatAsYouTypeReplaceHyperlinks = False
-                    wordAppForCommon.Options.AutoFormatReplaceHyperlinks = False '取消自动超级链接
-                    With wordAppForCommon
-                        Select Case CInt(My.Computer.Registry.GetValue(EncodedString(10626), EncodedString(10756), 0))
+                Dim a As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(10482), StringProtection.StringTable.GetString(10584), StringProtection.StringTable.GetString(10614))
+                If a = StringProtection.StringTable.GetString(10620) Then
+                    Globals.ThisAddIn.Application.TaskPanes(Word.WdTaskPanes.wdTaskPaneFormatting).Visible = True
+                    Globals.ThisAddIn.Application.Options.AutoFormatAsYouTypeReplaceHyperlinks = False
+                    Globals.ThisAddIn.Application.Options.AutoFormatReplaceHyperlinks = False '取消自动超级链接
+                    With Globals.ThisAddIn.Application
+                        Select Case CInt(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(10626), StringProtection.StringTable.GetString(10756), 0))
                             Case 1
-                                Dim v As Integer = My.Computer.Registry.GetValue(EncodedString(10784), EncodedString(10914), 3)
+                                Dim v As Integer = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(10784), StringProtection.StringTable.GetString(10914), 3)
                                 If .ActiveWindow.View.SplitSpecial = Word.WdSpecialPane.wdPaneNone Then
                                     .ActiveWindow.ActivePane.View.Type = v
                                 Else
                                     .ActiveWindow.View.Type = v
                                 End If
-                                My.Computer.Registry.SetValue(EncodedString(10934), EncodedString(11064), 0)
+                                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(10934), StringProtection.StringTable.GetString(11064), 0)
                         End Select
-                        Dim quotes As Integer = My.Computer.Registry.GetValue(EncodedString(11092), EncodedString(11222), 1)
+                        Dim quotes As Integer = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(11092), StringProtection.StringTable.GetString(11222), 1)
                         .Options.AutoFormatAsYouTypeReplaceQuotes = quotes
                         .Options.AutoFormatReplaceQuotes = quotes
-                        ribbon.InvalidateControl(EncodedString(11292))
+                        ribbon.InvalidateControl(StringProtection.StringTable.GetString(11292))
 
-                        My.Computer.Registry.SetValue(EncodedString(11326), EncodedString(11428), EncodedString(11458))
+                        My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(11326), StringProtection.StringTable.GetString(11428), StringProtection.StringTable.GetString(11458))
 
                     End With
                 End If
-                wordAppForCommon.ActiveWindow.DocumentMap = True
+                Globals.ThisAddIn.Application.ActiveWindow.DocumentMap = True
             Catch ex As Exception
             End Try
         Finally
@@ -1095,7 +1094,7 @@ Public Class CommonFunctions
     End Sub
     Public Shared Sub OpenSettingCenter(ByVal tFlag As String, Optional ByVal OfficePath As String = "")
         Try
-            Dim s As String = My.Computer.Registry.GetValue(EncodedString(11464), EncodedString(11556), 0)
+            Dim s As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(11464), StringProtection.StringTable.GetString(11556), 0)
             Dim powerhwnd As IntPtr = Nothing
             If IsNumeric(s) Then
                 If IntPtr.Size = 8 Then '64-bit Code
@@ -1111,7 +1110,7 @@ Public Class CommonFunctions
             Dim getstr As Long = GetWindowText(powerhwnd, name, 255)
             If getstr = 0 Then
                 powerhwnd = 0
-                My.Computer.Registry.SetValue(EncodedString(11596), EncodedString(11688), 0)
+                My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(11596), StringProtection.StringTable.GetString(11688), 0)
             End If
             If powerhwnd <> 0 Then
                 Call ShowWindowAsync(powerhwnd, 1)
@@ -1122,20 +1121,20 @@ Public Class CommonFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
-            Call ShowMessage(LangText(EncodedString(11728)), MsgBoxStyle.Exclamation, AppTitle())
+            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(11728)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>
     ''' 清除本版本所用的所有最近使用的文件
     ''' </summary>
     Public Shared Sub DeleteRecentFileList(ByVal nFlag As String)
-        Dim t As MsgBoxResult = ShowMessage(LangText(EncodedString(11754)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, AppTitle())
+        Dim t As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(11754)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
         If t = MsgBoxResult.No Then
             Exit Sub
         End If
         Try
 
-            Dim AppName As String = EncodedString(11808) & wordAppForCommon.Version & EncodedString(11864) & nFlag & EncodedString(11870)
+            Dim AppName As String = StringProtection.StringTable.GetString(11808) & Globals.ThisAddIn.Application.Version & StringProtection.StringTable.GetString(11864) & nFlag & StringProtection.StringTable.GetString(11870)
             Dim regKey As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(AppName, True)
             Dim MRUList() As String
             Dim MRUItem As String
@@ -1144,14 +1143,14 @@ Public Class CommonFunctions
                 For Each MRUItem In MRUList
                     Dim MRUFileName As String = regKey.GetValue(MRUItem)
                     'Get the path from the value and remove it from the file name (if there is a path) 
-                    If MRUFileName.IndexOf(EncodedString(11892)) >= 0 Then
-                        MRUFileName = MRUFileName.Substring(MRUFileName.IndexOf(EncodedString(11898)) + 1)
+                    If MRUFileName.IndexOf(StringProtection.StringTable.GetString(11892)) >= 0 Then
+                        MRUFileName = MRUFileName.Substring(MRUFileName.IndexOf(StringProtection.StringTable.GetString(11898)) + 1)
                         regKey.DeleteValue(MRUItem)
                     End If
                 Next
             End If
             If regKey IsNot Nothing Then regKey.Close()
-            AppName = EncodedString(11904) & wordAppForCommon.Version & EncodedString(11960) & nFlag & EncodedString(11966)
+            AppName = StringProtection.StringTable.GetString(11904) & Globals.ThisAddIn.Application.Version & StringProtection.StringTable.GetString(11960) & nFlag & StringProtection.StringTable.GetString(11966)
             regKey = My.Computer.Registry.CurrentUser.OpenSubKey(AppName, True)
 
             If regKey IsNot Nothing Then
@@ -1160,43 +1159,43 @@ Public Class CommonFunctions
                 For Each MRUItem2 In MRUList2
                     Dim MRUFileName As String = regKey.GetValue(MRUItem2)
                     'Get the path from the value and remove it from the file name (if there is a path) 
-                    If MRUFileName.IndexOf(EncodedString(11990)) >= 0 Then
-                        MRUFileName = MRUFileName.Substring(MRUFileName.IndexOf(EncodedString(11996)) + 1)
+                    If MRUFileName.IndexOf(StringProtection.StringTable.GetString(11990)) >= 0 Then
+                        MRUFileName = MRUFileName.Substring(MRUFileName.IndexOf(StringProtection.StringTable.GetString(11996)) + 1)
                         regKey.DeleteValue(MRUItem2)
                     End If
                 Next
             End If
             If regKey IsNot Nothing Then regKey.Close()
-            Call ShowMessage(LangText(EncodedString(12002)), MsgBoxStyle.Information, AppTitle())
+            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12002)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
 
         Catch ex As Exception
         End Try
     End Sub
     Public Shared Function FloatToChi(ByVal sIn As String) As String
-        FloatToChi = sIn.Replace(EncodedString(12030), EncodedString(12036))
-        FloatToChi = FloatToChi.Replace(EncodedString(12042), EncodedString(12048))
-        FloatToChi = FloatToChi.Replace(EncodedString(12054), EncodedString(12060))
-        FloatToChi = FloatToChi.Replace(EncodedString(12066), EncodedString(12072))
-        FloatToChi = FloatToChi.Replace(EncodedString(12078), EncodedString(12084))
-        FloatToChi = FloatToChi.Replace(EncodedString(12090), EncodedString(12096))
-        FloatToChi = FloatToChi.Replace(EncodedString(12102), EncodedString(12108))
-        FloatToChi = FloatToChi.Replace(EncodedString(12114), EncodedString(12120))
-        FloatToChi = FloatToChi.Replace(EncodedString(12126), EncodedString(12132))
-        FloatToChi = FloatToChi.Replace(EncodedString(12138), EncodedString(12144))
+        FloatToChi = sIn.Replace(StringProtection.StringTable.GetString(12030), StringProtection.StringTable.GetString(12036))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12042), StringProtection.StringTable.GetString(12048))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12054), StringProtection.StringTable.GetString(12060))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12066), StringProtection.StringTable.GetString(12072))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12078), StringProtection.StringTable.GetString(12084))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12090), StringProtection.StringTable.GetString(12096))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12102), StringProtection.StringTable.GetString(12108))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12114), StringProtection.StringTable.GetString(12120))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12126), StringProtection.StringTable.GetString(12132))
+        FloatToChi = FloatToChi.Replace(StringProtection.StringTable.GetString(12138), StringProtection.StringTable.GetString(12144))
         Return FloatToChi
     End Function
 
     Public Shared Function ChiToFloat(ByVal sIn As String) As String
-        ChiToFloat = sIn.Replace(EncodedString(12150), EncodedString(12156))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12162), EncodedString(12168))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12174), EncodedString(12180))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12186), EncodedString(12192))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12198), EncodedString(12204))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12210), EncodedString(12216))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12222), EncodedString(12228))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12234), EncodedString(12240))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12246), EncodedString(12252))
-        ChiToFloat = ChiToFloat.Replace(EncodedString(12258), EncodedString(12264))
+        ChiToFloat = sIn.Replace(StringProtection.StringTable.GetString(12150), StringProtection.StringTable.GetString(12156))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12162), StringProtection.StringTable.GetString(12168))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12174), StringProtection.StringTable.GetString(12180))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12186), StringProtection.StringTable.GetString(12192))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12198), StringProtection.StringTable.GetString(12204))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12210), StringProtection.StringTable.GetString(12216))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12222), StringProtection.StringTable.GetString(12228))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12234), StringProtection.StringTable.GetString(12240))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12246), StringProtection.StringTable.GetString(12252))
+        ChiToFloat = ChiToFloat.Replace(StringProtection.StringTable.GetString(12258), StringProtection.StringTable.GetString(12264))
         Return ChiToFloat
     End Function
     ''' <summary>
@@ -1222,13 +1221,13 @@ Public Class CommonFunctions
                         sb.Append(Convert.ToString(it, 2))
                     Next
                     flagStr = sb.ToString
-                    kk = flagStr.Count(Function(c As Char) c = EncodedString(13916))
+                    kk = flagStr.Count(Function(c As Char) c = StringProtection.StringTable.GetString(13916))
 
                     If kk.ToString.CompareTo(flagV.ToString) = 0 Then
                         extName = System.Text.Encoding.Unicode.GetString(ary)
-                        If extName.IndexOf(EncodedString(12270)) >= 0 Then
+                        If extName.IndexOf(StringProtection.StringTable.GetString(12270)) >= 0 Then
                             Return 1
-                        ElseIf extName.IndexOf(EncodedString(12282)) >= 0 Then
+                        ElseIf extName.IndexOf(StringProtection.StringTable.GetString(12282)) >= 0 Then
                             Return 2
                         Else
                             Return 0
@@ -1265,14 +1264,14 @@ Public Class CommonFunctions
                 Dim ary2 As Byte() = New Byte(2048) {}
                 Using fs As New System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     If fs.CanRead = False Then
-                        Throw New Exception(LangText(EncodedString(12294)))
+                        Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12294)))
                     ElseIf fs.Length = 0 Then
-                        Throw New Exception(LangText(EncodedString(12330)))
+                        Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12330)))
                     Else
                         Dim TempPath As String = filePath.Substring(0, 1)
                         Dim tmpDvr As System.IO.DriveInfo = New System.IO.DriveInfo(TempPath)
                         If fs.Length * 1.5 > tmpDvr.AvailableFreeSpace Then
-                            Throw New Exception(LangText(EncodedString(12366)) & TempPath & LangText(EncodedString(12402)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & LangText(EncodedString(12438)))
+                            Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12366)) & TempPath & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12402)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12438)))
                         Else
                             Dim ChunkSize As Integer = 4096 * 1000
                             Dim iRead As Integer
@@ -1285,9 +1284,9 @@ Public Class CommonFunctions
                                     tempFileName = tempFileName.Substring(0, tempFileName.IndexOf(Chr(0), 1))
                                 End If
                                 Try
-                                    tempFileName = Register.DecryptStringFromString_Aes(tempFileName, enPwd)
+                                    tempFileName = PowerToolCenter.Register.DecryptStringFromString_Aes(tempFileName, enPwd)
                                 Catch ex As Exception
-                                    Throw New Exception(LangText(EncodedString(12474)))
+                                    Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12474)))
                                 End Try
                                 tempFileName = tempFileName.Trim
 
@@ -1295,7 +1294,7 @@ Public Class CommonFunctions
                             Dim buff(ChunkSize - 1) As Byte
                             Dim aesIV(15) As Byte, aesKey(15) As Byte
                             Dim md5ComputeProvider As MD5CryptoServiceProvider = New MD5CryptoServiceProvider
-                            aesIV = md5ComputeProvider.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(Register.PWPublicKey))
+                            aesIV = md5ComputeProvider.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(PowerToolCenter.Register.PWPublicKey))
                             aesKey = md5ComputeProvider.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(enPwd))
                             Using encryptor As New AesCryptoServiceProvider
                                 encryptor.KeySize = 128
@@ -1306,7 +1305,7 @@ Public Class CommonFunctions
                                 TempPath = DecryptFilePath.Substring(0, 1)
                                 tmpDvr = New System.IO.DriveInfo(TempPath)
                                 If fs.Length * 1.5 > tmpDvr.AvailableFreeSpace Then
-                                    Throw New Exception(LangText(EncodedString(12510)) & TempPath & LangText(EncodedString(12546)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & LangText(EncodedString(12582)))
+                                    Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12510)) & TempPath & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12546)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12582)))
                                 End If
                                 Using encryptFS As New System.IO.FileStream(DecryptFilePath, IO.FileMode.Create, System.IO.FileAccess.Write)
 
@@ -1325,7 +1324,7 @@ Public Class CommonFunctions
                                             If ShowProgBar Then
                                                 If prog.Visible = False Then
                                                     Canceled = True
-                                                    Throw New Exception(LangText(EncodedString(12618)))
+                                                    Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12618)))
                                                 End If
                                                 Application.DoEvents()
                                                 Dim iProg As Integer = (CInt(readCnt / (fs.Length * 2) * 100))
@@ -1346,7 +1345,7 @@ Public Class CommonFunctions
                                                     If ShowProgBar Then
                                                         If prog.Visible = False Then
                                                             Canceled = True
-                                                            Throw New Exception(LangText(EncodedString(12654)))
+                                                            Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12654)))
                                                         End If
                                                         Application.DoEvents()
                                                         Dim iProg As Integer = (CInt(readCnt / (fs.Length * 2) * 100))
@@ -1356,7 +1355,7 @@ Public Class CommonFunctions
                                                     End If
                                                 Loop
                                             Catch ex As Exception
-                                                Throw New Exception(LangText(EncodedString(12690)))
+                                                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12690)))
                                             Finally
                                                 Try
                                                     encryptFS.Close()
@@ -1384,23 +1383,23 @@ Public Class CommonFunctions
                         If bLong Then
                             fileFullName = Path.Combine(Path.GetDirectoryName(filePath), tempFileName + Path.GetExtension(filePath))
                         Else
-                            fileFullName = Path.Combine(Path.GetDirectoryName(filePath), Path.GetFileNameWithoutExtension(filePath).Replace(EncodedString(12726), "").Replace(EncodedString(12748), "") + Path.GetExtension(filePath))
+                            fileFullName = Path.Combine(Path.GetDirectoryName(filePath), Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(12726), "").Replace(StringProtection.StringTable.GetString(12748), "") + Path.GetExtension(filePath))
                         End If
                     Else
                         If bLong Then
                             fileFullName = Path.Combine(newPath, tempFileName + Path.GetExtension(filePath))
                         Else
-                            fileFullName = Path.Combine(newPath, Path.GetFileNameWithoutExtension(filePath).Replace(EncodedString(12760), "").Replace(EncodedString(12782), "") + Path.GetExtension(filePath))
+                            fileFullName = Path.Combine(newPath, Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(12760), "").Replace(StringProtection.StringTable.GetString(12782), "") + Path.GetExtension(filePath))
                         End If
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
-                        Dim eatAll As MsgBoxResult = ShowMessage(LangText(EncodedString(12794)) & EncodedString(12830) & fileFullName & EncodedString(12838) & LangText(EncodedString(12846)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, AppTitle()) 'Question标记
+                        Dim eatAll As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12794)) & StringProtection.StringTable.GetString(12830) & fileFullName & StringProtection.StringTable.GetString(12838) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12846)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                         If eatAll = MsgBoxResult.No Then '可以自动设置
                             Dim jj As Integer = 1
-                            Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + EncodedString(12882) + jj.ToString + Path.GetExtension(fileFullName))
+                            Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(12882) + jj.ToString + Path.GetExtension(fileFullName))
                             Do While My.Computer.FileSystem.FileExists(nFile)
                                 jj += 1
-                                nFile = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + EncodedString(12888) + jj.ToString + Path.GetExtension(fileFullName))
+                                nFile = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(12888) + jj.ToString + Path.GetExtension(fileFullName))
                             Loop
                             fileFullName = nFile
                         Else
@@ -1428,14 +1427,14 @@ Public Class CommonFunctions
             If My.Computer.FileSystem.FileExists(TempFilePath) Then
                 My.Computer.FileSystem.DeleteFile(TempFilePath)
             End If
-            If ex.GetType() = System.Type.GetType(EncodedString(12894)) And Canceled = False Then
-                Throw New Exception(LangText(EncodedString(13000)))
+            If ex.GetType() = System.Type.GetType(StringProtection.StringTable.GetString(12894)) And Canceled = False Then
+                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13000)))
             End If
-            If ex.GetType() = System.Type.GetType(EncodedString(13036)) Then
-                Throw New Exception(LangText(EncodedString(13108)))
+            If ex.GetType() = System.Type.GetType(StringProtection.StringTable.GetString(13036)) Then
+                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13108)))
             End If
             If Canceled Then
-                Throw New Exception(LangText(EncodedString(13144)))
+                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13144)))
             End If
             Throw ex
         Finally
@@ -1453,15 +1452,15 @@ Public Class CommonFunctions
             flagV = GetBreakFileFormat(filePath, extName)
             If flagV = 0 Then
                 If encrypt_filename Then
-                    extName = EncodedString(13180) + Path.GetExtension(filePath)
+                    extName = StringProtection.StringTable.GetString(13180) + Path.GetExtension(filePath)
                     tFileName = Path.GetFileNameWithoutExtension(filePath)
-                    Dim mm As String = Register.EncryptStringToString_Aes(tFileName, enPwd)
+                    Dim mm As String = PowerToolCenter.Register.EncryptStringToString_Aes(tFileName, enPwd)
                     Dim bb As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(mm)
                     For ii = 0 To 2048 - 1
                         If ii < bb.Length Then tmpAry(ii) = bb(ii) Else tmpAry(ii) = 0
                     Next
                 Else
-                    extName = EncodedString(13192) + Path.GetExtension(filePath)
+                    extName = StringProtection.StringTable.GetString(13192) + Path.GetExtension(filePath)
                 End If
                 Dim ext As Byte() = System.Text.UnicodeEncoding.Unicode.GetBytes(extName)
                 Dim bary As Byte() = New Byte(15) {}
@@ -1478,23 +1477,23 @@ Public Class CommonFunctions
                     sb.Append(Convert.ToString(it, 2))
                 Next
                 Dim flagStr As String = sb.ToString
-                Dim kk As Integer = flagStr.Count(Function(c As Char) c = EncodedString(13922))
+                Dim kk As Integer = flagStr.Count(Function(c As Char) c = StringProtection.StringTable.GetString(13922))
                 flary(0) = CType(kk, Byte)
                 Using fs As New System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     If fs.CanRead = False Then
-                        Throw New Exception(LangText(EncodedString(13204)))
+                        Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13204)))
                     ElseIf fs.Length = 0 Then
-                        Throw New Exception(LangText(EncodedString(13240)))
+                        Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13240)))
                     Else
                         Dim TempPath As String = filePath.Substring(0, 1)
                         Dim tmpDvr As System.IO.DriveInfo = New System.IO.DriveInfo(TempPath)
                         If fs.Length * 1.5 > tmpDvr.AvailableFreeSpace Then
-                            Throw New Exception(LangText(EncodedString(13276)) & TempPath & LangText(EncodedString(13312)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & LangText(EncodedString(13348)))
+                            Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13276)) & TempPath & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13312)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13348)))
                         End If
                         Dim ChunkSize As Integer = 4096 * 1000
                         Dim aesIV(15) As Byte, aesKey(15) As Byte
                         Dim md5ComputeProvider As MD5CryptoServiceProvider = New MD5CryptoServiceProvider
-                        aesIV = md5ComputeProvider.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(Register.PWPublicKey))
+                        aesIV = md5ComputeProvider.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(PowerToolCenter.Register.PWPublicKey))
                         aesKey = md5ComputeProvider.ComputeHash(System.Text.ASCIIEncoding.ASCII.GetBytes(enPwd))
                         Using encryptor As New AesCryptoServiceProvider
                             encryptor.KeySize = 128
@@ -1505,7 +1504,7 @@ Public Class CommonFunctions
                             TempPath = TempFilePath.Substring(0, 1)
                             tmpDvr = New System.IO.DriveInfo(TempPath)
                             If fs.Length * 1.5 > tmpDvr.AvailableFreeSpace Then
-                                Throw New Exception(LangText(EncodedString(13384)) & TempPath & LangText(EncodedString(13420)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & LangText(EncodedString(13456)))
+                                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13384)) & TempPath & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13420)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13456)))
                             End If
                             Using encryptFS As New System.IO.FileStream(TempFilePath, IO.FileMode.Create, System.IO.FileAccess.Write)
                                 Using cStream As New CryptoStream(encryptFS, encrypt, CryptoStreamMode.Write)
@@ -1525,7 +1524,7 @@ Public Class CommonFunctions
                                         readCnt += rRead
                                         If ShowProgBar Then
                                             If prog.Visible = False Then
-                                                Throw New Exception(LangText(EncodedString(13492)))
+                                                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13492)))
                                             End If
                                             Application.DoEvents()
                                             Dim iProg As Integer = (CInt(readCnt / (fs.Length) * 100))
@@ -1546,36 +1545,36 @@ Public Class CommonFunctions
                 End Using
                 If deleteOld Then
                     If encrypt_filename Then
-                        filePath = System.IO.Path.Combine(Path.GetDirectoryName(filePath), EncodedString(13528) + Path.GetExtension(filePath))
+                        filePath = System.IO.Path.Combine(Path.GetDirectoryName(filePath), StringProtection.StringTable.GetString(13528) + Path.GetExtension(filePath))
                     End If
                     My.Computer.FileSystem.MoveFile(TempFilePath, filePath, True)
                     return_file = filePath
                 Else
                     If newPath.Length = 0 Or Not My.Computer.FileSystem.DirectoryExists(newPath) Then
                         Dim aa As String = Path.GetDirectoryName(filePath)
-                        If Microsoft.VisualBasic.Right(aa, 1) <> EncodedString(13548) Then
-                            aa = aa + EncodedString(13554)
+                        If Microsoft.VisualBasic.Right(aa, 1) <> StringProtection.StringTable.GetString(13548) Then
+                            aa = aa + StringProtection.StringTable.GetString(13554)
                         End If
                         If encrypt_filename Then
-                            fileFullName = aa + EncodedString(13560) + Path.GetExtension(filePath)
+                            fileFullName = aa + StringProtection.StringTable.GetString(13560) + Path.GetExtension(filePath)
                         Else
-                            fileFullName = aa + EncodedString(13590) + Path.GetFileNameWithoutExtension(filePath).Replace(EncodedString(13612), "") + Path.GetExtension(filePath)
+                            fileFullName = aa + StringProtection.StringTable.GetString(13590) + Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13612), "") + Path.GetExtension(filePath)
                         End If
                     Else
                         If encrypt_filename Then
-                            fileFullName = Path.Combine(newPath, EncodedString(13634) + Path.GetExtension(filePath))
+                            fileFullName = Path.Combine(newPath, StringProtection.StringTable.GetString(13634) + Path.GetExtension(filePath))
                         Else
-                            fileFullName = Path.Combine(newPath, EncodedString(13664) + Path.GetFileNameWithoutExtension(filePath).Replace(EncodedString(13686), "") + Path.GetExtension(filePath))
+                            fileFullName = Path.Combine(newPath, StringProtection.StringTable.GetString(13664) + Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13686), "") + Path.GetExtension(filePath))
                         End If
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
-                        Dim eatAll As MsgBoxResult = ShowMessage(LangText(EncodedString(13708)) & EncodedString(13744) & fileFullName & EncodedString(13752) & LangText(EncodedString(13760)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, AppTitle()) 'Question标记
+                        Dim eatAll As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13708)) & StringProtection.StringTable.GetString(13744) & fileFullName & StringProtection.StringTable.GetString(13752) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13760)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                         If eatAll = MsgBoxResult.No Then '可以自动设置
                             Dim jj As Integer = 1
-                            Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + EncodedString(13796) + jj.ToString + Path.GetExtension(fileFullName))
+                            Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(13796) + jj.ToString + Path.GetExtension(fileFullName))
                             Do While My.Computer.FileSystem.FileExists(nFile)
                                 jj += 1
-                                nFile = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + EncodedString(13802) + jj.ToString + Path.GetExtension(fileFullName))
+                                nFile = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(13802) + jj.ToString + Path.GetExtension(fileFullName))
                             Loop
                             fileFullName = nFile
                         Else
@@ -1600,8 +1599,8 @@ Public Class CommonFunctions
             If My.Computer.FileSystem.FileExists(TempFilePath) Then
                 My.Computer.FileSystem.DeleteFile(TempFilePath)
             End If
-            If ex.GetType() = System.Type.GetType(EncodedString(13808)) Then
-                Throw New Exception(LangText(EncodedString(13880)))
+            If ex.GetType() = System.Type.GetType(StringProtection.StringTable.GetString(13808)) Then
+                Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13880)))
             End If
             Throw ex
         Finally

@@ -61,13 +61,13 @@ Partial Public Class pridetoRibbon
             ' Word gives an empty Path for a document that was never saved, so there is nothing to
             ' store and the user is warned.
             If sCurrentFile = "" Then
-                MsgBox(Globals.ThisAddIn.GetRStr(Loc.GetString(62732)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                MsgBox(Globals.ThisAddIn.GetRStr(StringProtection.StringTable.GetString(62732)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
 
             ' One button id stores the full file name with its path; every other button stores
             ' only the containing folder.
-            If control.Id = Loc.GetString(62762) Then
+            If control.Id = StringProtection.StringTable.GetString(62762) Then
                 sCurrentFile = Globals.ThisAddIn.Application.ActiveDocument.FullName
             Else
                 sCurrentFile = Globals.ThisAddIn.Application.ActiveDocument.Path
@@ -78,9 +78,9 @@ Partial Public Class pridetoRibbon
             ' reused; only a missing node ends the scan, leaving i at that free slot. CompareTo is
             ' case-sensitive, so paths that differ only in letter case count as different.
             For i = 1 To 8
-                oXmlnode = GetOneValue(Loc.GetString(62808), Loc.GetString(62844) + i.ToString, "")
+                oXmlnode = GetOneValue(StringProtection.StringTable.GetString(62808), StringProtection.StringTable.GetString(62844) + i.ToString, "")
                 If oXmlnode Is Nothing Then Exit For
-                If oXmlnode.Attributes(Loc.GetString(62880)).Value <> "" Then
+                If oXmlnode.Attributes(StringProtection.StringTable.GetString(62880)).Value <> "" Then
                     If sCurrentFile.CompareTo(oXmlnode.InnerText) = 0 Then
                         bFound = True
                         Exit For
@@ -88,27 +88,27 @@ Partial Public Class pridetoRibbon
                 End If
             Next
             If bFound Then
-                MsgBox(Globals.ThisAddIn.GetRStr(Loc.GetString(62894)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                MsgBox(Globals.ThisAddIn.GetRStr(StringProtection.StringTable.GetString(62894)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Else
                 ' If all eight nodes exist and none match, the loop runs to the end and leaves i
                 ' at 9, which means every slot is taken.
                 If i > 8 Then
-                    MsgBox(Globals.ThisAddIn.GetRStr(Loc.GetString(62922)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                    MsgBox(Globals.ThisAddIn.GetRStr(StringProtection.StringTable.GetString(62922)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Else
                     ' Example: slots 1 to 3 exist with other paths and slot 4 is missing, so i is
                     ' 4; for D:\Docs\report.docx slot 4 gets the display name report and the full
                     ' path, and for the folder D:\Docs the name is Docs.
-                    If SetValue(Loc.GetString(62950), Loc.GetString(62986) + i.ToString, Path.GetFileNameWithoutExtension(sCurrentFile), sCurrentFile, "", "") Then
+                    If SetValue(StringProtection.StringTable.GetString(62950), StringProtection.StringTable.GetString(62986) + i.ToString, Path.GetFileNameWithoutExtension(sCurrentFile), sCurrentFile, "", "") Then
                         ' Only after a successful write is the ribbon told to re-query the list
                         ' control and the new slot's button, so their callbacks show the new
                         ' entry.
-                        ribbon.InvalidateControl(Loc.GetString(63022))
-                        ribbon.InvalidateControl(Loc.GetString(63038) + i.ToString)
+                        ribbon.InvalidateControl(StringProtection.StringTable.GetString(63022))
+                        ribbon.InvalidateControl(StringProtection.StringTable.GetString(63038) + i.ToString)
                     End If
                 End If
             End If
         Else
-            MsgBox(Globals.ThisAddIn.GetRStr(Loc.GetString(63068)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+            MsgBox(Globals.ThisAddIn.GetRStr(StringProtection.StringTable.GetString(63068)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         End If
     End Sub
 
@@ -124,7 +124,7 @@ Partial Public Class pridetoRibbon
     ''' Gives the same answer as ShowLevel1: visible for any rights level above 0.
     ''' </summary>
     Public Function ShowControlVisible2(control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        Return GetUserAuthLevel() > 0
+        Return CommonFunctions.GetUserAuthLevel() > 0
     End Function
 
 
@@ -142,19 +142,19 @@ Partial Public Class pridetoRibbon
     ''' of 9 or more shows Level9.
     ''' </summary>
     Public Function ShowLevel1(control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        Return GetUserAuthLevel() > 0
+        Return CommonFunctions.GetUserAuthLevel() > 0
     End Function
 
     Public Function ShowLevel2(control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        Return GetUserAuthLevel() > 1
+        Return CommonFunctions.GetUserAuthLevel() > 1
     End Function
 
     Public Function ShowLevel3(control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        Return GetUserAuthLevel() > 2
+        Return CommonFunctions.GetUserAuthLevel() > 2
     End Function
 
     Public Function ShowLevel9(control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        Return GetUserAuthLevel() >= 9
+        Return CommonFunctions.GetUserAuthLevel() >= 9
     End Function
 
     ''' <summary>
@@ -211,7 +211,7 @@ Namespace My.Resources
                 ' Builds the manager lazily, so no resource work happens until a string is first
                 ' needed.
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(Loc.GetString(63176), GetType(CommonString).Assembly)
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(StringProtection.StringTable.GetString(63176), GetType(CommonString).Assembly)
                     resourceMan = temp
                 End If
                 Return resourceMan
@@ -234,19 +234,19 @@ Namespace My.Resources
         ''' </summary>
         Friend Shared ReadOnly Property MsgTitle1028() As String
             Get
-                Return ResourceManager.GetString(Loc.GetString(63232), resourceCulture)
+                Return ResourceManager.GetString(StringProtection.StringTable.GetString(63232), resourceCulture)
             End Get
         End Property
 
         Friend Shared ReadOnly Property MsgTitle1033() As String
             Get
-                Return ResourceManager.GetString(Loc.GetString(63260), resourceCulture)
+                Return ResourceManager.GetString(StringProtection.StringTable.GetString(63260), resourceCulture)
             End Get
         End Property
 
         Friend Shared ReadOnly Property MsgTitle2052() As String
             Get
-                Return ResourceManager.GetString(Loc.GetString(63288), resourceCulture)
+                Return ResourceManager.GetString(StringProtection.StringTable.GetString(63288), resourceCulture)
             End Get
         End Property
     End Class

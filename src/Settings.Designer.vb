@@ -1,3 +1,5 @@
+Namespace My
+
 <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(), _
  Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "10.0.0.0"), _
  Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -33,6 +35,9 @@ Partial Friend NotInheritable Class MySettings
     End Property
 End Class
 
+
+End Namespace
+
 Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
@@ -41,9 +46,9 @@ Namespace My
     Friend Module MySettingsProperty
         
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
-        Friend ReadOnly Property Settings() As Global.melvavan.MySettings
+        Friend ReadOnly Property Settings() As Global.melvavan.My.MySettings
             Get
-                Return Global.melvavan.MySettings.Default
+                Return Global.melvavan.My.MySettings.Default
             End Get
         End Property
     End Module

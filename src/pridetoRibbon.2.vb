@@ -1,6 +1,6 @@
 Imports System.IO
 Imports Microsoft.Office.Core
-Imports Protection
+Imports StringProtection
 Imports AddInCore
 Imports Dialogs
 
@@ -17,11 +17,11 @@ Partial Public Class pridetoRibbon
 
 #Region "通用"
     ''' <summary>
-    ''' Passes the key straight to AddInContext.QueryRegInfo and returns that result unchanged.
+    ''' Returns the stored registration (name and key); the key argument is not used.
     ''' </summary>
-    Private Function GetRegistrationInfo(ByVal c As String) As AddInContext.RegInfo
-        Dim regInfo As AddInContext.RegInfo
-        regInfo = AddInContext.QueryRegInfo(c)
+    Private Function GetRegistrationInfo(ByVal c As String) As PowerToolCenter.Register.UserInfo
+        Dim regInfo As PowerToolCenter.Register.UserInfo = Nothing
+        PowerToolCenter.Register.GetRegInfo(regInfo)
         Return regInfo
     End Function
     ''' <summary>
@@ -97,7 +97,7 @@ Partial Public Class pridetoRibbon
         Dim xmlDoc As New System.Xml.XmlDocument()
         ' The decrypted text must be well-formed XML. LoadXml throws otherwise, and this method
         ' does not catch it.
-        xmlDoc.LoadXml(DecryptText(StringTable.GetString(36188) & menuName & sufix & StringTable.GetString(36252)))
+        xmlDoc.LoadXml(GetResourceText(StringTable.GetString(36188) & menuName & sufix & StringTable.GetString(36252)))
 
         ' LastChild is the last top-level node, so an XML declaration before the root element is
         ' skipped.
@@ -108,20 +108,20 @@ Partial Public Class pridetoRibbon
     Public Function GetRibbonControlEanbled(ByVal [control] As Microsoft.Office.Core.IRibbonControl) As Boolean
         ' The control argument is ignored, so every control bound to this callback shares the
         ' enabled state of one built-in Mso command.
-        Return AddInContext.WordApp.CommandBars.GetEnabledMso(StringTable.GetString(36264))
+        Return Globals.ThisAddIn.Application.CommandBars.GetEnabledMso(StringTable.GetString(36264))
     End Function
 
 #End Region
 #Region "设置"
     ''// 关于注册
     Public Sub AboutMe(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
-        CommonFunctions.OpenSettingCenter(StringTable.GetString(36294), AddInContext.WordApp.Path)
+        CommonFunctions.OpenSettingCenter(StringTable.GetString(36294), Globals.ThisAddIn.Application.Path)
         ' Invalidating the whole ribbon makes every control query its callbacks again after the
         ' settings centre returns. btnSettingCenter_Click opens the centre without doing this.
         ribbon.Invalidate()
     End Sub
     Public Sub btnSettingCenter_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
-        CommonFunctions.OpenSettingCenter(StringTable.GetString(36306), AddInContext.WordApp.Path)
+        CommonFunctions.OpenSettingCenter(StringTable.GetString(36306), Globals.ThisAddIn.Application.Path)
     End Sub
 
     Public Sub btnVideo_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
@@ -136,14 +136,14 @@ Partial Public Class pridetoRibbon
                     Case StringTable.GetString(36352)
                         ' 1028 is the Windows locale ID for Traditional Chinese (Taiwan), and it
                         ' selects the alternate address for that language.
-                        If AddInContext.GetLanguageId() = 1028 Then
+                        If AddinCommon.CommonModule.GetUILanguage() = 1028 Then
                             url = StringTable.GetString(36374)
                         Else
                             url = StringTable.GetString(36414)
                         End If
                         Exit Select
                     Case StringTable.GetString(36454)
-                        If AddInContext.GetLanguageId() = 1028 Then
+                        If AddinCommon.CommonModule.GetUILanguage() = 1028 Then
                             url = StringTable.GetString(36476)
                         Else
                             url = StringTable.GetString(36516)
@@ -154,15 +154,15 @@ Partial Public Class pridetoRibbon
                 ' is shown as an information message instead of being thrown.
                 Process.Start(url)
             Catch exp As Exception
-                MessageService.ShowMessage(exp.Message, MsgBoxStyle.Information, AddInContext.GetAppTitle())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(exp.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End Try
         End If
     End Sub
     ''//更新
     Public Sub btnOnlineUpdate_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
-        Dim userInfo As Register.UserInfo = Nothing
+        Dim userInfo As PowerToolCenter.Register.UserInfo = Nothing
         ' GetRegInfo returns a status message and fills userInfo through its argument.
-        Dim rsMsg As String = Register.GetRegInfo(userInfo)
+        Dim rsMsg As String = PowerToolCenter.Register.GetRegInfo(userInfo)
 
         ' An empty message or this particular message stops the handler before any update check.
         If rsMsg = StringTable.GetString(36556) Or rsMsg = "" Then
@@ -223,48 +223,48 @@ Partial Public Class pridetoRibbon
 
             ' Screen updating is switched off while the document is created, and the Finally block
             ' turns it back on even after an error.
-            AddInContext.WordApp.ScreenUpdating = False
+            Globals.ThisAddIn.Application.ScreenUpdating = False
             System.Windows.Forms.Application.DoEvents()
 
             If My.Computer.FileSystem.FileExists(ndfpath) Then
                 ' The arguments are the template path, False to create a document rather than a
                 ' template, and 0 (wdNewBlankDocument).
-                AddInContext.WordApp.Documents.Add(ndfpath, False, 0)
+                Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, 0)
             Else
                 Dim dft As String = CStr(My.Computer.Registry.GetValue(StringTable.GetString(39374), StringTable.GetString(39440), ""))
                 ndfpath = Path.Combine(ndfpath, StringTable.GetString(39460))
                 If My.Computer.FileSystem.FileExists(ndfpath) Then
-                    AddInContext.WordApp.Documents.Add(ndfpath, False, 0)
+                    Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, 0)
                 Else
                     ' When neither template file exists, a built-in Mso command creates the
                     ' document instead.
-                    AddInContext.WordApp.CommandBars.ExecuteMso(StringTable.GetString(39512))
+                    Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringTable.GetString(39512))
                 End If
             End If
             ' The document map and the style pane are opened for every new document, whichever
             ' creation path was taken.
-            AddInContext.WordApp.ActiveWindow.DocumentMap = True
+            Globals.ThisAddIn.Application.ActiveWindow.DocumentMap = True
             btnStylePane_Click([control])
         Catch ex As Exception
         Finally
-            AddInContext.WordApp.ScreenUpdating = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
     End Sub
 
     Public Sub btnFileSave_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
         System.Windows.Forms.Application.DoEvents()
-        Dim doc As Microsoft.Office.Interop.Word.Document = AddInContext.WordApp.ActiveDocument
+        Dim doc As Microsoft.Office.Interop.Word.Document = Globals.ThisAddIn.Application.ActiveDocument
         ' An empty Path means the document has never been written to disk, so a built-in Mso
         ' command runs instead of Save.
         If doc.[Path] <> "" Then
             doc.Save()
         Else
-            AddInContext.WordApp.CommandBars.ExecuteMso(StringTable.GetString(39544))
+            Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringTable.GetString(39544))
         End If
     End Sub
 
     Public Sub btnFileNewFromTemplate_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
-        AddInContext.WordApp.CommandBars.ExecuteMso(StringTable.GetString(39568))
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringTable.GetString(39568))
     End Sub
 
     Public Sub btnSaveAndClose_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
@@ -275,19 +275,19 @@ Partial Public Class pridetoRibbon
             ' One control id passes True to CloseDocument and every other id passes False.
             Select Case [control].Id
                 Case StringTable.GetString(39612)
-                    CommonFunctions.CloseDocument(AddInContext.WordApp.ActiveWindow, True)
+                    CommonFunctions.CloseDocument(Globals.ThisAddIn.Application.ActiveWindow, True)
                     Exit Select
                 Case Else
-                    CommonFunctions.CloseDocument(AddInContext.WordApp.ActiveWindow, False)
+                    CommonFunctions.CloseDocument(Globals.ThisAddIn.Application.ActiveWindow, False)
                     Exit Select
             End Select
 
             ' When closing left no windows open, the user is asked whether to quit Word, and only
             ' OK calls Quit.
-            If AddInContext.WordApp.Windows.Count = 0 Then
-                exitall = MessageService.ShowMessage(AddInContext.GetText(StringTable.GetString(39646)), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, AddInContext.GetAppTitle())
+            If Globals.ThisAddIn.Application.Windows.Count = 0 Then
+                exitall = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39646)), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                 If exitall = MsgBoxResult.Ok Then
-                    AddInContext.WordApp.Quit()
+                    Globals.ThisAddIn.Application.Quit()
                 End If
             End If
         End If
@@ -295,29 +295,29 @@ Partial Public Class pridetoRibbon
     Public Sub btnCloseAll_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
         If StringTable.IsEnabled(220) Then
             System.Windows.Forms.Application.DoEvents()
-            Dim curwDialog As Microsoft.Office.Interop.Word.Window = AddInContext.WordApp.ActiveWindow
+            Dim curwDialog As Microsoft.Office.Interop.Word.Window = Globals.ThisAddIn.Application.ActiveWindow
             ' Counts running processes with a given name. When there is more than one, a notice is
             ' shown but the closing still goes ahead.
             Dim rscount As Integer = Process.GetProcessesByName(StringTable.GetString(39678)).Count()
             If rscount > 1 Then
-                MessageService.ShowMessage(AddInContext.FormatMessage(AddInContext.GetText(StringTable.GetString(39696))), MsgBoxStyle.Information, AddInContext.GetAppTitle())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.LocalizeChinese(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39696))), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
 
             ' One id closes each window directly, and the other two route each window through
             ' CloseDocument with True or False. An unmatched id closes nothing.
             Select Case [control].Id
                 Case StringTable.GetString(39728)
-                    For Each window As Microsoft.Office.Interop.Word.Window In AddInContext.WordApp.Windows
+                    For Each window As Microsoft.Office.Interop.Word.Window In Globals.ThisAddIn.Application.Windows
                         window.Close()
                     Next
                     Exit Select
                 Case StringTable.GetString(39754)
-                    For Each window As Microsoft.Office.Interop.Word.Window In AddInContext.WordApp.Windows
+                    For Each window As Microsoft.Office.Interop.Word.Window In Globals.ThisAddIn.Application.Windows
                         CommonFunctions.CloseDocument(window, True)
                     Next
                     Exit Select
                 Case StringTable.GetString(39794)
-                    For Each window As Microsoft.Office.Interop.Word.Window In AddInContext.WordApp.Windows
+                    For Each window As Microsoft.Office.Interop.Word.Window In Globals.ThisAddIn.Application.Windows
                         CommonFunctions.CloseDocument(window, False)
                     Next
             End Select
@@ -328,18 +328,18 @@ Partial Public Class pridetoRibbon
             System.Windows.Forms.Application.DoEvents()
             ' Documents in Protected View are refused with a message, because the copy and move
             ' steps need ActiveDocument.
-            If AddInContext.WordApp.ActiveProtectedViewWindow Is Nothing Then
-                Dim filepath As String = AddInContext.WordApp.ActiveDocument.[Path]
-                Dim source As String = AddInContext.WordApp.ActiveDocument.FullName
-                Dim hisfile As String = AddInContext.WordApp.ActiveDocument.Name
+            If Globals.ThisAddIn.Application.ActiveProtectedViewWindow Is Nothing Then
+                Dim filepath As String = Globals.ThisAddIn.Application.ActiveDocument.[Path]
+                Dim source As String = Globals.ThisAddIn.Application.ActiveDocument.FullName
+                Dim hisfile As String = Globals.ThisAddIn.Application.ActiveDocument.Name
                 Dim hfilter As String
                 Dim topath As String
                 Select Case [control].Id
                     Case StringTable.GetString(39834)
-                        hfilter = AddInContext.GetText(StringTable.GetString(39864))
+                        hfilter = AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39864))
                         Exit Select
                     Case Else
-                        hfilter = AddInContext.GetText(StringTable.GetString(39894))
+                        hfilter = AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39894))
                         Exit Select
                 End Select
                 ' An empty Path means the document has no file on disk, so a built-in Mso command
@@ -352,8 +352,8 @@ Partial Public Class pridetoRibbon
                             Case StringTable.GetString(39924)
                                 ' Saving first means the copy holds the latest edits. Read-only
                                 ' documents are copied exactly as they are on disk.
-                                If Not AddInContext.WordApp.ActiveDocument.ReadOnly Then
-                                    AddInContext.WordApp.ActiveDocument.Save()
+                                If Not Globals.ThisAddIn.Application.ActiveDocument.ReadOnly Then
+                                    Globals.ThisAddIn.Application.ActiveDocument.Save()
                                 End If
                                 ' True overwrites an existing file at the destination. The history
                                 ' is updated only when the destination differs from the source.
@@ -366,23 +366,23 @@ Partial Public Class pridetoRibbon
                                 If topath <> source Then
                                     ' The document is closed before the move, saving it unless it
                                     ' is read-only, so the file is no longer held open by Word.
-                                    AddInContext.WordApp.ActiveDocument.Close(Not AddInContext.WordApp.ActiveDocument.ReadOnly)
+                                    Globals.ThisAddIn.Application.ActiveDocument.Close(Not Globals.ThisAddIn.Application.ActiveDocument.ReadOnly)
                                     ' MoveFile without the overwrite argument throws if the
                                     ' destination already exists.
                                     My.Computer.FileSystem.MoveFile(source, topath)
                                     UpdateHistoryPath(source, topath, False)
                                     ' The moved file is reopened from its new location, so the
                                     ' user keeps working on it.
-                                    AddInContext.WordApp.Documents.Open(topath)
+                                    Globals.ThisAddIn.Application.Documents.Open(topath)
                                 End If
                                 Exit Select
                         End Select
                     End If
                 Else
-                    AddInContext.WordApp.CommandBars.ExecuteMso(StringTable.GetString(39954))
+                    Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringTable.GetString(39954))
                 End If
             Else
-                MessageService.ShowMessage(AddInContext.GetText(StringTable.GetString(39974)), MsgBoxStyle.Information, AddInContext.GetAppTitle())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39974)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
 
         End If

@@ -333,7 +333,7 @@ Partial Public Class pridetoRibbon
             ' Two language ids each select their own resource, and every other id uses Case Else.
             ' If the lookup or the load throws, the fallback name is tried, and an exception from
             ' that attempt is not caught here.
-            Select Case GlobalModule.GetLanguageId()
+            Select Case AddinCommon.CommonModule.GetUILanguage()
                 Case 2052
                     result = GetResourceText("" & resourcePrefix & versionSuffix & "")
                 Case 1028
@@ -361,7 +361,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub Ribbon_Load(ByVal ribbonUI As IRibbonUI)
         ribbon = ribbonUI
-        GlobalModule.WordApp = Globals.ThisAddIn.Application
+        AddinCommon.CommonModule.WordApp = Globals.ThisAddIn.Application
         ' GetUserAuthLevel is called once for each threshold. Level 0 turns on only the register
         ' control, level 2 turns on only the hidden controls, and level 9 turns on the hidden
         ' controls and the third set.
@@ -381,9 +381,9 @@ Partial Public Class pridetoRibbon
     Public Function GetImage(ByVal imageName As String) As stdole.IPictureDisp
         Dim resourceType As Type = My.Resources.ResourceManager.GetObject(imageName).GetType()
         If resourceType.Name = "" Then
-            Return PictureConverter.IconToPictureDisp(CType(My.Resources.ResourceManager.GetObject(imageName), System.Drawing.Icon))
+            Return RunTime.ActiveXImage.IconToPicture(CType(My.Resources.ResourceManager.GetObject(imageName), System.Drawing.Icon))
         Else
-            Return PictureConverter.ImageToPictureDisp(CType(My.Resources.ResourceManager.GetObject(imageName), System.Drawing.Image))
+            Return RunTime.ActiveXImage.ImageToPicture(CType(My.Resources.ResourceManager.GetObject(imageName), System.Drawing.Image))
         End If
     End Function
 
@@ -392,19 +392,19 @@ Partial Public Class pridetoRibbon
     ''' they return.
     ''' </summary>
     Public Function GetRibbonLabel(ByVal control As IRibbonControl) As String
-        Return GlobalModule.GetRibbonText(control.Id).Label
+        Return AddinCommon.CommonModule.GetRibbonText(control.Id).Label
     End Function
 
     Public Function GetRibbonTitle(ByVal control As IRibbonControl) As String
-        Return GlobalModule.GetRibbonText(control.Id).Title
+        Return AddinCommon.CommonModule.GetRibbonText(control.Id).Title
     End Function
 
     Public Function GetRibbonScreentip(ByVal control As IRibbonControl) As String
-        Return GlobalModule.GetRibbonText(control.Id).Screentip
+        Return AddinCommon.CommonModule.GetRibbonText(control.Id).Screentip
     End Function
 
     Public Function GetRibbonSupertip(ByVal control As IRibbonControl) As String
-        Return GlobalModule.GetRibbonText(control.Id).Supertip
+        Return AddinCommon.CommonModule.GetRibbonText(control.Id).Supertip
     End Function
 
 End Class

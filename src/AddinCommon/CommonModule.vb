@@ -1,7 +1,7 @@
 Imports melvavan
 Imports Word = Microsoft.Office.Interop.Word
 Imports Office = Microsoft.Office.Core
-Imports StringData
+Imports StringProtection
 Imports AddinHost
 
 Namespace Global.AddinCommon
@@ -201,6 +201,28 @@ Module CommonModule
         ' returned unchanged.
         Return (regex.Replace(source, ""))
 
+    End Function
+
+    ''' <summary>The texts of a ribbon control.</summary>
+    Public Structure RibbonText
+        Dim Label As String
+        Dim Title As String
+        Dim Screentip As String
+        Dim Supertip As String
+    End Structure
+
+    ''' <summary>
+    ''' The texts the resources hold for a ribbon control id (the id itself, and the id followed by
+    ''' Title, Screentip and Supertip), in the interface's language; the id where none is held.
+    ''' </summary>
+    Public Function GetRibbonText(ByVal id As String) As RibbonText
+        Dim texts(3) As String
+        Dim suffixes() As String = {"", "Title", "Screentip", "Supertip"}
+        For i As Integer = 0 To 3
+            texts(i) = GetLocalizedResource(id & suffixes(i))
+            If texts(i) = id & suffixes(i) Then texts(i) = id
+        Next
+        Return New RibbonText With {.Label = texts(0), .Title = texts(1), .Screentip = texts(2), .Supertip = texts(3)}
     End Function
 
     '检测窗体是否已释放

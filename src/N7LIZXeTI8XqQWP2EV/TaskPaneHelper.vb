@@ -78,7 +78,7 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
         Public Function GetWordWindowHandle() As Integer
             Dim wordApp As Microsoft.Office.Interop.Word.Application
 
-            wordApp = Gdj6OEufUShRxgFsBS.qbhKMZ9YHAwlHmoJmW.ThisAddIn.Application
+            wordApp = Globals.ThisAddIn.Application
 
             Dim windowCaption As String
 
@@ -86,12 +86,12 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
             ' window's caption plus a suffix, so the lookup follows whichever document window is
             ' active.
             If wordApp.Documents.Count = 0 Then
-                windowCaption = YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(17964)
+                windowCaption = StringProtection.StringTable.GetString(17964)
             Else
-                windowCaption = wordApp.ActiveWindow.Caption & YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(17996)
+                windowCaption = wordApp.ActiveWindow.Caption & StringProtection.StringTable.GetString(17996)
             End If
 
-            GetWordWindowHandle = FindWindowEx(0, 0, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18034), windowCaption)
+            GetWordWindowHandle = FindWindowEx(0, 0, StringProtection.StringTable.GetString(18034), windowCaption)
         End Function
         ''' <summary>
         ''' Finds a pane window under Word's window, takes its accessibility tree, and runs the
@@ -99,8 +99,8 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
         ''' silently, either by an early Exit Sub or through the empty Catch.
         ''' </summary>
         Public Sub ToggleFormattingPaneOption()
-            ' When fHDnRxHk3g(152) is True, the method returns before it touches Word.
-            If YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.fHDnRxHk3g(152) = True Then
+            ' When IsSet(152) is True, the method returns before it touches Word.
+            If StringProtection.StringTable.IsSet(152) = True Then
                 Exit Sub
             End If
             Dim wordApp As Microsoft.Office.Interop.Word.Application
@@ -110,7 +110,7 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
             Dim paneAccessible As Microsoft.Office.Core.IAccessible = Nothing
             Dim groupAccessible As Microsoft.Office.Core.IAccessible = Nothing
 
-            wordApp = Gdj6OEufUShRxgFsBS.qbhKMZ9YHAwlHmoJmW.ThisAddIn.Application
+            wordApp = Globals.ThisAddIn.Application
             ' The window search only makes sense while the formatting task pane is shown, so a
             ' hidden pane ends the method at once.
             paneVisible = wordApp.TaskPanes(Microsoft.Office.Interop.Word.WdTaskPanes.wdTaskPaneFormatting).Visible
@@ -118,9 +118,9 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 Exit Sub
             End If
             Dim groupName As String
-            groupName = E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18052))
+            groupName = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18052))
             Dim buttonName As String
-            buttonName = E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18060))
+            buttonName = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18060))
 
             Try
                 Dim hParent As Integer
@@ -132,21 +132,21 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 ' the given class, and each later pass resumes after the previous sibling.
                 hParent = GetWordWindowHandle()
                 Do
-                    hChild = FindWindowEx(hParent, hChild, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18072), vbNullString)
+                    hChild = FindWindowEx(hParent, hChild, StringProtection.StringTable.GetString(18072), vbNullString)
                     hCurrent = hChild
                     hNext = 0
                     ' Each pass descends three levels, from the child to a named window, then to a
                     ' named grandchild, and then to the target. Each level must match its class
-                    ' and its name from l2BZmRZUGC.
-                    hNext = FindWindowEx(hCurrent, hNext, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18110), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18140)))
+                    ' and its name from GetLocalizedResource.
+                    hNext = FindWindowEx(hCurrent, hNext, StringProtection.StringTable.GetString(18110), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18140)))
                     If hNext <> 0 Then
                         hCurrent = hNext
                         hNext = 0
-                        hNext = FindWindowEx(hCurrent, hNext, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18148), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18174)))
+                        hNext = FindWindowEx(hCurrent, hNext, StringProtection.StringTable.GetString(18148), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18174)))
                         If hNext <> 0 Then
                             hCurrent = hNext
                             hNext = 0
-                            hTarget = FindWindowEx(hCurrent, hNext, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18182), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18216)))
+                            hTarget = FindWindowEx(hCurrent, hNext, StringProtection.StringTable.GetString(18182), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18216)))
                             ' Only a full three-level match stops the sibling scan. A partial
                             ' match moves on to the next sibling.
                             If hTarget > 0 Then
@@ -159,15 +159,15 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 ' If the scan ran out, hChild is 0 again, so this search starts at the first child
                 ' under a different class and name. It then descends only two levels.
                 If hTarget = 0 Then
-                    hChild = FindWindowEx(hParent, hChild, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18224), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18254)))
+                    hChild = FindWindowEx(hParent, hChild, StringProtection.StringTable.GetString(18224), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18254)))
                     If hChild <> 0 Then
                         hCurrent = hChild
                         hNext = 0
-                        hNext = FindWindowEx(hCurrent, hNext, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18262), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18288)))
+                        hNext = FindWindowEx(hCurrent, hNext, StringProtection.StringTable.GetString(18262), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18288)))
                         If hNext <> 0 Then
                             hCurrent = hNext
                             hNext = 0
-                            hTarget = FindWindowEx(hCurrent, hNext, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18296), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18330)))
+                            hTarget = FindWindowEx(hCurrent, hNext, StringProtection.StringTable.GetString(18296), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18330)))
                         End If
                     End If
                 End If
@@ -175,7 +175,7 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 If hTarget = 0 Then Exit Sub
 
                 Dim accessibleGuid As System.Guid
-                accessibleGuid = New System.Guid(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18338))
+                accessibleGuid = New System.Guid(StringProtection.StringTable.GetString(18338))
                 Dim lReturn As Integer
                 ' The window's accessible object is returned in paneAccessible. lReturn is not
                 ' checked, so a failure shows up only as an exception on the next member call.
@@ -235,20 +235,20 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
         ''' The user's cursor position is restored afterwards.
         ''' </summary>
         Public Sub ClickFormattingPaneButton()
-            If YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.fHDnRxHk3g(156) = True Then
+            If StringProtection.StringTable.IsSet(156) = True Then
                 Exit Sub
             End If
             Dim wordApp As Microsoft.Office.Interop.Word.Application
             Dim paneVisible As Boolean
 
-            wordApp = Gdj6OEufUShRxgFsBS.qbhKMZ9YHAwlHmoJmW.ThisAddIn.Application
+            wordApp = Globals.ThisAddIn.Application
             ' A hidden formatting pane ends the method before any window search.
             paneVisible = wordApp.TaskPanes(Microsoft.Office.Interop.Word.WdTaskPanes.wdTaskPaneFormatting).Visible
             If paneVisible = False Then
                 Exit Sub
             End If
             Dim paneName As String
-            paneName = E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18432))
+            paneName = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18432))
 
             Try
                 Dim hParent As Integer
@@ -258,12 +258,12 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 Dim clicked As Integer
                 hParent = GetWordWindowHandle()
                 Do
-                    hChild = FindWindowEx(hParent, hChild, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18440), vbNullString)
+                    hChild = FindWindowEx(hParent, hChild, StringProtection.StringTable.GetString(18440), vbNullString)
                     hCurrent = hChild
                     hButton = 0
                     ' Unlike the accessibility version, this descends only one level under each
                     ' matching child.
-                    hButton = FindWindowEx(hCurrent, hButton, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18478), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18508)))
+                    hButton = FindWindowEx(hCurrent, hButton, StringProtection.StringTable.GetString(18478), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18508)))
                     If hButton <> 0 Then
                         Dim cursorPos As POINTAPI
                         Dim buttonRect As RECT
@@ -291,7 +291,7 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 If clicked = 0 Then
                     ' hChild is 0 after an exhausted scan, so this fallback looks at the first
                     ' direct child of another class and name, with no deeper descent.
-                    hChild = FindWindowEx(hParent, hChild, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18516), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18546)))
+                    hChild = FindWindowEx(hParent, hChild, StringProtection.StringTable.GetString(18516), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18546)))
 
                     If hChild <> 0 Then
                         Dim cursorPos As POINTAPI
@@ -315,13 +315,13 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
         ''' waits, and then left-clicks a second fixed offset. The cursor is restored afterwards.
         ''' </summary>
         Public Sub ClickNavigationPaneItem()
-            If YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.fHDnRxHk3g(160) = True Then
+            If StringProtection.StringTable.IsSet(160) = True Then
                 Exit Sub
             End If
             Dim wordApp As Microsoft.Office.Interop.Word.Application
             Dim paneVisible As Boolean
 
-            wordApp = Gdj6OEufUShRxgFsBS.qbhKMZ9YHAwlHmoJmW.ThisAddIn.Application
+            wordApp = Globals.ThisAddIn.Application
             ' This checks the navigation pane rather than the formatting pane. The method does
             ' nothing while that pane is hidden.
             paneVisible = wordApp.TaskPanes(Microsoft.Office.Interop.Word.WdTaskPanes.wdTaskPaneNav).Visible
@@ -329,7 +329,7 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 Exit Sub
             End If
             Dim paneName As String
-            paneName = E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18554))
+            paneName = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18554))
 
             Try
                 Dim hParent As Integer
@@ -339,10 +339,10 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 Dim clicked As Integer
                 hParent = GetWordWindowHandle()
                 Do
-                    hChild = FindWindowEx(hParent, hChild, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18562), vbNullString)
+                    hChild = FindWindowEx(hParent, hChild, StringProtection.StringTable.GetString(18562), vbNullString)
                     hCurrent = hChild
                     hButton = 0
-                    hButton = FindWindowEx(hCurrent, hButton, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18600), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18630)))
+                    hButton = FindWindowEx(hCurrent, hButton, StringProtection.StringTable.GetString(18600), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18630)))
                     If hButton <> 0 Then
                         Dim cursorPos As POINTAPI
                         Dim buttonRect As RECT
@@ -370,7 +370,7 @@ Namespace Global.N7LIZXeTI8XqQWP2EV
                 ' The fallback repeats the same two clicks on a direct child found by class and
                 ' name, only when the sibling scan clicked nothing.
                 If clicked = 0 Then
-                    hChild = FindWindowEx(hParent, hChild, YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18638), E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.l2BZmRZUGC(YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.LJ1nTvpdYH(18668)))
+                    hChild = FindWindowEx(hParent, hChild, StringProtection.StringTable.GetString(18638), AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(18668)))
 
                     If hChild <> 0 Then
                         Dim cursorPos As POINTAPI

@@ -48,7 +48,7 @@ Namespace Global.O7LPJMRZREsGpn6F5f
         Private Declare Function GetCurrentThreadId Lib "kernel32" () As Integer
         Private Declare Function SetWindowsHookEx Lib "user32" Alias "SetWindowsHookExA" (ByVal idHook As Integer, ByVal lpfn As HookProcDelegate, ByVal hmod As IntPtr, ByVal dwThreadId As System.UInt32) As IntPtr
         Private Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
-        Private Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.hIApKXLLbSEubZU0Vv) As Integer
+        Private Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As AddinCommon.CommonModule.RECT) As Integer
 
 
         ''' <summary>
@@ -69,14 +69,14 @@ Namespace Global.O7LPJMRZREsGpn6F5f
         ''' The return value is never set, so it is always 0 and activation is never blocked.
         ''' </summary>
         Private Function CenterDialogHookProc(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-            Dim ownerRect As E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.hIApKXLLbSEubZU0Vv
-            Dim dialogRect As E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.hIApKXLLbSEubZU0Vv
+            Dim ownerRect As AddinCommon.CommonModule.RECT
+            Dim dialogRect As AddinCommon.CommonModule.RECT
             Dim newLeft As Integer
             Dim newTop As Integer
 
-            ' When fHDnRxHk3g(164) is True, newLeft and newTop stay 0. The move is skipped, but
+            ' When IsSet(164) is True, newLeft and newTop stay 0. The move is skipped, but
             ' the hook is still removed below.
-            If YXmuxntLHfRRyaytCd.jwX0I61ODxnunLsRbO.fHDnRxHk3g(164) = False Then
+            If StringProtection.StringTable.IsSet(164) = False Then
                 If nCode <> HCBT_ACTIVATE Then
                     ' Earlier CBT events leave the hook in place, so it waits for the first
                     ' activation.
@@ -88,10 +88,10 @@ Namespace Global.O7LPJMRZREsGpn6F5f
                 Call GetWindowRect(wParam, dialogRect)
 
                 ' The dialog's half-width is subtracted from the owner's midpoint. If ownerRect
-                ' spans 100 to 1100 on EImOEFKCBR and NQNOftCGlS, and the dialog spans 300 to 700,
+                ' spans 100 to 1100 on Left and Right, and the dialog spans 300 to 700,
                 ' the result is 100 + 500 - 200 = 400.
-                newLeft = CInt(ownerRect.EImOEFKCBR + (ownerRect.NQNOftCGlS - ownerRect.EImOEFKCBR) / 2 - (dialogRect.NQNOftCGlS - dialogRect.EImOEFKCBR) / 2)
-                newTop = CInt(ownerRect.SSvO2fltgf + (ownerRect.aDxOYd0ymj - ownerRect.SSvO2fltgf) / 2 - (dialogRect.aDxOYd0ymj - dialogRect.SSvO2fltgf) / 2)
+                newLeft = CInt(ownerRect.Left + (ownerRect.Right - ownerRect.Left) / 2 - (dialogRect.Right - dialogRect.Left) / 2)
+                newTop = CInt(ownerRect.Top + (ownerRect.Bottom - ownerRect.Top) / 2 - (dialogRect.Bottom - dialogRect.Top) / 2)
             End If
 
             ' A zero or negative result leaves the dialog where the system put it. This covers the
@@ -104,18 +104,21 @@ Namespace Global.O7LPJMRZREsGpn6F5f
             Call UnhookWindowsHookEx(hHook)
         End Function
         Public Function CenteredMsgBox(ByVal prompt As Object, Optional ByVal buttons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal title As Object = Nothing) As MsgBoxResult
-            ' 得到调用Msgbox的窗口句柄
-            Dim hInstance As Integer = GetWindowLong(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
-            ' 得到Msgbox窗口的线程ID
-            Dim threadId As Int32 = GetCurrentThreadId()
-            ' 为新窗口创建消息钩子
-            hookProc = AddressOf CenterDialogHookProc
-            ' The hook must be in place before MsgBox runs, because MsgBox blocks until it is
-            ' closed and its window is activated inside that call. Binding the hook to the current
-            ' thread limits it to that dialog.
-            hHook = SetWindowsHookEx(WH_CBT, hookProc, hInstance, threadId)
-            ' A missing title is replaced by the result of xApZIA99uA.
-            If title Is Nothing Then title = E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.xApZIA99uA()
+            ' 得到调用Msgbox的窗口句柄; where Windows' hooks are missing the box shows uncentred.
+            Try
+                Dim hInstance As Integer = GetWindowLong(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
+                ' 得到Msgbox窗口的线程ID
+                Dim threadId As Int32 = GetCurrentThreadId()
+                ' 为新窗口创建消息钩子
+                hookProc = AddressOf CenterDialogHookProc
+                ' The hook must be in place before MsgBox runs, because MsgBox blocks until it is
+                ' closed and its window is activated inside that call. Binding the hook to the current
+                ' thread limits it to that dialog.
+                hHook = SetWindowsHookEx(WH_CBT, hookProc, hInstance, threadId)
+            Catch ex As Exception
+            End Try
+            ' A missing title is replaced by the add-in's title.
+            If title Is Nothing Then title = Globals.ThisAddIn.GetMsgTitle()
             Return MsgBox(prompt, buttons, title)
         End Function
         Public Function CenteredInputBox(ByVal prompt As String, Optional ByVal title As String = "", Optional ByVal defaultResponse As String = "", Optional ByVal xPos As Integer = -1, Optional ByVal yPos As Integer = -1) As String
@@ -126,15 +129,18 @@ Namespace Global.O7LPJMRZREsGpn6F5f
 
             ' Installs the same centring hook as CenteredMsgBox. Any positive centred position
             ' replaces the placement set by xPos and yPos.
-            hInstance = GetWindowLong(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
-            threadId = GetCurrentThreadId()
+            Try
+                hInstance = GetWindowLong(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
+                threadId = GetCurrentThreadId()
 
-            hookProc = AddressOf CenterDialogHookProc
-            hHook = SetWindowsHookEx(WH_CBT, hookProc, hInstance, threadId)
+                hookProc = AddressOf CenterDialogHookProc
+                hHook = SetWindowsHookEx(WH_CBT, hookProc, hInstance, threadId)
+            Catch ex As Exception
+            End Try
 
-            ' The title defaults to an empty string, so the xApZIA99uA title applies only when a
+            ' The title defaults to an empty string, so the add-in's title applies only when a
             ' caller passes Nothing explicitly.
-            If title Is Nothing Then title = E77AgIw6Y3XhUDifFB.mxtcf5VZRFepq5CGjD.xApZIA99uA()
+            If title Is Nothing Then title = Globals.ThisAddIn.GetMsgTitle()
 
             CenteredInputBox = InputBox(prompt, title, defaultResponse, xPos, yPos)
 

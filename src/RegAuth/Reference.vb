@@ -350,4 +350,30 @@ Namespace RegAuth
             End Get
         End Property
     End Class
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub RegUpdateInfoCompletedEventHandler(ByVal sender As Object, ByVal e As RegUpdateInfoCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub RegUpdateInfoV2CompletedEventHandler(ByVal sender As Object, ByVal e As RegUpdateInfoV2CompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub RegUpdateInfoNoInfoCompletedEventHandler(ByVal sender As Object, ByVal e As RegUpdateInfoNoInfoCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub RegUpdateInfoNoInfoV2CompletedEventHandler(ByVal sender As Object, ByVal e As RegUpdateInfoNoInfoV2CompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub SetUpdateLogCompletedEventHandler(ByVal sender As Object, ByVal e As SetUpdateLogCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub SetUpdateLogV2CompletedEventHandler(ByVal sender As Object, ByVal e As SetUpdateLogV2CompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub RegAuthCompletedEventHandler(ByVal sender As Object, ByVal e As RegAuthCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub GetUserInfoCompletedEventHandler(ByVal sender As Object, ByVal e As GetUserInfoCompletedEventArgs)
+
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub GetBBSLogStateCompletedEventHandler(ByVal sender As Object, ByVal e As GetBBSLogStateCompletedEventArgs)
 End Namespace

@@ -6,6 +6,10 @@ Namespace Global.RunTime
 Partial Friend Class ActiveXImage
     Inherits System.Windows.Forms.AxHost
 
+    Public Sub New()
+        MyBase.New("59EE46BA-677D-4d20-BF10-8D8067CB8B33")
+    End Sub
+
     ''' <summary>
     ''' Inheriting AxHost is what gives access to its protected shared picture converters, used here
     ''' and in PictureToImage.
