@@ -819,7 +819,12 @@ Public Class CommonFunctions
         Try
             Dim Connected As Boolean
             Dim flags As UInteger
-            Connected = InternetGetConnectedState(flags, 0)
+            Try
+                Connected = InternetGetConnectedState(flags, 0)
+            Catch ex As DllNotFoundException
+                ' Without wininet (not Windows) the framework's own network check answers.
+                Connected = System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
+            End Try
             If Connected Then
                 Dim ret As Integer = PowerToolCenter.Register.GetActNums(ActKey)
                 If ret = -100 Then
@@ -846,7 +851,7 @@ Public Class CommonFunctions
                         noBD = False
                     ElseIf noBD Then
                         NewVersion = ta.UpdateVersion
-                        Dim lang As String = CurrentLanguage().ToUpper
+                        Dim lang As String = AddinCommon.CommonModule.GetLanguageString().ToUpper
                         If NewVersion.CompareTo(CurVer) > 0 Then
                             If ta.UpdateFlag <= GetUserAuthLevel() Then
                                 noBD = False
@@ -1107,7 +1112,7 @@ Public Class CommonFunctions
             End If
 
             Dim name As String = Space(255)
-            Dim getstr As Long = GetWindowText(powerhwnd, name, 255)
+            Dim getstr As Long = If(powerhwnd = 0, 0, GetWindowText(powerhwnd, name, 255))
             If getstr = 0 Then
                 powerhwnd = 0
                 My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(11596), StringProtection.StringTable.GetString(11688), 0)

@@ -53,6 +53,21 @@ Public Class WindowWrapper
 
     #End Region
 
+    ''' <summary>Bounds of a monitor, as SysMo_fn_Parent fills them.</summary>
+    Private Structure SYS_MONITOR
+        Dim left As Integer
+        Dim top As Integer
+        Dim right As Integer
+        Dim bottom As Integer
+    End Structure
+
+    ''' <summary>The working area of the monitor showing the window; 1 when it was found.</summary>
+    Private Shared Function SysMo_fn_Parent(ByVal hwnd As IntPtr, ByRef monitor As SYS_MONITOR) As Integer
+        Dim area As System.Drawing.Rectangle = Screen.FromHandle(hwnd).WorkingArea
+        monitor = New SYS_MONITOR With {.left = area.Left, .top = area.Top, .right = area.Right, .bottom = area.Bottom}
+        Return 1
+    End Function
+
     Public Shadows Sub Show()
         Try
             Dim opu As SYS_MONITOR

@@ -23,7 +23,7 @@ Namespace Microsoft.Office.Core
     ''' <summary>The accessibility interface of Office panes; nothing here implements it.</summary>
     Public Interface IAccessible
         ReadOnly Property accChildCount As Integer
-        ReadOnly Property accName(Optional ByVal varChild As Object = Nothing) As String
+        Default ReadOnly Property accName(ByVal varChild As Object) As String
         ReadOnly Property accRole(Optional ByVal varChild As Object = Nothing) As Object
         ReadOnly Property accState(Optional ByVal varChild As Object = Nothing) As Object
         Sub accDoDefaultAction(Optional ByVal varChild As Object = Nothing)
