@@ -6,7 +6,7 @@ Partial Public Class frmAutoPaste
     ''' among them. Check boxes and the graph option switch the related controls on and off. Closing
     ''' or Cancel only hides the form, so the instance and its settings are kept.
     ''' </summary>
-    Dim g_app As Microsoft.Office.Interop.Word.Application
+    Dim g_app As Microsoft.Office.Interop.Word.Application = Globals.ThisAddIn.Application
     Dim g_oRibbon As pridetoRibbon
     Private Class StyleItem
         Public Property StyleName As String
@@ -18,6 +18,10 @@ Partial Public Class frmAutoPaste
     ''' </summary>
     Private lst As List(Of StyleItem)
     Private CanEdit As Boolean
+
+    ''' <summary>Names of the numbering styles the special numbering (ckb7) applies.</summary>
+    Private Const special_code As String = "special_code"
+    Private Const romanNumber_special_code As String = "romanNumber_special_code"
 
     Public Sub New()
         InitializeComponent()
@@ -55,7 +59,7 @@ Partial Public Class frmAutoPaste
             ckb7.Enabled = CanEdit
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Log_Title)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     Private Sub optGraph_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optGraph.CheckedChanged
@@ -94,5 +98,60 @@ Partial Public Class frmAutoPaste
     ''' </summary>
     Private Sub frmAutoPaste_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         GenList()
+    End Sub
+
+    ''' <summary>
+    ''' Pastes the clipboard at the selection, as it is or as a picture, then applies the ticked
+    ''' options to what was pasted, as one undo step; the bar moves a step for the paste and one for
+    ''' each option. ckb1 clears the formatting, ckb2 removes empty paragraphs, ckb3 removes extra
+    ''' spaces, ckb4 indents first lines by two characters, ckb5 applies the style chosen in
+    ''' cobFindStyle, ckb6 treats hyperlinks as cobHyper says (keep, plain text, delete with their
+    ''' text) and ckb7 applies the special numbering style.
+    ''' </summary>
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim undo As Microsoft.Office.Interop.Word.UndoRecord = g_app.UndoRecord
+        Try
+            undo.StartCustomRecord(Me.Text)
+            Dim rng As Microsoft.Office.Interop.Word.Range = g_app.Selection.Range
+            If optGraph.Checked Then
+                rng.PasteSpecial(DataType:=Microsoft.Office.Interop.Word.WdPasteDataType.wdPasteEnhancedMetafile)
+            Else
+                rng.Paste()
+            End If
+            pgb1.PerformStep()
+            If ckb1.Checked Then
+                rng.Font.Reset()
+                rng.ParagraphFormat.Reset()
+            End If
+            pgb1.PerformStep()
+            If ckb2.Checked Then pridetoRibbon.ReplaceAllIn(rng, "^13{2,}", "^p", True)
+            pgb1.PerformStep()
+            If ckb3.Checked Then
+                pridetoRibbon.ReplaceAllIn(rng, "[ 　]{2,}", " ", True)
+                pridetoRibbon.ReplaceAllIn(rng, "(^13)[ 　]", "\1", True)
+            End If
+            pgb1.PerformStep()
+            If ckb4.Checked Then rng.ParagraphFormat.CharacterUnitFirstLineIndent = 2
+            pgb1.PerformStep()
+            If ckb5.Checked AndAlso cobFindStyle.Text <> "" Then rng.Style = cobFindStyle.Text
+            pgb1.PerformStep()
+            If ckb6.Checked AndAlso cobHyper.SelectedIndex > 0 Then
+                For Each h As Microsoft.Office.Interop.Word.Hyperlink In rng.Hyperlinks.Cast(Of Microsoft.Office.Interop.Word.Hyperlink)().ToList()
+                    Dim linkText As Microsoft.Office.Interop.Word.Range = h.Range
+                    h.Delete()
+                    If cobHyper.SelectedIndex = 2 Then linkText.Delete()
+                Next
+            End If
+            pgb1.PerformStep()
+            If ckb7.Checked Then
+                Dim special As StyleItem = lst.FirstOrDefault(Function(a) a.StyleName = special_code Or a.StyleName = romanNumber_special_code)
+                If special IsNot Nothing Then rng.Style = special.StyleName
+            End If
+            pgb1.PerformStep()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+        Finally
+            undo.EndCustomRecord()
+        End Try
     End Sub
 End Class

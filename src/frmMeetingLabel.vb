@@ -10,7 +10,7 @@ Public Class frmMeetingLabel
 
 #Region "私有变量"
     ''' <summary>
-    ''' Target document. It is set through ActiveDoc and is used by btnOK for the selection, page
+    ''' Target document. It is set by New or through ActiveDoc and is used by btnOK for the selection, page
     ''' breaks and final window activation; the page setup goes through the alias tDoc, which refers
     ''' to the same document.
     ''' </summary>
@@ -28,6 +28,20 @@ Public Class frmMeetingLabel
 #End Region
 
 #Region "公共属性"
+    ''' <summary>
+    ''' The form for the cards made in doc: Word's options are those of doc's application, and the
+    ''' font list holds the installed fonts, starting at the document's East Asian font.
+    ''' </summary>
+    Public Sub New(ByVal doc As Word.Document)
+        InitializeComponent()
+        aDoc = doc
+        appSettings = doc.Application
+        For Each family As System.Drawing.FontFamily In New System.Drawing.Text.InstalledFontCollection().Families
+            cobFontName.Items.Add(family.Name)
+        Next
+        cobFontName.Text = doc.Content.Font.NameFarEast
+    End Sub
+
     Public Property ActiveDoc() As Word.Document
         Get
             Return aDoc
@@ -123,7 +137,7 @@ Public Class frmMeetingLabel
 
                     ' Upper half, upside down: the company text box at (50, 40), 300 x 40 points,
                     ' is rotated 180 degrees so it reads correctly once the sheet is folded.
-                    aShape = LNG.WordApp.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 50, 40, 300, 40)
+                    aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 50, 40, 300, 40)
                     aShape.IncrementRotation(180)
 
                     aShape.TextFrame.TextRange.Font.Size = 20
@@ -134,7 +148,7 @@ Public Class frmMeetingLabel
 
                     ' The upside-down name box sits above the fold line and is wider and taller
                     ' than the company box.
-                    aShape = LNG.WordApp.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 50, 100, 470, 140)
+                    aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 50, 100, 470, 140)
                     aShape.IncrementRotation(180)
                     aShape.TextFrame.TextRange.Font.Size = 96
                     '控制文字长度
@@ -152,25 +166,25 @@ Public Class frmMeetingLabel
                     ' The upside-down logo is added only when a path is set. AddPicture reads the
                     ' file at this moment, so a moved or deleted file makes the call fail.
                     If sLogoPath <> "" Then
-                        aShape = LNG.WordApp.ActiveDocument.Shapes.AddPicture(sLogoPath, False, True, 310, 200)
+                        aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddPicture(sLogoPath, False, True, 310, 200)
                         aShape.IncrementRotation(180)
                         aShape.Line.Visible = MsoTriState.msoFalse 'LOGO
                     End If
 
                     ' A dashed line across the page at y = 325 marks the fold between the two
                     ' halves.
-                    aShape = LNG.WordApp.ActiveDocument.Shapes.AddLine(50, 325, 530, 325)
+                    aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddLine(50, 325, 530, 325)
                     aShape.Line.DashStyle = MsoLineDashStyle.msoLineSysDash
 
                     If sLogoPath <> "" Then
                         ' The upright copy of the logo for the lower half.
-                        aShape = LNG.WordApp.ActiveDocument.Shapes.AddPicture(sLogoPath, False, True, 0, 310)
+                        aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddPicture(sLogoPath, False, True, 0, 310)
                         aShape.Line.Visible = MsoTriState.msoFalse 'LOGO
                     End If
 
                     ' Lower half: the same name, upright, with the same spacing rule, bold flag
                     ' and East Asian font as the upside-down copy.
-                    aShape = LNG.WordApp.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 60, 410, 480, 140)
+                    aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 60, 410, 480, 140)
                     aShape.TextFrame.TextRange.Font.Size = 96
                     '控制文字长度
                     If nextLine.Length > 3 Then
@@ -185,7 +199,7 @@ Public Class frmMeetingLabel
                     aShape.Line.Visible = MsoTriState.msoFalse
 
                     ' The upright company text, right-aligned below the name.
-                    aShape = LNG.WordApp.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 230, 575, 300, 40)
+                    aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, 230, 575, 300, 40)
 
                     aShape.TextFrame.TextRange.Font.Size = 20
                     aShape.TextFrame.TextRange.Font.Fill.ForeColor.RGB = RGB(255, 51, 0)
@@ -194,7 +208,7 @@ Public Class frmMeetingLabel
                     aShape.Line.Visible = MsoTriState.msoFalse
 
                     ' A second dashed line at y = 650 marks the lower edge of the card.
-                    aShape = LNG.WordApp.ActiveDocument.Shapes.AddLine(50, 650, 530, 650)
+                    aShape = Globals.ThisAddIn.Application.ActiveDocument.Shapes.AddLine(50, 650, 530, 650)
                     aShape.Line.DashStyle = MsoLineDashStyle.msoLineSysDash
 
                     ' A page break is inserted only between cards, so the last name adds no
@@ -232,7 +246,7 @@ Public Class frmMeetingLabel
             .AddExtension = True
             ' The filter label text comes from LNG.need, followed by the accepted image
             ' extensions.
-            .Filter = LNG.need("图片文件") & "|*.bmp;*.gif;*.ico;*.jpg;*.jpeg;*.png;*.tif;*.tiff"
+            .Filter = AddinCommon.CommonModule.GetLocalizedResource("图片文件") & "|*.bmp;*.gif;*.ico;*.jpg;*.jpeg;*.png;*.tif;*.tiff"
             If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 sLogoPath = .FileName
             Else

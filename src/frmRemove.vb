@@ -113,4 +113,34 @@ Public Class frmRemove
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' Removes the ticked kinds of object from the whole document or from the selection, as one undo
+    ''' step: inline and floating shapes by their type (GetInlineShapeType, GetShapeType) and, with
+    ''' ckbHyperLink, the hyperlinks, whose text stays. The form stays open.
+    ''' </summary>
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim rng As Microsoft.Office.Interop.Word.Range
+        If Me.rbtnSheets.Checked Then
+            rng = m_objWord.ActiveDocument.Content
+        Else
+            rng = m_objWord.Selection.Range
+        End If
+        m_objWord.UndoRecord.StartCustomRecord(Me.Text)
+        Try
+            For Each objInlineShape As Microsoft.Office.Interop.Word.InlineShape In rng.InlineShapes.Cast(Of Microsoft.Office.Interop.Word.InlineShape)().ToList()
+                If GetInlineShapeType(objInlineShape) Then objInlineShape.Delete()
+            Next
+            For Each objShape As Microsoft.Office.Interop.Word.Shape In rng.ShapeRange.Cast(Of Microsoft.Office.Interop.Word.Shape)().ToList()
+                If GetShapeType(objShape) Then objShape.Delete()
+            Next
+            If Me.ckbHyperLink.Checked Then
+                For Each objHyperlink As Microsoft.Office.Interop.Word.Hyperlink In rng.Hyperlinks.Cast(Of Microsoft.Office.Interop.Word.Hyperlink)().ToList()
+                    objHyperlink.Delete()
+                Next
+            End If
+        Finally
+            m_objWord.UndoRecord.EndCustomRecord()
+        End Try
+    End Sub
 End Class

@@ -38,11 +38,12 @@ Public Class frmReplaceHyperlink
         ' Every delete and re-add between StartCustomRecord and EndCustomRecord becomes one undo
         ' step under the translated label.
         With objMyWord.UndoRecord
-            .StartCustomRecord(TR.s("替换超链接"))
+            .StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("替换超链接"))
 
             If objHyperlinks.Count > 0 Then
 
-                For Each objHyperlink In objHyperlinks
+                ' The links are listed first: each is deleted and added again below.
+                For Each objHyperlink In objHyperlinks.Cast(Of Word.Hyperlink)().ToList()
                     strNewString = ""
                     Dim rngLink As Word.Range
                     rngLink = objHyperlink.Range
@@ -71,16 +72,16 @@ Public Class frmReplaceHyperlink
         End With
 
         ' Reports the count even when it is zero, then closes the dialog.
-        MsgBox(TR.s("共处理") + lngCount.ToString + TR.s("个超链接"), MsgBoxStyle.Information, TR.s("提示"))
+        MsgBox(AddinCommon.CommonModule.GetLocalizedResource("共处理") + lngCount.ToString + AddinCommon.CommonModule.GetLocalizedResource("个超链接"), MsgBoxStyle.Information, AddinCommon.CommonModule.GetLocalizedResource("提示"))
 
         Me.Close()
     End Sub
     Private Sub btnSelectPath1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectPath1.Click
         ' Fills the find box from a picker; this text is later searched for inside each address.
-        txtFind.Text = CommonFunctions.GetFileFolder("", TR.s("请选择目标文件(可以包含路径或全部文件路径)"))
+        txtFind.Text = CommonFunctions.GetFileFolder("", AddinCommon.CommonModule.GetLocalizedResource("请选择目标文件(可以包含路径或全部文件路径)"))
     End Sub
 
     Private Sub btnSelectPath2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectPath2.Click
-        txtReplace.Text = CommonFunctions.GetFileFolder("", TR.s("请选择待替换文件(可以包含路径或全部文件路径)"))
+        txtReplace.Text = CommonFunctions.GetFileFolder("", AddinCommon.CommonModule.GetLocalizedResource("请选择待替换文件(可以包含路径或全部文件路径)"))
     End Sub
 End Class

@@ -19,6 +19,11 @@ Public Class frmTransCode
     ''' </summary>
     Dim encCodeF As System.Text.Encoding
     Dim encCodeT As System.Text.Encoding
+    ''' <summary>
+    ''' The ANSI code page the text is read and shown in: GBK, that of the Chinese Windows the
+    ''' conversions are made for (Encoding.Default is UTF-8 elsewhere).
+    ''' </summary>
+    Dim encAnsi As System.Text.Encoding = System.Text.Encoding.GetEncoding(936)
 
     Public Sub New()
         InitializeComponent()
@@ -56,12 +61,12 @@ Public Class frmTransCode
             ' The empty Catch swallows any error without a message, and Finally hides the form
             ' whether or not the selection was replaced.
             Try
-                ' The selection becomes bytes in the system default code page, those bytes are
-                ' converted from encCodeF to encCodeT, and the result is decoded with the default
-                ' code page again before it replaces the selection.
-                Dim byteSource As Byte() = System.Text.Encoding.Default.GetBytes(sInput)
+                ' The selection becomes bytes in the ANSI code page, those bytes are converted from
+                ' encCodeF to encCodeT, and the result is decoded with the ANSI code page again
+                ' before it replaces the selection.
+                Dim byteSource As Byte() = encAnsi.GetBytes(sInput)
                 Dim byteResult As Byte() = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                oApp.Selection.Text = System.Text.Encoding.Default.GetString(byteResult)
+                oApp.Selection.Text = encAnsi.GetString(byteResult)
             Catch ex As Exception
             Finally
                 ' Hide keeps this instance alive, unlike Close in btnCancel_Click, so it can be
@@ -91,34 +96,34 @@ Public Class frmTransCode
             If sInput <> "" Then
                 encCodeF = System.Text.Encoding.GetEncoding(936)
                 encCodeT = System.Text.Encoding.GetEncoding(950)
-                Dim byteSource As Byte() = System.Text.Encoding.Default.GetBytes(sInput)
+                Dim byteSource As Byte() = encAnsi.GetBytes(sInput)
                 Dim byteResult As Byte() = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                lblP1.Text = System.Text.Encoding.Default.GetString(byteResult)
+                lblP1.Text = encAnsi.GetString(byteResult)
 
                 encCodeF = System.Text.Encoding.GetEncoding(936)
                 encCodeT = System.Text.Encoding.GetEncoding(65001)
                 byteResult = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                lblP2.Text = System.Text.Encoding.Default.GetString(byteResult)
+                lblP2.Text = encAnsi.GetString(byteResult)
 
                 encCodeF = System.Text.Encoding.GetEncoding(950)
                 encCodeT = System.Text.Encoding.GetEncoding(936)
                 byteResult = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                lblP3.Text = System.Text.Encoding.Default.GetString(byteResult)
+                lblP3.Text = encAnsi.GetString(byteResult)
 
                 encCodeF = System.Text.Encoding.GetEncoding(950)
                 encCodeT = System.Text.Encoding.GetEncoding(65001)
                 byteResult = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                lblP4.Text = System.Text.Encoding.Default.GetString(byteResult)
+                lblP4.Text = encAnsi.GetString(byteResult)
 
                 encCodeF = System.Text.Encoding.GetEncoding(65001)
                 encCodeT = System.Text.Encoding.GetEncoding(936)
                 byteResult = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                lblP5.Text = System.Text.Encoding.Default.GetString(byteResult)
+                lblP5.Text = encAnsi.GetString(byteResult)
 
                 encCodeF = System.Text.Encoding.GetEncoding(65001)
                 encCodeT = System.Text.Encoding.GetEncoding(950)
                 byteResult = System.Text.Encoding.Convert(encCodeF, encCodeT, byteSource)
-                lblP6.Text = System.Text.Encoding.Default.GetString(byteResult)
+                lblP6.Text = encAnsi.GetString(byteResult)
             Else
                 ' With an empty selection every label shows the same notice, and btnCopy_Click
                 ' would then copy that notice.

@@ -30,7 +30,7 @@ Public Class frmTrimSpace
             With Me.ThisApp.UndoRecord
                 ' Every edit made until EndCustomRecord is grouped, so a single Undo in Word
                 ' reverts all passes together.
-                .StartCustomRecord(TranslateText("全行缩进调整"))
+                .StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("全行缩进调整"))
                 With Me.ThisApp
                     ' “行距”对话框，按下全选，否则每个按键选择1行，极慢，假死，后循环无法退出。
                     Dim rgeSelection As Word.Range
@@ -79,7 +79,7 @@ Public Class frmTrimSpace
                                 ' With wildcards on, this matches any run of two or more tab
                                 ' characters.
                                 .Text = "^t{2,}"
-                                .Replacement.Text = "^t{0,1}"
+                                .Replacement.Text = "^t"
                                 .Forward = True
                                 .Wrap = Word.WdFindWrap.wdFindStop
                                 .MatchByte = False
@@ -89,12 +89,13 @@ Public Class frmTrimSpace
                         End If
                         If chbRight.Checked Then
                             With .Selection.Find
-                                .Text = " +^13"
+                                ' With wildcards on, " @" matches a run of spaces before the mark.
+                                .Text = " @^13"
                                 .Replacement.Text = "^13"
                                 .Forward = True
                                 .Wrap = Word.WdFindWrap.wdFindStop
                                 .MatchByte = False
-                                .MatchWildcards = False
+                                .MatchWildcards = True
                             End With
                             .Selection.Find.Execute(Replace:=Word.WdReplace.wdReplaceAll)
                         End If
@@ -104,7 +105,7 @@ Public Class frmTrimSpace
                                 ' Wildcard groups capture the two paragraph marks around a line
                                 ' holding only spaces; the replacement keeps both marks, so "A¶
                                 ' ¶B" becomes "A¶¶B".
-                                .Text = "(^13) +((^13))"
+                                .Text = "(^13) @((^13))"
                                 .Replacement.Text = "\1\2"
                                 .Forward = True
                                 .Wrap = Word.WdFindWrap.wdFindStop

@@ -35,7 +35,7 @@ Public Class frmYearNumChange
         undoRec = m_App.UndoRecord
         undoRec.StartCustomRecord("给文档前添加空格")
         m_App.Selection.HomeKey(WdUnits.wdStory)
-        m_App.Selection.TypeText("范例网")
+        m_App.Selection.TypeText(" ")
         m_App.Selection.HomeKey(WdUnits.wdStory)
         m_App.Selection.Delete(WdUnits.wdCharacter, 1)
         ' HomeKey moved the selection to the story start, so the saved range is reselected before
@@ -55,7 +55,7 @@ Public Class frmYearNumChange
             .Text = m_date
             .Replacement.Text = ""
             .Forward = True
-            .Wrap = WdFindWrap.wdFindContinue
+            .Wrap = WdFindWrap.wdFindStop
             .Format = False
             .MatchCase = False
             .MatchWholeWord = False
@@ -72,7 +72,7 @@ Public Class frmYearNumChange
             ' Execute returns False once no further match exists, which ends the loop.
             IsFind = Sel.Find.Execute()
             If IsFind Then
-                With m_App.Selection.Range
+                With Sel
                     If Not .Text Is Nothing Then
                         If (rbtnZh.Checked = True) Then
                             .Text = CommonFunctions.FloatToChi(.Text)
@@ -83,6 +83,8 @@ Public Class frmYearNumChange
                         Exit Do
                     End If
                 End With
+                ' The next search starts after this year.
+                Sel.Collapse(WdCollapseDirection.wdCollapseEnd)
             End If
 
         Loop Until IsFind = False

@@ -21,22 +21,22 @@ Partial Public Class pridetoRibbon
     ''' <summary>
     ''' Formats the selection as alternating Chinese and Western paragraphs and records every edit
     ''' in one custom undo entry. It reads per-property font settings from the registry into the
-    ''' Set_Font_cn and Set_Font_en fields, with each fallback taken from the selection's current
+    ''' CommonModule.CustomFont and CustomFont2 fields, with each fallback taken from the selection's current
     ''' font. It then resets spacing on every selected paragraph and applies one font or the other
     ''' by paragraph parity. StartCustomRecord and EndCustomRecord bracket all the edits, so any new
     ''' document change must go between them to be undone with the rest. Nothing is changed when
-    ''' GetFlag(428) is False.
+    ''' flag 428 is False.
     ''' </summary>
     Private Sub buttonStyleA01()
-        If GetFlag(428) = False Then Exit Sub
+        If StringProtection.StringTable.IsEnabled(428) = False Then Exit Sub
         Dim i As Integer
         Dim WaitingTime As Single
-        Dim Undo As Word.UndoRecord = WordApp.UndoRecord
-        Undo.StartCustomRecord(GetText(&HCDFA))
+        Dim Undo As Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
+        Undo.StartCustomRecord(StringProtection.StringTable.GetString(&HCDFA))
         ' The default of 1.5 applies when the value name is absent; the result later becomes the
         ' space after each even paragraph, in line units.
-        WaitingTime = CType(My.Computer.Registry.GetValue(GetText(&HCE0A), GetText(&HCE70), 1.5), Single)
-        With WordApp.ActiveDocument
+        WaitingTime = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HCE0A), StringProtection.StringTable.GetString(&HCE70), 1.5), Single)
+        With Globals.ThisAddIn.Application.ActiveDocument
             ''如果编辑区没有任何文字就全选
             If .ActiveWindow.Selection.Characters.Count = 1 Then
                 ' A collapsed selection still reports one character, so a selection of exactly one
@@ -48,116 +48,116 @@ Partial Public Class pridetoRibbon
             ' These are document-wide display settings and stay off after the command ends.
             .ShowSpellingErrors = False
             ''中文段落
-            Set_Font_cn = New Word.Font
+            AddinCommon.CommonModule.CustomFont = New Word.Font
             ' Each property is seeded from the selection so that the registry reads below can fall
             ' back to it when a value name is absent. If the key itself is missing, GetValue
             ' returns Nothing, which converts to 0 or Nothing rather than to the seed.
-            With Set_Font_cn
-                .Name = WordApp.Selection.Font.Name
-                .NameFarEast = WordApp.Selection.Font.NameFarEast
-                .Italic = WordApp.Selection.Font.Italic
-                .Bold = WordApp.Selection.Font.Bold
-                .Underline = WordApp.Selection.Font.Underline
-                .Scaling = WordApp.Selection.Font.Scaling
-                .Position = WordApp.Selection.Font.Position
-                .Size = WordApp.Selection.Font.Size
+            With AddinCommon.CommonModule.CustomFont
+                .Name = Globals.ThisAddIn.Application.Selection.Font.Name
+                .NameFarEast = Globals.ThisAddIn.Application.Selection.Font.NameFarEast
+                .Italic = Globals.ThisAddIn.Application.Selection.Font.Italic
+                .Bold = Globals.ThisAddIn.Application.Selection.Font.Bold
+                .Underline = Globals.ThisAddIn.Application.Selection.Font.Underline
+                .Scaling = Globals.ThisAddIn.Application.Selection.Font.Scaling
+                .Position = Globals.ThisAddIn.Application.Selection.Font.Position
+                .Size = Globals.ThisAddIn.Application.Selection.Font.Size
                 .ColorIndex = WdColorIndex.wdBlack
             End With
-            With Set_Font_cn
+            With AddinCommon.CommonModule.CustomFont
                 ' The Boolean-like properties are read and written as Integers, matching how Word
                 ' exposes them.
-                .AllCaps = CType(My.Computer.Registry.GetValue(GetText(&HCED4), GetText(&HCF4C), Set_Font_cn.AllCaps), Integer)
-                .Bold = CType(My.Computer.Registry.GetValue(GetText(&HCF5E), GetText(&HCFD6), Set_Font_cn.Bold), Integer)
+                .AllCaps = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HCED4), StringProtection.StringTable.GetString(&HCF4C), AddinCommon.CommonModule.CustomFont.AllCaps), Integer)
+                .Bold = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HCF5E), StringProtection.StringTable.GetString(&HCFD6), AddinCommon.CommonModule.CustomFont.Bold), Integer)
                 ' Unlike its neighbours, this read falls back to the literal RGB 0, which is
                 ' black, rather than to the seeded color.
-                .TextColor.RGB = CType(My.Computer.Registry.GetValue(GetText(&HCFE2), GetText(&HD05A), 0), Integer)
-                .DoubleStrikeThrough = CType(My.Computer.Registry.GetValue(GetText(&HD072), GetText(&HD0EA), Set_Font_cn.DoubleStrikeThrough), Integer)
-                .Emboss = CType(My.Computer.Registry.GetValue(GetText(&HD114), GetText(&HD18C), Set_Font_cn.Emboss), Integer)
-                .Engrave = CType(My.Computer.Registry.GetValue(GetText(&HD19C), GetText(&HD214), Set_Font_cn.Engrave), Integer)
-                .Hidden = CType(My.Computer.Registry.GetValue(GetText(&HD226), GetText(&HD29E), Set_Font_cn.Hidden), Integer)
-                .Italic = CType(My.Computer.Registry.GetValue(GetText(&HD2AE), GetText(&HD326), Set_Font_cn.Italic), Integer)
-                .Kerning = CType(My.Computer.Registry.GetValue(GetText(&HD336), GetText(&HD3AE), Set_Font_cn.Kerning), Single)
-                .Name = CType(My.Computer.Registry.GetValue(GetText(&HD3C0), GetText(&HD438), Set_Font_cn.Name), String)
-                .NameFarEast = CType(My.Computer.Registry.GetValue(GetText(&HD444), GetText(&HD4BC), Set_Font_cn.NameFarEast), String)
-                .Outline = CType(My.Computer.Registry.GetValue(GetText(&HD4D6), GetText(&HD54E), Set_Font_cn.Outline), Integer)
-                .Shadow = CType(My.Computer.Registry.GetValue(GetText(&HD560), GetText(&HD5D8), Set_Font_cn.Shadow), Integer)
-                .Spacing = CType(My.Computer.Registry.GetValue(GetText(&HD5E8), GetText(&HD660), Set_Font_cn.Spacing), Single)
+                .TextColor.RGB = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HCFE2), StringProtection.StringTable.GetString(&HD05A), 0), Integer)
+                .DoubleStrikeThrough = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD072), StringProtection.StringTable.GetString(&HD0EA), AddinCommon.CommonModule.CustomFont.DoubleStrikeThrough), Integer)
+                .Emboss = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD114), StringProtection.StringTable.GetString(&HD18C), AddinCommon.CommonModule.CustomFont.Emboss), Integer)
+                .Engrave = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD19C), StringProtection.StringTable.GetString(&HD214), AddinCommon.CommonModule.CustomFont.Engrave), Integer)
+                .Hidden = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD226), StringProtection.StringTable.GetString(&HD29E), AddinCommon.CommonModule.CustomFont.Hidden), Integer)
+                .Italic = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD2AE), StringProtection.StringTable.GetString(&HD326), AddinCommon.CommonModule.CustomFont.Italic), Integer)
+                .Kerning = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD336), StringProtection.StringTable.GetString(&HD3AE), AddinCommon.CommonModule.CustomFont.Kerning), Single)
+                .Name = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD3C0), StringProtection.StringTable.GetString(&HD438), AddinCommon.CommonModule.CustomFont.Name), String)
+                .NameFarEast = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD444), StringProtection.StringTable.GetString(&HD4BC), AddinCommon.CommonModule.CustomFont.NameFarEast), String)
+                .Outline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD4D6), StringProtection.StringTable.GetString(&HD54E), AddinCommon.CommonModule.CustomFont.Outline), Integer)
+                .Shadow = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD560), StringProtection.StringTable.GetString(&HD5D8), AddinCommon.CommonModule.CustomFont.Shadow), Integer)
+                .Spacing = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD5E8), StringProtection.StringTable.GetString(&HD660), AddinCommon.CommonModule.CustomFont.Spacing), Single)
                 ' If the conversion or assignment throws, the exception is swallowed and the
                 ' Scaling seeded from the selection stays.
                 Try
-                    .Scaling = CType(My.Computer.Registry.GetValue(GetText(&HD672), GetText(&HD6EA), Set_Font_cn.Scaling), Integer)
+                    .Scaling = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD672), StringProtection.StringTable.GetString(&HD6EA), AddinCommon.CommonModule.CustomFont.Scaling), Integer)
                 Catch ex As Exception
 
                 End Try
-                .Position = CType(My.Computer.Registry.GetValue(GetText(&HD6FC), GetText(&HD774), Set_Font_cn.Position), Integer)
+                .Position = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD6FC), StringProtection.StringTable.GetString(&HD774), AddinCommon.CommonModule.CustomFont.Position), Integer)
                 ' The same swallow-and-keep-seed rule applies to Size.
                 Try
-                    .Size = CType(My.Computer.Registry.GetValue(GetText(&HD788), GetText(&HD800), Set_Font_cn.Size), Single)
+                    .Size = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD788), StringProtection.StringTable.GetString(&HD800), AddinCommon.CommonModule.CustomFont.Size), Single)
                 Catch ex As Exception
 
                 End Try
-                .SmallCaps = CType(My.Computer.Registry.GetValue(GetText(&HD80C), GetText(&HD884), Set_Font_cn.SmallCaps), Integer)
-                .StrikeThrough = CType(My.Computer.Registry.GetValue(GetText(&HD89A), GetText(&HD912), Set_Font_cn.StrikeThrough), Integer)
-                .Subscript = CType(My.Computer.Registry.GetValue(GetText(&HD930), GetText(&HD9A8), Set_Font_cn.Subscript), Integer)
-                .Superscript = CType(My.Computer.Registry.GetValue(GetText(&HD9BE), GetText(&HDA36), Set_Font_cn.Superscript), Integer)
+                .SmallCaps = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD80C), StringProtection.StringTable.GetString(&HD884), AddinCommon.CommonModule.CustomFont.SmallCaps), Integer)
+                .StrikeThrough = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD89A), StringProtection.StringTable.GetString(&HD912), AddinCommon.CommonModule.CustomFont.StrikeThrough), Integer)
+                .Subscript = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD930), StringProtection.StringTable.GetString(&HD9A8), AddinCommon.CommonModule.CustomFont.Subscript), Integer)
+                .Superscript = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HD9BE), StringProtection.StringTable.GetString(&HDA36), AddinCommon.CommonModule.CustomFont.Superscript), Integer)
                 ' The enum default is turned into a plain Integer so it matches the stored number,
                 ' and the result is cast back to WdUnderline. For example, wdUnderlineSingle
                 ' becomes 1, then "1", then 1 again.
-                .Underline = CType(My.Computer.Registry.GetValue(GetText(&HDA50), GetText(&HDAC8), CType(System.Int32.Parse(CStr(CType(Set_Font_cn.Underline, Integer))), Integer)), WdUnderline)
+                .Underline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDA50), StringProtection.StringTable.GetString(&HDAC8), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont.Underline, Integer))), Integer)), WdUnderline)
                 ' UnderlineColor takes the same Integer round trip, and the value read is cast
                 ' back to WdColor.
-                .UnderlineColor = CType(My.Computer.Registry.GetValue(GetText(&HDADE), GetText(&HDB56), CType(System.Int32.Parse(CStr(CType(Set_Font_cn.UnderlineColor, Integer))), Integer)), WdColor)
+                .UnderlineColor = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDADE), StringProtection.StringTable.GetString(&HDB56), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont.UnderlineColor, Integer))), Integer)), WdColor)
             End With
             ''西文段落
-            Set_Font_en = New Word.Font
-            With Set_Font_en
-                .Name = WordApp.Selection.Font.Name
-                .NameFarEast = WordApp.Selection.Font.NameFarEast
-                .Italic = WordApp.Selection.Font.Italic
-                .Bold = WordApp.Selection.Font.Bold
-                .Underline = WordApp.Selection.Font.Underline
-                .Scaling = WordApp.Selection.Font.Scaling
-                .Position = WordApp.Selection.Font.Position
-                .Size = WordApp.Selection.Font.Size
+            AddinCommon.CommonModule.CustomFont2 = New Word.Font
+            With AddinCommon.CommonModule.CustomFont2
+                .Name = Globals.ThisAddIn.Application.Selection.Font.Name
+                .NameFarEast = Globals.ThisAddIn.Application.Selection.Font.NameFarEast
+                .Italic = Globals.ThisAddIn.Application.Selection.Font.Italic
+                .Bold = Globals.ThisAddIn.Application.Selection.Font.Bold
+                .Underline = Globals.ThisAddIn.Application.Selection.Font.Underline
+                .Scaling = Globals.ThisAddIn.Application.Selection.Font.Scaling
+                .Position = Globals.ThisAddIn.Application.Selection.Font.Position
+                .Size = Globals.ThisAddIn.Application.Selection.Font.Size
                 ' The Western seed uses theme color Dark 1 at brightness 0.35. The RGB read below
                 ' falls back to whatever RGB that produces.
                 .TextColor.ObjectThemeColor = WdThemeColorIndex.wdThemeColorMainDark1
                 .TextColor.Brightness = CType(0.35, Single)
             End With
-            With Set_Font_en
-                .AllCaps = CType(My.Computer.Registry.GetValue(GetText(&HDBC2), GetText(&HDC3A), Set_Font_en.AllCaps), Integer)
-                .Bold = CType(My.Computer.Registry.GetValue(GetText(&HDC4C), GetText(&HDCC4), Set_Font_en.Bold), Integer)
+            With AddinCommon.CommonModule.CustomFont2
+                .AllCaps = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDBC2), StringProtection.StringTable.GetString(&HDC3A), AddinCommon.CommonModule.CustomFont2.AllCaps), Integer)
+                .Bold = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDC4C), StringProtection.StringTable.GetString(&HDCC4), AddinCommon.CommonModule.CustomFont2.Bold), Integer)
                 ' Here the fallback is the theme-derived RGB, so a missing value keeps the
                 ' lightened dark text and not black.
-                .TextColor.RGB = CType(My.Computer.Registry.GetValue(GetText(&HDCD0), GetText(&HDD48), Set_Font_en.TextColor.RGB), Integer)
-                .DoubleStrikeThrough = CType(My.Computer.Registry.GetValue(GetText(&HDD60), GetText(&HDDD8), Set_Font_en.DoubleStrikeThrough), Integer)
-                .Emboss = CType(My.Computer.Registry.GetValue(GetText(&HDE02), GetText(&HDE7A), Set_Font_en.Emboss), Integer)
-                .Engrave = CType(My.Computer.Registry.GetValue(GetText(&HDE8A), GetText(&HDF02), Set_Font_en.Engrave), Integer)
-                .Hidden = CType(My.Computer.Registry.GetValue(GetText(&HDF14), GetText(&HDF8C), Set_Font_en.Hidden), Integer)
-                .Italic = CType(My.Computer.Registry.GetValue(GetText(&HDF9C), GetText(&HE014), Set_Font_en.Italic), Integer)
-                .Kerning = CType(My.Computer.Registry.GetValue(GetText(&HE024), GetText(&HE09C), Set_Font_en.Kerning), Single)
-                .Name = CType(My.Computer.Registry.GetValue(GetText(&HE0AE), GetText(&HE126), Set_Font_en.Name), String)
-                .NameFarEast = CType(My.Computer.Registry.GetValue(GetText(&HE132), GetText(&HE1AA), Set_Font_en.NameFarEast), String)
-                .Outline = CType(My.Computer.Registry.GetValue(GetText(&HE1C4), GetText(&HE23C), Set_Font_en.Outline), Integer)
-                .Shadow = CType(My.Computer.Registry.GetValue(GetText(&HE24E), GetText(&HE2C6), Set_Font_en.Shadow), Integer)
-                .Spacing = CType(My.Computer.Registry.GetValue(GetText(&HE2D6), GetText(&HE34E), Set_Font_en.Spacing), Single)
+                .TextColor.RGB = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDCD0), StringProtection.StringTable.GetString(&HDD48), AddinCommon.CommonModule.CustomFont2.TextColor.RGB), Integer)
+                .DoubleStrikeThrough = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDD60), StringProtection.StringTable.GetString(&HDDD8), AddinCommon.CommonModule.CustomFont2.DoubleStrikeThrough), Integer)
+                .Emboss = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDE02), StringProtection.StringTable.GetString(&HDE7A), AddinCommon.CommonModule.CustomFont2.Emboss), Integer)
+                .Engrave = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDE8A), StringProtection.StringTable.GetString(&HDF02), AddinCommon.CommonModule.CustomFont2.Engrave), Integer)
+                .Hidden = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDF14), StringProtection.StringTable.GetString(&HDF8C), AddinCommon.CommonModule.CustomFont2.Hidden), Integer)
+                .Italic = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDF9C), StringProtection.StringTable.GetString(&HE014), AddinCommon.CommonModule.CustomFont2.Italic), Integer)
+                .Kerning = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE024), StringProtection.StringTable.GetString(&HE09C), AddinCommon.CommonModule.CustomFont2.Kerning), Single)
+                .Name = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE0AE), StringProtection.StringTable.GetString(&HE126), AddinCommon.CommonModule.CustomFont2.Name), String)
+                .NameFarEast = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE132), StringProtection.StringTable.GetString(&HE1AA), AddinCommon.CommonModule.CustomFont2.NameFarEast), String)
+                .Outline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE1C4), StringProtection.StringTable.GetString(&HE23C), AddinCommon.CommonModule.CustomFont2.Outline), Integer)
+                .Shadow = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE24E), StringProtection.StringTable.GetString(&HE2C6), AddinCommon.CommonModule.CustomFont2.Shadow), Integer)
+                .Spacing = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE2D6), StringProtection.StringTable.GetString(&HE34E), AddinCommon.CommonModule.CustomFont2.Spacing), Single)
                 Try
-                    .Scaling = CType(My.Computer.Registry.GetValue(GetText(&HE360), GetText(&HE3D8), Set_Font_en.Scaling), Integer)
+                    .Scaling = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE360), StringProtection.StringTable.GetString(&HE3D8), AddinCommon.CommonModule.CustomFont2.Scaling), Integer)
                 Catch ex As Exception
 
                 End Try
-                .Position = CType(My.Computer.Registry.GetValue(GetText(&HE3EA), GetText(&HE462), Set_Font_en.Position), Integer)
+                .Position = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE3EA), StringProtection.StringTable.GetString(&HE462), AddinCommon.CommonModule.CustomFont2.Position), Integer)
                 Try
-                    .Size = CType(My.Computer.Registry.GetValue(GetText(&HE476), GetText(&HE4EE), Set_Font_en.Size), Single)
+                    .Size = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE476), StringProtection.StringTable.GetString(&HE4EE), AddinCommon.CommonModule.CustomFont2.Size), Single)
                 Catch ex As Exception
 
                 End Try
-                .SmallCaps = CType(My.Computer.Registry.GetValue(GetText(&HE4FA), GetText(&HE572), Set_Font_en.SmallCaps), Integer)
-                .StrikeThrough = CType(My.Computer.Registry.GetValue(GetText(&HE588), GetText(&HE600), Set_Font_en.StrikeThrough), Integer)
-                .Subscript = CType(My.Computer.Registry.GetValue(GetText(&HE61E), GetText(&HE696), Set_Font_en.Subscript), Integer)
-                .Superscript = CType(My.Computer.Registry.GetValue(GetText(&HE6AC), GetText(&HE724), Set_Font_en.Superscript), Integer)
-                .Underline = CType(My.Computer.Registry.GetValue(GetText(&HE73E), GetText(&HE7B6), CType(System.Int32.Parse(CStr(CType(Set_Font_en.Underline, Integer))), Integer)), WdUnderline)
-                .UnderlineColor = CType(My.Computer.Registry.GetValue(GetText(&HE7CC), GetText(&HE844), CType(System.Int32.Parse(CStr(CType(Set_Font_en.UnderlineColor, Integer))), Integer)), WdColor)
+                .SmallCaps = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE4FA), StringProtection.StringTable.GetString(&HE572), AddinCommon.CommonModule.CustomFont2.SmallCaps), Integer)
+                .StrikeThrough = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE588), StringProtection.StringTable.GetString(&HE600), AddinCommon.CommonModule.CustomFont2.StrikeThrough), Integer)
+                .Subscript = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE61E), StringProtection.StringTable.GetString(&HE696), AddinCommon.CommonModule.CustomFont2.Subscript), Integer)
+                .Superscript = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE6AC), StringProtection.StringTable.GetString(&HE724), AddinCommon.CommonModule.CustomFont2.Superscript), Integer)
+                .Underline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE73E), StringProtection.StringTable.GetString(&HE7B6), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont2.Underline, Integer))), Integer)), WdUnderline)
+                .UnderlineColor = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE7CC), StringProtection.StringTable.GetString(&HE844), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont2.UnderlineColor, Integer))), Integer)), WdColor)
             End With
 
             ''开始设置段落 并取消左右缩进 间距
@@ -190,13 +190,13 @@ Partial Public Class pridetoRibbon
                     If i Mod 2 = 0 Then
                         ' Assigning the Font object applies all of its settings to the paragraph's
                         ' range in one step.
-                        .Range.Font = Set_Font_en
+                        .Range.Font = AddinCommon.CommonModule.CustomFont2
                         .LineUnitBefore = 0.0
                         ' The gap after each pair comes from the registry value read into
                         ' WaitingTime, 1.5 lines by default.
                         .LineUnitAfter = CType(WaitingTime, Single)
                     Else
-                        .Range.Font = Set_Font_cn
+                        .Range.Font = AddinCommon.CommonModule.CustomFont
                         ' Each odd paragraph gets half a line before it and nothing after, so it
                         ' stays close to the Western paragraph that follows.
                         .LineUnitBefore = CType(0.5, Single)

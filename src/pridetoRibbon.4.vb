@@ -35,12 +35,12 @@ Partial Public Class pridetoRibbon
     ''' custom undo record.
     ''' </summary>
     Public Sub btnAddCurrencySymbol_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If (Not modApprove.ApprovedSoftware(1)) Then Exit Sub
+        If (Not (CommonFunctions.GetUserAuthLevel() > 0)) Then Exit Sub
         Dim frm As New frmCurrencySymbol()
         If frm.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Return
 
         Dim uRecord As Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
-        uRecord.StartCustomRecord(GetAppName(1))
+        uRecord.StartCustomRecord(Globals.ThisAddIn.GetMsgTitle())
         With Globals.ThisAddIn.Application
 
             Dim R As Word.Range = .Selection.Range
@@ -84,9 +84,9 @@ Partial Public Class pridetoRibbon
                         ' Drops the two marker characters so that writing the text back does not
                         ' duplicate them.
                         Dim s As String = c.Range.Text.Substring(0, c.Range.Text.Length - 2)
-                        ' Matches runs of characters other than space, digits, '.', '(', ')' and
-                        ' ','. Only runs that IsNumeric accepts are reformatted.
-                        Dim matchCurrentSymbol As Regex = New Regex("[^ 0123456789.(),]+")
+                        ' Matches runs of digits, '.', '(', ')' and ','. Only runs that IsNumeric
+                        ' accepts are reformatted.
+                        Dim matchCurrentSymbol As Regex = New Regex("[0123456789.(),]+")
                         Dim mc As MatchCollection = matchCurrentSymbol.Matches(s)
                         Dim bReplace As Boolean = False
                         For Each cas As Match In mc
@@ -131,7 +131,7 @@ Partial Public Class pridetoRibbon
                                 CurencySymbol = ""
                         End Select
                         Dim s As String = R.Text
-                        Dim matchCurrentSymbol As Regex = New Regex("[^ 0123456789.(),]+")
+                        Dim matchCurrentSymbol As Regex = New Regex("[0123456789.(),]+")
                         Dim mc As MatchCollection = matchCurrentSymbol.Matches(s)
                         For Each c As Match In mc
                             If IsNumeric(c.Value) Then
@@ -162,21 +162,20 @@ Partial Public Class pridetoRibbon
 
     ''' <summary>
     ''' Parses the gallery item id. Part 2 of the underscore split becomes the character code after
-    ''' "MaskedItem" and every "1" are removed. Part 1 becomes the font name after "SEPARATOR" is
+    ''' "MaskedItem" is removed. Part 1 becomes the font name after "SEPARATOR" is
     ''' replaced. Example: "g_Wingdings_MaskedItem74" gives code 74 and font "Wingdings". Fewer than
     ''' three parts throw IndexOutOfRangeException, and a non-numeric code throws FormatException.
     ''' </summary>
     Public Sub glyAddSymbol_Click(ByVal control As Microsoft.Office.Core.IRibbonControl, ByVal id As String, ByVal index As Integer)
-        If (Not modApprove.ApprovedSoftware(5)) Then Exit Sub
+        If (Not (CommonFunctions.GetUserAuthLevel() > 0)) Then Exit Sub
         Dim arr() As String
         arr = id.Split(New Char() {"_"c})
         Dim strCharCode As String = arr(2)
         strCharCode = strCharCode.Replace("MaskedItem", "")
-        strCharCode = strCharCode.Replace("1", "")
 
         Dim iCharCode As Integer = Convert.ToInt32(strCharCode)
         Dim uRecord As Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
-        uRecord.StartCustomRecord(GetAppName(5))
+        uRecord.StartCustomRecord(Globals.ThisAddIn.GetMsgTitle())
         ' The third argument makes Word treat the code as Unicode.
         Globals.ThisAddIn.Application.Selection.InsertSymbol(iCharCode, arr(1).Replace("SEPARATOR", "REPLACEMENT"), _
          True)
@@ -252,16 +251,17 @@ Partial Public Class pridetoRibbon
     Public Sub btnTrimSpace_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         Application.DoEvents()
 
-        ' Other controls that share this callback record their Id and Tag in sType and sTag.
+        ' Other controls that share this callback record their Id and Tag for the text button
+        ' (m_sSettingType and m_sLabel).
         If control.Id <> "btnTrimSpace" Then
-            sTag = control.Tag
-            sType = control.Id
+            m_sLabel = control.Tag
+            m_sSettingType = control.Id
         End If
         ribbon.InvalidateControl("btnTrimSpace")
 
         ' One form instance is kept in the field and reused across clicks. Activate brings it to
         ' the front if it is already open.
-        If IsNothing(ofrmTrimSpace) Then
+        If IsNothing(ofrmTrimSpace) OrElse Globals.ThisAddIn.IsFormClosed(ofrmTrimSpace) Then
             ofrmTrimSpace = New frmTrimSpace()
         End If
 

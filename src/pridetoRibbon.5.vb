@@ -23,7 +23,7 @@ Partial Public Class pridetoRibbon
     Sub btnSaveAsNew_Click(ByVal control As IRibbonControl)
         ' Nothing happens, not even the protected-view message, unless the prideto authority check
         ' passes.
-        If MyTools.Cls.Authority.Authority_Control(Welmenex_Type.prideto) = False Then Exit Sub
+        If (CommonFunctions.GetUserAuthLevel() > 0) = False Then Exit Sub
         System.Windows.Forms.Application.DoEvents()
 
         Dim curDoc As Word.Document
@@ -32,8 +32,8 @@ Partial Public Class pridetoRibbon
 
         ' Only a normally opened document is handled; a protected-view window gets message 43534
         ' and the Sub exits.
-        If CurrentApplication.ActiveProtectedViewWindow Is Nothing Then
-            curDoc = CurrentApplication.ActiveDocument
+        If Globals.ThisAddIn.Application.ActiveProtectedViewWindow Is Nothing Then
+            curDoc = Globals.ThisAddIn.Application.ActiveDocument
 
             ' Path is empty for a document that was never saved, so FullPath stays "" and the
             ' later deletion of the original is skipped.
@@ -49,67 +49,42 @@ Partial Public Class pridetoRibbon
             Dim mySaveFormat As Word.WdSaveFormat
             Dim MyState As MsgBoxResult
 
-            ' Each branch either replaces the marker substring in the name when InStr finds it, or
-            ' appends the new extension to the whole current name.
+            ' Each branch gives the name the extension of the new format.
             Select Case curDoc.SaveFormat
                 Case Word.WdSaveFormat.wdFormatDocument 'Word文件格式(.doc)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n文件將會儲存為.docm檔\n\n是否要繼續?
-                        MyState = modPublicFun.MsgBox_Run(LoadResString(43370), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43370), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         ' Cancel ends without saving and before ScreenUpdating is touched. Yes
                         ' picks the macro-enabled format, and any other answer falls through to
                         ' the macro-free format.
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
-                            If InStr(curDoc.Name, "Doc.") <> 0 Then
-                                NATName = curDoc.Name.Replace("Doc.", "docm.")
-                            Else
-                                NATName = curDoc.Name + ".docm"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
-                            If InStr(curDoc.Name, "doc.") <> 0 Then
-                                NATName = curDoc.Name.Replace("doc.", "docx.")
-                            Else
-                                NATName = curDoc.Name + ".docx"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
                         End If
                     Else
                         mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
-                        If InStr(curDoc.Name, "doc.") <> 0 Then
-                            NATName = curDoc.Name.Replace("doc.", "docx.")
-                        Else
-                            NATName = curDoc.Name + ".docx"
-                        End If
+                        NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
                     End If
                 Case Word.WdSaveFormat.wdFormatTemplate 'Word範本(.dot)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n文件將會儲存為.dotm檔\n\n是否要繼續?
-                        MyState = modPublicFun.MsgBox_Run(LoadResString(43398), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43398), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
-                            If InStr(curDoc.Name, "Dot.") <> 0 Then
-                                NATName = curDoc.Name.Replace("Dot.", "dotm.")
-                            Else
-                                NATName = curDoc.Name + ".dotm"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
-                            If InStr(curDoc.Name, "dot.") <> 0 Then
-                                NATName = curDoc.Name.Replace("dot.", "dotx.")
-                            Else
-                                NATName = curDoc.Name + ".dotx"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
                         End If
                     Else
                         mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
-                        If InStr(curDoc.Name, "dot.") <> 0 Then
-                            NATName = curDoc.Name.Replace("dot.", "dotx.")
-                        Else
-                            NATName = curDoc.Name + ".dotx"
-                        End If
+                        NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
                     End If
                 ' The To range matches every WdSaveFormat value from XMLDocument through
                 ' XMLDocumentMacroEnabled. These files are already current, so without a VB
@@ -117,25 +92,14 @@ Partial Public Class pridetoRibbon
                 Case Word.WdSaveFormat.wdFormatXMLDocument To Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled 'Word文件格式 (.docx)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n'文件將會儲存為.docm檔\n\n是否要繼續?
-                        MyState = modPublicFun.MsgBox_Run(LoadResString(43422), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43422), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
-                            If InStr(curDoc.Name, "Doc.") <> 0 Then
-                                ' The name is kept as it is here, so the new path can equal the
-                                ' current one; the FullPath comparison below then prevents
-                                ' deleting the file just written.
-                                NATName = curDoc.Name
-                            Else
-                                NATName = curDoc.Name + ".docm"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
-                            If InStr(curDoc.Name, "doc.") <> 0 Then
-                                NATName = curDoc.Name.Replace("doc.", "docx.")
-                            Else
-                                NATName = curDoc.Name + ".docx"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
                         End If
                     Else
                         ErrorCount = True
@@ -143,22 +107,14 @@ Partial Public Class pridetoRibbon
                 Case Word.WdSaveFormat.wdFormatXMLTemplate To Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled 'Word範本 (.dotx)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n'文件將會儲存為.dotm檔\n\n是否要繼續?
-                        MyState = modPublicFun.MsgBox_Run(LoadResString(43450), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Fun.MsgBox_Set_Default())
+                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43450), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
-                            If InStr(curDoc.Name, "Dot.") <> 0 Then
-                                NATName = curDoc.Name
-                            Else
-                                NATName = curDoc.Name + ".dotm"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
-                            If InStr(curDoc.Name, "dot.") <> 0 Then
-                                NATName = curDoc.Name.Replace("dot.", "dotx.")
-                            Else
-                                NATName = curDoc.Name + ".dotx"
-                            End If
+                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
                         End If
                     Else
                         ErrorCount = True
@@ -172,25 +128,25 @@ Partial Public Class pridetoRibbon
 
             ' Screen updating stays off through save, close and reopen, and is turned back on at
             ' the end of this branch.
-            CurrentApplication.ScreenUpdating = False
+            Globals.ThisAddIn.Application.ScreenUpdating = False
 
             If NATName <> "" Then
                 ' ReadOnly is captured before Close, because the same value is reused both as the
                 ' read-only recommendation for SaveAs2 and as the ReadOnly flag when reopening.
                 Dim MyReadOnlyValue As Boolean = curDoc.ReadOnly
-                Dim myNewFileName As String = curDoc.Path + "\" + NATName
+                Dim myNewFileName As String = System.IO.Path.Combine(curDoc.Path, NATName)
 
                 ' Alerts are suppressed only around SaveAs2 and Close so no prompt interrupts the
                 ' conversion; they are restored immediately after.
-                CurrentApplication.DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
+                Globals.ThisAddIn.Application.DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
                 curDoc.SaveAs2(myNewFileName, FileFormat:=mySaveFormat, ReadOnlyRecommended:=MyReadOnlyValue, CompatibilityMode:=14)
                 curDoc.Close()
-                CurrentApplication.DisplayAlerts = Word.WdAlertLevel.wdAlertsAll
+                Globals.ThisAddIn.Application.DisplayAlerts = Word.WdAlertLevel.wdAlertsAll
 
-                CurrentApplication.Documents.Open(myNewFileName, ReadOnly:=MyReadOnlyValue) '開啟新儲存的檔案
+                Globals.ThisAddIn.Application.Documents.Open(myNewFileName, ReadOnly:=MyReadOnlyValue) '開啟新儲存的檔案
                 ' The name is read back from the reopened active document so the comparison below
                 ' uses the path as Word reports it.
-                myNewFileName = CurrentApplication.ActiveDocument.FullName
+                myNewFileName = Globals.ThisAddIn.Application.ActiveDocument.FullName
 
                 ' The original is deleted only if it had been saved and its path differs from the
                 ' new file. It goes to the Recycle Bin, and both paths are then passed to
@@ -198,21 +154,21 @@ Partial Public Class pridetoRibbon
                 If FullPath <> "" And FullPath <> myNewFileName Then
                     My.Computer.FileSystem.DeleteFile(FullPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
 
-                    Files_Folder_chk(FullPath, myNewFileName, False)
+                    UpdateCustomFile(FullPath, myNewFileName, False)
                 End If
 
             Else
                 If ErrorCount Then
-                    modPublicFun.MsgBox_Run(LoadResString(43478), MsgBoxStyle.Information, Fun.MsgBox_Set_Default())
+                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43478), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Else
-                    modPublicFun.MsgBox_Run(LoadResString(43506), MsgBoxStyle.Information, Fun.MsgBox_Set_Default())
+                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43506), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 End If
             End If
 
-            CurrentApplication.ScreenUpdating = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             curDoc = Nothing
         Else
-            modPublicFun.MsgBox_Run(LoadResString(43534), MsgBoxStyle.Information, Fun.MsgBox_Set_Default())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43534), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         End If
 lineEnd:
@@ -222,22 +178,22 @@ lineEnd:
 
 #Region "複製上一段編號"
     ''' <summary>
-    ''' frmAP is created on the first click and reused afterwards. The Finally block resets its
+    ''' The form (CommonModule.AutoPasteForm) is created on the first click and reused afterwards. The Finally block resets its
     ''' progress bar to 0 and shows it modally after the creation attempt, whether or not that
     ''' attempt threw.
     ''' </summary>
     Sub btnSuperPaste_Click(ByVal control As IRibbonControl)
         System.Windows.Forms.Application.DoEvents()
         Try
-            If frmAP Is Nothing Then
-                frmAP = New frmAutoPaste
+            If AddinCommon.CommonModule.AutoPasteForm Is Nothing Then
+                AddinCommon.CommonModule.AutoPasteForm = New frmAutoPaste
             End If
         Catch ex As Exception
-            MsgBox_Run(ex.Message, MsgBoxStyle.Critical, Fun.MsgBox_Set_Default())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
         Finally
-            frmAP.ProgressBar1.Value = 0
+            AddinCommon.CommonModule.AutoPasteForm.pgb1.Value = 0
 
-            frmAP.ShowDialog()
+            AddinCommon.CommonModule.AutoPasteForm.ShowDialog()
         End Try
     End Sub
 
@@ -252,7 +208,7 @@ lineEnd:
     ''' </summary>
     Sub btnCopyAsBig5_Click(ByVal control As IRibbonControl)
         '開新選轉檔案
-        If isNothing(frmbig5) Then '非物件
+        If isNothing(frmbig5) OrElse Globals.ThisAddIn.IsFormClosed(frmbig5) Then '非物件
             frmbig5 = New frmTransCode
         End If
         frmbig5.Show()
@@ -266,12 +222,12 @@ lineEnd:
     Sub btnMeetingLabel_Click(ByVal control As IRibbonControl)
         ' A blank document is created first and handed to the label form, which works on it while
         ' shown modally; Word is activated afterwards to take focus back.
-        Dim newDoc As Word.Document = (CurrentApplication.Documents).Add(DocumentType:=Word.WdNewDocumentType.wdNewBlankDocument)
+        Dim newDoc As Word.Document = (Globals.ThisAddIn.Application.Documents).Add(DocumentType:=Word.WdNewDocumentType.wdNewBlankDocument)
 
         Dim newfrm As New frmMeetingLabel(newDoc)
 
         newfrm.ShowDialog()
-        CurrentApplication.Activate()
+        Globals.ThisAddIn.Application.Activate()
 
     End Sub
 
@@ -292,7 +248,7 @@ lineEnd:
     ''' gives ValueMode 1, so subscript.
     ''' </summary>
     Sub btnSuperscript_Click(ByVal control As IRibbonControl, ByVal value As Boolean)
-        If MyTools.Cls.Authority.Authority_Control(Welmenex_Type.prideto) = False Then Exit Sub
+        If (CommonFunctions.GetUserAuthLevel() > 0) = False Then Exit Sub
         Dim ValueMode As Integer = 0
         Select Case control.Id
             Case "btnScript"
@@ -314,17 +270,17 @@ lineEnd:
         If ValueMode = 0 Then
             ' The opposite property is cleared first when set, so the selection is not left both
             ' superscript and subscript.
-            If CurrentApplication.Selection.Font.Subscript = True Then
-                CurrentApplication.Selection.Font.Subscript = False
+            If Globals.ThisAddIn.Application.Selection.Font.Subscript = True Then
+                Globals.ThisAddIn.Application.Selection.Font.Subscript = False
             End If
 
-            CurrentApplication.Selection.Font.Superscript = 9999998
+            Globals.ThisAddIn.Application.Selection.Font.Superscript = 9999998
         Else
-            If CurrentApplication.Selection.Font.Superscript = True Then
-                CurrentApplication.Selection.Font.Superscript = False
+            If Globals.ThisAddIn.Application.Selection.Font.Superscript = True Then
+                Globals.ThisAddIn.Application.Selection.Font.Superscript = False
             End If
 
-            CurrentApplication.Selection.Font.Subscript = 9999998
+            Globals.ThisAddIn.Application.Selection.Font.Subscript = 9999998
         End If
 
         ' Invalidating makes the ribbon query the image and pressed callbacks again, so the split
@@ -358,26 +314,26 @@ lineEnd:
     ''' <returns></returns>
     ''' <remarks></remarks>
     Function btnScript_getPressed(control As IRibbonControl) As Boolean
-        ' The pressed state is taken from Word's built-in Subscript or Superscript command via
-        ' GetPressedMso, chosen by the remembered Id. Here an empty value maps to Subscript.
+        ' The pressed state is taken from Word's built-in Superscript or Subscript command via
+        ' GetPressedMso, chosen by the remembered Id with the same rule as the click.
         Select Case getScriptIdPress
-            Case "btnSubscript", ""
-                Return CurrentApplication.CommandBars.GetPressedMso("Subscript")
+            Case "", "btnSuperscript"
+                Return Globals.ThisAddIn.Application.CommandBars.GetPressedMso("Superscript")
             Case Else
-                Return CurrentApplication.CommandBars.GetPressedMso("Superscript")
+                Return Globals.ThisAddIn.Application.CommandBars.GetPressedMso("Subscript")
         End Select
     End Function
 
     Function btnSuperscript_getPressed(control As IRibbonControl) As Boolean
         ' Pressed only when the selection's Superscript property compares equal to True.
-        Return CurrentApplication.Selection.Font.Superscript = True
+        Return Globals.ThisAddIn.Application.Selection.Font.Superscript = True
 
     End Function
 
 
     Function btnSubscript_getPressed(control As IRibbonControl) As Boolean
         ' Pressed only when the selection's Subscript property compares equal to True.
-        Return CurrentApplication.Selection.Font.Subscript = True
+        Return Globals.ThisAddIn.Application.Selection.Font.Subscript = True
 
     End Function
 
@@ -396,22 +352,22 @@ lineEnd:
     ''' by CsBtnIsTextLabel.
     ''' </summary>
     Function btnCharShading_getLabel(control As IRibbonControl) As String
-        If Not ChkControl_ver(Control_Style.字型底線改變) Then Return Nothing
+        If Not (CommonFunctions.GetUserAuthLevel() > 0) Then Return Nothing
 
         Select Case control.Id
             Case "btnCharShading"
                 If CsBtnIsTextLabel Then
-                    Return LoadResString(44200)
+                    Return StringProtection.StringTable.GetString(44200)
                 Else
                     '呈現所有字帶底線
-                    Return LoadResString(44232)
+                    Return StringProtection.StringTable.GetString(44232)
                 End If
             Case Else
                 If CsBtnIsTextLabel Then
-                    Return LoadResString(44264)
+                    Return StringProtection.StringTable.GetString(44264)
                 Else
                     '框線清除
-                    Return LoadResString(44296)
+                    Return StringProtection.StringTable.GetString(44296)
                 End If
         End Select
     End Function
