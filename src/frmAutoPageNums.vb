@@ -9,10 +9,9 @@ Public Class frmAutoPageNums
 
 #Region "变量定义"
     ''' <summary>
-    ''' The Word instance that every handler works on. Load dereferences it first, so it must be set
-    ''' before the form is shown.
+    ''' The Word instance that every handler works on.
     ''' </summary>
-    Dim wordapp As Word.Application
+    Dim wordapp As Word.Application = Globals.ThisAddIn.Application
     ''' <summary>
     ''' Holds three Word NumberStyle values, one for each numbered section in order. Load fills it
     ''' from the document, and btnSet_Click overwrites it from the three combo boxes before applying
@@ -20,8 +19,8 @@ Public Class frmAutoPageNums
     ''' </summary>
     Dim pagenumStyles(2) As Integer '每个节的页码格式
     ''' <summary>
-    ''' cmdFont_Click writes into this Word font and btnSet_Click copies it onto every numbered
-    ''' footer, so it must refer to a font before either handler runs.
+    ''' Load starts it as a copy of the first section's footer font; cmdFont_Click writes into it and
+    ''' btnSet_Click copies it onto every numbered footer.
     ''' </summary>
     Dim ftSection As Word.Font '页码的字体
 #End Region
@@ -47,6 +46,7 @@ Public Class frmAutoPageNums
         Me.nudEnd2.Maximum = Me.nudEnd1.Maximum
         Me.nudEnd3.Maximum = Me.nudEnd1.Maximum
         Me.nudEnd3.Value = Me.nudEnd1.Maximum
+        ftSection = wordapp.ActiveDocument.Sections(1).Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Range.Font.Duplicate
 
         '获取每个节的页码格式
         Dim i As Integer     '循环变量
@@ -96,17 +96,17 @@ Public Class frmAutoPageNums
             '设置第1节页码格式
             Select Case Me.pagenumStyles(0)
                 ' Maps Word NumberStyle back to a list index; btnSet_Click applies the inverse.
-                ' For example, style 4 selects index 1, and any style not listed falls back to
+                ' For example, style 1 selects index 1, and any style not listed falls back to
                 ' index 0.
                 Case 0 '阿拉伯数字
                     cobStyle1.SelectedIndex = 0
-                Case 4 '大写罗马数字
+                Case 1 '大写罗马数字
                     cobStyle1.SelectedIndex = 1
-                Case 3 '小写罗马数字
+                Case 2 '小写罗马数字
                     cobStyle1.SelectedIndex = 2
-                Case 2 '大写字母
+                Case 3 '大写字母
                     cobStyle1.SelectedIndex = 3
-                Case 1 '小写字母
+                Case 4 '小写字母
                     cobStyle1.SelectedIndex = 4
                 Case 39 '汉字数字
                     cobStyle1.SelectedIndex = 5
@@ -118,13 +118,13 @@ Public Class frmAutoPageNums
             Select Case Me.pagenumStyles(1)
                 Case 0 '阿拉伯数字
                     cobStyle2.SelectedIndex = 0
-                Case 4 '大写罗马数字
+                Case 1 '大写罗马数字
                     cobStyle2.SelectedIndex = 1
-                Case 3 '小写罗马数字
+                Case 2 '小写罗马数字
                     cobStyle2.SelectedIndex = 2
-                Case 2 '大写字母
+                Case 3 '大写字母
                     cobStyle2.SelectedIndex = 3
-                Case 1 '小写字母
+                Case 4 '小写字母
                     cobStyle2.SelectedIndex = 4
                 Case 39 '汉字数字
                     cobStyle2.SelectedIndex = 5
@@ -136,13 +136,13 @@ Public Class frmAutoPageNums
             Select Case Me.pagenumStyles(2)
                 Case 0 '阿拉伯数字
                     cobStyle3.SelectedIndex = 0
-                Case 4 '大写罗马数字
+                Case 1 '大写罗马数字
                     cobStyle3.SelectedIndex = 1
-                Case 3 '小写罗马数字
+                Case 2 '小写罗马数字
                     cobStyle3.SelectedIndex = 2
-                Case 2 '大写字母
+                Case 3 '大写字母
                     cobStyle3.SelectedIndex = 3
-                Case 1 '小写字母
+                Case 4 '小写字母
                     cobStyle3.SelectedIndex = 4
                 Case 39 '汉字数字
                     cobStyle3.SelectedIndex = 5
@@ -154,7 +154,8 @@ Public Class frmAutoPageNums
             Dim k As Integer = 0    '循环变量
             Dim m As Integer '循环变量
             ' Steps through every page and compares the first section index of the range GoTo
-            ' returns with k. For example, with flag True and sections starting on pages 1, 2, 5
+            ' returns with the section k stands for (k runs one ahead of the index when the first
+            ' page is numbered). For example, with flag True and sections starting on pages 1, 2, 5
             ' and 9: page 2 gives k = 2, so nudStart1 = 2; page 5 gives k = 3, so nudEnd1 = 4 and
             ' nudStart2 = 5; page 9 gives nudEnd2 = 8 and nudStart3 = 9.
             For m = 1 To CInt(nudEnd1.Maximum)
@@ -162,7 +163,7 @@ Public Class frmAutoPageNums
                    Word.WdGoToItem.wdGoToPage, _
                    Word.WdGoToDirection.wdGoToNext, _
                    m - 1)
-                If a.Sections.First.Index <> k Then
+                If a.Sections.First.Index <> k - If(flag, 0, 1) Then
                     k = a.Sections.First.Index
                     If Not flag Then '第1页无页码
                         k = k + 1
@@ -386,18 +387,18 @@ Public Class frmAutoPageNums
         End If
 
         ' Maps each list index to a Word NumberStyle; Load applies the inverse. For example, index
-        ' 5 becomes 39 and index 1 becomes 4.
+        ' 5 becomes 39 and index 4 becomes 4.
         Select Case cobStyle1.SelectedIndex
             Case 0
                 Me.pagenumStyles(0) = 0 '阿拉伯数字
             Case 1
-                Me.pagenumStyles(0) = 4 '大写罗马数字
+                Me.pagenumStyles(0) = 1 '大写罗马数字
             Case 2
-                Me.pagenumStyles(0) = 3 '小写罗马数字
+                Me.pagenumStyles(0) = 2 '小写罗马数字
             Case 3
-                Me.pagenumStyles(0) = 2 '大写字母
+                Me.pagenumStyles(0) = 3 '大写字母
             Case 4
-                Me.pagenumStyles(0) = 1 '小写字母
+                Me.pagenumStyles(0) = 4 '小写字母
             Case 5
                 Me.pagenumStyles(0) = 39 '汉字数字
             Case Else
@@ -408,13 +409,13 @@ Public Class frmAutoPageNums
             Case 0
                 Me.pagenumStyles(1) = 0 '阿拉伯数字
             Case 1
-                Me.pagenumStyles(1) = 4 '大写罗马数字
+                Me.pagenumStyles(1) = 1 '大写罗马数字
             Case 2
-                Me.pagenumStyles(1) = 3 '小写罗马数字
+                Me.pagenumStyles(1) = 2 '小写罗马数字
             Case 3
-                Me.pagenumStyles(1) = 2 '大写字母
+                Me.pagenumStyles(1) = 3 '大写字母
             Case 4
-                Me.pagenumStyles(1) = 1 '小写字母
+                Me.pagenumStyles(1) = 4 '小写字母
             Case 5
                 Me.pagenumStyles(1) = 39 '汉字数字
             Case Else
@@ -425,13 +426,13 @@ Public Class frmAutoPageNums
             Case 0
                 Me.pagenumStyles(2) = 0 '阿拉伯数字
             Case 1
-                Me.pagenumStyles(2) = 4 '大写罗马数字
+                Me.pagenumStyles(2) = 1 '大写罗马数字
             Case 2
-                Me.pagenumStyles(2) = 3 '小写罗马数字
+                Me.pagenumStyles(2) = 2 '小写罗马数字
             Case 3
-                Me.pagenumStyles(2) = 2 '大写字母
+                Me.pagenumStyles(2) = 3 '大写字母
             Case 4
-                Me.pagenumStyles(2) = 1 '小写字母
+                Me.pagenumStyles(2) = 4 '小写字母
             Case 5
                 Me.pagenumStyles(2) = 39 '汉字数字
             Case Else

@@ -33,8 +33,8 @@ Public Class frmMaintanceStyle
             cobRepStyle.Items.Clear()
             ' Both boxes get the "无" entry at index 0, ahead of the style names. Every style name
             ' therefore sits one position later in a box than in lstStyles.
-            cobRepStyle.Items.Add(GetLangText("无"))
-            cobFindStyle.Items.Add(GetLangText("无"))
+            cobRepStyle.Items.Add(AddinCommon.CommonModule.GetLocalizedResource("无"))
+            cobFindStyle.Items.Add(AddinCommon.CommonModule.GetLocalizedResource("无"))
             For Each s In lstStyles
                 cobFindStyle.Items.Add(s.Name)
                 cobRepStyle.Items.Add(s.Name)
@@ -44,7 +44,7 @@ Public Class frmMaintanceStyle
                 ' starts on "无".
                 ss = WordApp.Selection.Style
                 cobFindStyle.Text = ss.NameLocal
-                cobRepStyle.Text = GetLangText("无")
+                cobRepStyle.Text = AddinCommon.CommonModule.GetLocalizedResource("无")
                 ' The label keeps the far-east font and the Latin font joined by a full-width
                 ' comma. For example, "宋体，Arial" is later split at that comma into "宋体" and
                 ' "Arial" by the font buttons.
@@ -53,13 +53,13 @@ Public Class frmMaintanceStyle
                 ' The fallback applies only when reading the selection failed before any find
                 ' style was selected.
                 If cobFindStyle.SelectedIndex < 0 And cobFindStyle.Items.Count > 0 Then
-                    cobFindStyle.Text = GetLangText("无")
-                    cobRepStyle.Text = GetLangText("无")
+                    cobFindStyle.Text = AddinCommon.CommonModule.GetLocalizedResource("无")
+                    cobRepStyle.Text = AddinCommon.CommonModule.GetLocalizedResource("无")
                 End If
             End Try
 
         Catch ex As Exception
-            ShowMsg(ex.Message, MsgBoxStyle.Exclamation, GetMsgTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
 
         AddHandler btnOK.Click, AddressOf btnOK_Click
@@ -82,6 +82,46 @@ Public Class frmMaintanceStyle
 
     Private Sub rbtnFont_CheckedChanged(ByVal c As System.Object, ByVal e As System.EventArgs) Handles rbtnFont.CheckedChanged
         gpbFont.Enabled = rbtnFont.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Replaces in the selection, or in the whole document when nothing is selected, as the chosen
+    ''' mode says: the paragraphs of the find style get the replace style, or the characters in the
+    ''' find fonts get the replace fonts.
+    ''' </summary>
+    Private Sub btnOK_Click(ByVal c As System.Object, ByVal e As System.EventArgs)
+        Dim rng As Microsoft.Office.Interop.Word.Range = WordApp.Selection.Range
+        If rng.Start = rng.End Then rng = WordApp.ActiveDocument.Content
+        If rbtnStyle.Checked Then ReplaceStyle(rng) Else ReplaceFont(rng)
+        Me.DialogResult = Windows.Forms.DialogResult.OK
+    End Sub
+
+    '全部替换：整篇文档中的查找样式替换为替换样式
+    Private Sub btnReplaceAll_Click(ByVal c As System.Object, ByVal e As System.EventArgs)
+        ReplaceStyle(WordApp.ActiveDocument.Content)
+    End Sub
+
+    Private Sub ReplaceStyle(ByVal rng As Microsoft.Office.Interop.Word.Range)
+        ' "无" at index 0 names no style, so there is nothing to replace.
+        If cobFindStyle.SelectedIndex < 1 OrElse cobRepStyle.SelectedIndex < 1 Then Exit Sub
+        WordApp.UndoRecord.StartCustomRecord(Me.Text)
+        For Each p As Microsoft.Office.Interop.Word.Paragraph In rng.Paragraphs
+            If p.Style.NameLocal = cobFindStyle.Text Then p.Style = cobRepStyle.Text
+        Next
+        WordApp.UndoRecord.EndCustomRecord()
+    End Sub
+
+    Private Sub ReplaceFont(ByVal rng As Microsoft.Office.Interop.Word.Range)
+        Dim findFont() As String = lblFindFont.Text.Split("，"c)
+        Dim repFont() As String = lblRepFont.Text.Split("，"c)
+        WordApp.UndoRecord.StartCustomRecord(Me.Text)
+        For Each ch As Microsoft.Office.Interop.Word.Range In rng.Characters
+            If ch.Font.NameFarEast = findFont(0) AndAlso ch.Font.Name = findFont(1) Then
+                ch.Font.NameFarEast = repFont(0)
+                ch.Font.Name = repFont(1)
+            End If
+        Next
+        WordApp.UndoRecord.EndCustomRecord()
     End Sub
 
     Private Sub btnFindFont_Click(ByVal c As System.Object, ByVal e As System.EventArgs) Handles btnFindFont.Click

@@ -31,7 +31,7 @@ Partial Public Class pridetoRibbon
     ''' unrecognised Tag reads as not pressed.
     ''' </summary>
     Public Function mnuDisplay_getPressed(ByVal control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        With wordApp
+        With Globals.ThisAddIn.Application
 
             Select Case control.Tag
                 Case rsConstControlNames.mnuDisplayRuler
@@ -64,9 +64,9 @@ Partial Public Class pridetoRibbon
     Public Sub mnuDisplay_Click(ByVal control As Microsoft.Office.Core.IRibbonControl, ByVal value As Boolean)
         ' Screen updates stay off while several view properties change, so the window redraws once
         ' at the end.
-        wordApp.ScreenUpdating = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
 
-        With wordApp
+        With Globals.ThisAddIn.Application
             Select Case control.Tag
                 Case rsConstControlNames.mnuDisplayRuler
                     .ActiveWindow.ActivePane.DisplayRulers = value
@@ -91,16 +91,16 @@ Partial Public Class pridetoRibbon
                     .ActiveDocument.ShowGrammaticalErrors = value
                     .ActiveDocument.ShowSpellingErrors = value
                 Case rsConstControlNames.mnuDisplayBalanceSBCS
-                    wordApp.ActiveDocument.Compatibility(Microsoft.Office.Interop.Word.WdCompatibility.wdDontBalanceSingleByteDoubleByteWidth) = value
+                    Globals.ThisAddIn.Application.ActiveDocument.Compatibility(Microsoft.Office.Interop.Word.WdCompatibility.wdDontBalanceSingleByteDoubleByteWidth) = value
                     ' The two compatibility options are set in opposite directions. This matches
                     ' the getter, where pressed means the first is on and the second is off.
-                    wordApp.ActiveDocument.Compatibility(Microsoft.Office.Interop.Word.WdCompatibility.wdDisableOTKerning) = Not value
+                    Globals.ThisAddIn.Application.ActiveDocument.Compatibility(Microsoft.Office.Interop.Word.WdCompatibility.wdDisableOTKerning) = Not value
             End Select
         End With
         ' Invalidating the control makes the ribbon call mnuDisplay_getPressed again, so the
         ' checkbox shows the state Word actually holds.
         ribbon.InvalidateControl(control.Id)
-        wordApp.ScreenUpdating = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 #End Region
 
@@ -113,34 +113,51 @@ Partial Public Class pridetoRibbon
     End Sub
 
     ''' <summary>
-    ''' The control Id minus the shared prefix names a tab, and that name selects which flag to
-    ''' report. For example, the prefix followed by tabReview returns showPridetoReviewTab, and tabView
-    ''' returns showPridetoTipsTab. Tabs not listed always report True, and the flags start False until
-    ''' something sets them.
+    ''' The control Id minus the shared prefix names a tab, and that name selects the flag that
+    ''' showBuiltInTab keeps for it (the same order as GetBuiltInTabVisible). For example, the prefix
+    ''' followed by tabDeveloper returns isShowHiddenTab. Tabs not listed always report True.
     ''' </summary>
     Public Function GetBuiltInTabSetting(ByVal control As Microsoft.Office.Core.IRibbonControl) As Boolean
         Select Case control.Id.Replace(rsConstControlNames.mnuBuildInTabPrefix, "")
             Case rsConstControlNames.tabInsert
-                Return Me.showPridetoTab
+                Return isShowSmartFmt
             Case rsConstControlNames.tabDraw
-                Return showPridetoDocumentTab
+                Return isShowMathOp
             Case rsConstControlNames.tabDesign
-                Return showPridetoTableTabe
+                Return isShowConvFmt
             Case rsConstControlNames.tabWeb
-                Return showPridetoTypesetTab
+                Return isShowTOCOp
             Case rsConstControlNames.tabMailings
-                Return showPridetoViewTab
+                Return isShowTableOp
             Case rsConstControlNames.tabReview
-                Return showPridetoReviewTab
+                Return isShowUnpackAndPack
             Case rsConstControlNames.tabView
-                Return showPridetoTipsTab
+                Return isShowFileNav
             Case rsConstControlNames.tabDeveloper
-                Return showPridetoDeveloperTab
+                Return isShowHiddenTab
             Case rsConstControlNames.tabAddIns
-                Return showPridetoAddInsTab
+                Return isShowReferOp
             Case Else
                 Return True
         End Select
+    End Function
+
+    ''' <summary>
+    ''' The menu of Word's built-in tabs: Header is the whole menu, one check box for each tab;
+    ''' Content is the check box of the one tab named, or nothing for a name that is no tab.
+    ''' </summary>
+    Private Class MenuItemXml
+        Public Header As String
+        Public Content As String
+    End Class
+
+    Private Shared ReadOnly builtInTabs As String() = {rsConstControlNames.tabInsert, rsConstControlNames.tabDraw, rsConstControlNames.tabDesign, rsConstControlNames.tabWeb, rsConstControlNames.tabMailings, rsConstControlNames.tabReview, rsConstControlNames.tabView, rsConstControlNames.tabDeveloper, rsConstControlNames.tabAddIns}
+
+    Private Function getMenuItem(ByVal tabName As String) As MenuItemXml
+        Dim checkBox = Function(t As String) "<checkBox id=""" & rsConstControlNames.mnuBuildInTabPrefix & t & """ tag=""" & t & """ getLabel=""GetRibbonLabel"" getPressed=""GetBuiltInTabSetting"" onAction=""mnuBuildInTab_Click""/>"
+        Return New MenuItemXml With {
+            .Header = "<menu xmlns=""http://schemas.microsoft.com/office/2009/07/customui"">" & String.Concat(builtInTabs.Select(checkBox)) & "</menu>",
+            .Content = If(builtInTabs.Contains(tabName), checkBox(tabName), "")}
     End Function
 
 #End Region
@@ -173,9 +190,9 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnZoomOnePage_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         '实现页宽
-        wordApp.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageWidth)
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageWidth)
         '实现页宽和单页
-        wordApp.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuOnePage)
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuOnePage)
     End Sub
 
     ''' <summary>
@@ -183,28 +200,28 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnZoomTwoPages_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         '实现页宽
-        wordApp.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageWidth)
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageWidth)
         '实现页宽和双页
-        wordApp.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuTwoPages)
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuTwoPages)
     End Sub
 
     Public Sub btnZoomOptimal_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         ' The custom undo record groups the zoom steps under one named entry, so a single undo
         ' reverses them together.
-        Dim ur As Microsoft.Office.Interop.Word.UndoRecord = wordApp.UndoRecord
-        ur.StartCustomRecord(getRS(rsWordCustomUndoRecords.btnZoomOptimal))
+        Dim ur As Microsoft.Office.Interop.Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
+        ur.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource(rsWordCustomUndoRecords.btnZoomOptimal))
         '实现页宽
-        wordApp.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageWidth)
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageWidth)
 
         ' After the width fit, the Tag picks one extra step. Tags other than the two listed leave
         ' the view at page width.
         Select Case control.Tag
             Case rsConstControlNames.btnZoomFitPageHeight
                 '实现页高
-                wordApp.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageHeight)
+                Globals.ThisAddIn.Application.CommandBars.ExecuteMso(rsWordBuildInCommand.mnuPageHeight)
             Case rsConstControlNames.btnZoomPageWidthAndTextWidth
                 '实现页宽和文字宽
-                wordApp.ActiveWindow.ActivePane.View.Zoom.PageFit = Microsoft.Office.Interop.Word.WdPageFit.wdPageFitTextFit
+                Globals.ThisAddIn.Application.ActiveWindow.ActivePane.View.Zoom.PageFit = Microsoft.Office.Interop.Word.WdPageFit.wdPageFitTextFit
         End Select
 
         ' Ends the undo group opened above, so later edits fall outside it.
@@ -244,21 +261,21 @@ Partial Public Class pridetoRibbon
     Public Sub btnRemoveNumsLine_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         ' Asks for a digit count. Empty input does nothing, and non-numeric input shows a cancel
         ' message.
-        Dim txt As String = showInputBox(getRS(rsConstLRESStrings.BatchDelete), getAppTitle(), 3, -1, -1)
+        Dim txt As String = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredInputBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.BatchDelete), Globals.ThisAddIn.GetMsgTitle(), 3, -1, -1)
         If IsNumeric(txt) Then
             Dim oldForward As Boolean
             Dim oldText As String
             Dim oldWildcards As Boolean
             Dim oldReplacement As String
             Dim oldWrap As Microsoft.Office.Interop.Word.WdFindWrap
-            Dim ur As Microsoft.Office.Interop.Word.UndoRecord = wordApp.UndoRecord
+            Dim ur As Microsoft.Office.Interop.Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
             ' All replacements fall under one named undo entry.
-            ur.StartCustomRecord(getRS(rsWordCustomUndoRecords.btnRemoveNumsLine))
+            ur.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource(rsWordCustomUndoRecords.btnRemoveNumsLine))
             ' The wildcard pattern matches a manual line break followed by at least the entered
             ' number of digits. For example, input 3 gives "^l[0-9]{3,}", which deletes a break
             ' followed by "1234" but leaves a break followed by "12".
             Dim findText As String = "^l[0-9]{" & txt & ",}"
-            With wordApp
+            With Globals.ThisAddIn.Application
                 .Selection.Find.ClearFormatting()
                 .Selection.Find.Replacement.ClearFormatting()
                 With .Selection.Find
@@ -291,7 +308,7 @@ Partial Public Class pridetoRibbon
             End With
             ur.EndCustomRecord()
         ElseIf txt <> "" Then
-            showMsgBox(getRS(rsConstLRESStrings.uMsgCancel), MsgBoxStyle.Exclamation, getAppTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.uMsgCancel), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End If
     End Sub
 
@@ -307,10 +324,10 @@ Partial Public Class pridetoRibbon
         Dim oldWildcards As Boolean
         Dim oldReplacement As String
         Dim oldWrap As Microsoft.Office.Interop.Word.WdFindWrap
-        Dim ur As Microsoft.Office.Interop.Word.UndoRecord = wordApp.UndoRecord
-        ur.StartCustomRecord(getRS(rsWordCustomUndoRecords.btnSetFontItalic))
+        Dim ur As Microsoft.Office.Interop.Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
+        ur.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource(rsWordCustomUndoRecords.btnSetFontItalic))
 
-        With wordApp
+        With Globals.ThisAddIn.Application
             .Selection.Find.ClearFormatting()
             .Selection.Find.Replacement.ClearFormatting()
             .Selection.Find.Replacement.Font.NameAscii = ""
@@ -324,6 +341,7 @@ Partial Public Class pridetoRibbon
                 oldWrap = .Wrap
                 oldWildcards = .MatchWildcards
                 oldMatchByte = .MatchByte
+                oldFormat = .Format
                 ' Wildcards are off, so this text is searched for literally.
                 .Text = "(<<*>>)"
                 .Replacement.Text = ""
@@ -357,8 +375,8 @@ Partial Public Class pridetoRibbon
     Public Sub btnUnicodeToANSI_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         ' Round-trips the selection through the system's default ANSI code page. Characters that
         ' code page cannot represent come back substituted when the text is written back.
-        Dim temp As Byte() = System.Text.Encoding.Default.GetBytes(wordApp.Selection.Text)
-        wordApp.Selection.Text = System.Text.Encoding.Default().GetString(temp)
+        Dim temp As Byte() = System.Text.Encoding.Default.GetBytes(Globals.ThisAddIn.Application.Selection.Text)
+        Globals.ThisAddIn.Application.Selection.Text = System.Text.Encoding.Default().GetString(temp)
     End Sub
 
     Public Sub btnClearRecent_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)

@@ -17,20 +17,20 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnReturnOnRow_Click(control As Office.IRibbonControl)
         ' The whole action runs only when Check returns True; otherwise the click does nothing.
-        If ObfuscatorRuntime.Check(400) Then
+        If StringProtection.StringTable.IsEnabled(400) Then
             Try
-                With ThisAddIn.application
+                With Globals.ThisAddIn.Application
                     ' Alerts and screen updating are off so that creating, saving and closing the
                     ' hidden document shows no prompts or flicker; the Finally block turns both
                     ' back on even when a step throws.
                     .DisplayAlerts = 0
                     .ScreenUpdating = False
 
-                    Dim DOC As Word.Document = ThisAddIn.application.ActiveDocument
+                    Dim DOC As Word.Document = Globals.ThisAddIn.Application.ActiveDocument
                     Dim newfilepath As String = IO.Path.GetTempPath '获取临时文件路径
                     ' The temp file name is fixed, so each run overwrites the file from the
                     ' previous run.
-                    newfilepath = IO.Path.Combine(newfilepath, ObfuscatorRuntime.GetString(51452))
+                    newfilepath = IO.Path.Combine(newfilepath, StringProtection.StringTable.GetString(51452))
                     '------------------------------------
                     .Selection.WholeStory()
                     ' rng1 keeps the original whole-story range, so it can be copied again below
@@ -62,15 +62,14 @@ Partial Public Class pridetoRibbon
                     ' without a save prompt.
                     newdoc.Close(SaveChanges:=False)
 
-                    ' The file is read with the system default ANSI encoding, so non-ASCII text
-                    ' round-trips only where that encoding matches the one used in SaveAs2.
-                    Dim newstr As String = My.Computer.FileSystem.ReadAllText(newfilepath, System.Text.Encoding.Default)
+                    ' The file is read back with the encoding SaveAs2 wrote it in (code page 936).
+                    Dim newstr As String = My.Computer.FileSystem.ReadAllText(newfilepath, System.Text.Encoding.GetEncoding(936))
                     ' Clipboard.SetText throws on an empty string, so an empty document ends in
                     ' the Catch block with no message shown.
                     Clipboard.SetText(newstr)
 
 
-                    MsgBox(ThisAddIn.GetLanguageText(ObfuscatorRuntime.GetString(51486)), MsgBoxStyle.Information, ThisAddIn.GetAppName())
+                    MsgBox(Globals.ThisAddIn.GetLanguageText(StringProtection.StringTable.GetString(51486)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
 
                     ' Puts the selection back on the original range, since WholeStory replaced it.
                     rng1.Select()
@@ -81,7 +80,7 @@ Partial Public Class pridetoRibbon
             Finally
                 ' Runs after success or failure, so Word never stays with alerts or screen
                 ' updating switched off.
-                With ThisAddIn.application
+                With Globals.ThisAddIn.Application
                     .DisplayAlerts = Word.WdAlertLevel.wdAlertsAll
                     .ScreenUpdating = True
                 End With
@@ -94,7 +93,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnEditLinks_Click(ByVal control As Office.IRibbonControl)
 
-        With ThisAddIn.application.Dialogs(Word.WdWordDialog.wdDialogEditLinks)
+        With Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogEditLinks)
 
             .Show()
         End With
@@ -108,7 +107,7 @@ Partial Public Class pridetoRibbon
     Public Function btnEditLinks_getEnabled(ByVal control As Office.IRibbonControl) As Boolean
         Dim isnnd As Boolean = True
         Try
-            Dim mycn As String = ThisAddIn.application.Dialogs(Word.WdWordDialog.wdDialogEditLinks).CommandName
+            Dim mycn As String = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogEditLinks).CommandName
         Catch ex As Exception
             isnnd = False
         End Try
@@ -119,7 +118,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Shared Sub SetEditLinksButtonState()
 
-        ribbon.InvalidateControl(ObfuscatorRuntime.GetString(51514))
+        ribbon.InvalidateControl(StringProtection.StringTable.GetString(51514))
     End Sub
 
     ''' <summary>
@@ -128,7 +127,7 @@ Partial Public Class pridetoRibbon
     ''' everything removed.
     ''' </summary>
     Public Sub btnRemovePage_Click(ByVal control As Office.IRibbonControl)
-        If (ObfuscatorRuntime.Check(404)) Then
+        If (StringProtection.StringTable.IsEnabled(404)) Then
 
             Dim rgdo As Word.Range
             Dim rg As Word.Range = Nothing
@@ -136,18 +135,18 @@ Partial Public Class pridetoRibbon
             Dim delpos As String
             Dim delrg As Word.Range '要删除的区间
 
-            With ThisAddIn.application.UndoRecord
+            With Globals.ThisAddIn.Application.UndoRecord
 
                 ' count is the page total read once from the built-in Pages property, before any
                 ' deletion; every bound check below uses this original total.
-                Dim count As Integer = Integer.Parse(CallByName(ThisAddIn.application.ActiveDocument.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages), ObfuscatorRuntime.GetString(51542), CallType.Get))
+                Dim count As Integer = Integer.Parse(CallByName(Globals.ThisAddIn.Application.ActiveDocument.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages), StringProtection.StringTable.GetString(51542), CallType.Get))
 
                 '获取页码
-                If control.Id = ObfuscatorRuntime.GetString(51556) Then
+                If control.Id = StringProtection.StringTable.GetString(51556) Then
                     ' Opens the undo group that EndCustomRecord closes; an empty or cancelled
                     ' InputBox still opens and closes it.
-                    .StartCustomRecord(ObfuscatorRuntime.GetString(51586))
-                    delpos = InputBox(ThisAddIn.GetLanguageText(ObfuscatorRuntime.GetString(51600)), ThisAddIn.GetAppName(), "") '输入要删除的页码
+                    .StartCustomRecord(StringProtection.StringTable.GetString(51586))
+                    delpos = InputBox(Globals.ThisAddIn.GetLanguageText(StringProtection.StringTable.GetString(51600)), Globals.ThisAddIn.GetMsgTitle(), "") '输入要删除的页码
                     If delpos <> "" Then
 
                         '全角识别半角
@@ -161,7 +160,7 @@ Partial Public Class pridetoRibbon
                         ' ascending order.
                         For a = strs.Length - 1 To 0 Step -1
                             delpos = strs(a) '使用循环将集合中的每一项赋值给全局每页
-                            If delpos.IndexOf(ObfuscatorRuntime.GetString(51624)) >= 0 Then '包含 “-”（链接符）的情况下
+                            If delpos.IndexOf(StringProtection.StringTable.GetString(51624)) >= 0 Then '包含 “-”（链接符）的情况下
                                 Dim str2 As String() = delpos.Split("-") '按“-”分割前后数字
                                 Dim str_start As String = str2(0) '第一个值
                                 ' Only the first and last parts count, so "3-4-6" is taken as 3 to
@@ -173,16 +172,16 @@ Partial Public Class pridetoRibbon
                                 ' start value is not checked.
                                 If IsNumeric(str_end) AndAlso Integer.Parse(str_end) > count Then str_end = count
                                 ' 如果最后一页的页码大于当前最大页码的情况下，页码定义为最大页码。
-                                rg = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=str_start)
+                                rg = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=str_start)
                                 ' The GoTo above moved the selection to the start page. For "3-5"
                                 ' with 10 pages, the end point is the start of page 6; when the
                                 ' range reaches the last page, it is the end of the document
                                 ' instead.
                                 If Integer.Parse(str_end) < count Then '最后一页，小于最大页码的情况
-                                    rgdo = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=(Integer.Parse(str_end) + 1).ToString) '标记删除文字区间
+                                    rgdo = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=(Integer.Parse(str_end) + 1).ToString) '标记删除文字区间
                                 Else  '如果最后一页等于当前最大页码的情况下，将删除区间的终点设为doc的最后,标记删除文字区间
-                                    ThisAddIn.application.Selection.EndKey(Unit:=Word.WdUnits.wdStory)
-                                    rgdo = ThisAddIn.application.Selection.Range
+                                    Globals.ThisAddIn.Application.Selection.EndKey(Unit:=Word.WdUnits.wdStory)
+                                    rgdo = Globals.ThisAddIn.Application.Selection.Range
                                 End If
 
                                 ' The range stops one character before the next page; the
@@ -191,15 +190,15 @@ Partial Public Class pridetoRibbon
                                 ' onto the deleted spot.
                                 If rg.Start < rgdo.Start And Integer.Parse(str_end) < count Then
                                     '删除文本，   开始页 - 结束页的情况
-                                    delrg = ThisAddIn.application.ActiveDocument.Range(rg.Start, rgdo.Start - 1)
+                                    delrg = Globals.ThisAddIn.Application.ActiveDocument.Range(rg.Start, rgdo.Start - 1)
                                     Try
                                         delrg.Delete()
                                     Catch ex As Exception
                                     End Try
-                                    ThisAddIn.application.Selection.TypeBackspace()
+                                    Globals.ThisAddIn.Application.Selection.TypeBackspace()
                                 Else
                                     '删除文本，结束页  >= 总页数的情况
-                                    delrg = ThisAddIn.application.ActiveDocument.Range(rg.Start, rgdo.End)
+                                    delrg = Globals.ThisAddIn.Application.ActiveDocument.Range(rg.Start, rgdo.End)
                                     ' A range ending on the last page is deleted up to the end of
                                     ' the document; the extra backspace removes the break left
                                     ' before the deleted text.
@@ -207,9 +206,9 @@ Partial Public Class pridetoRibbon
                                         delrg.Delete() '删除从起始页到最后一页的文字
                                     Catch ex As Exception
                                     End Try
-                                    ThisAddIn.application.Selection.TypeBackspace()
+                                    Globals.ThisAddIn.Application.Selection.TypeBackspace()
                                     If Integer.Parse(str_end) >= count Then '结束页码大于等于总页数的情况
-                                        ThisAddIn.application.Selection.TypeBackspace() '删除文字后，删除多余的换行
+                                        Globals.ThisAddIn.Application.Selection.TypeBackspace() '删除文字后，删除多余的换行
                                     End If
                                 End If
                             Else '如果是一次只删除一页的情况
@@ -217,41 +216,41 @@ Partial Public Class pridetoRibbon
                                 ' Integer.Parse is applied to this item below; a non-numeric item,
                                 ' such as the empty one from "3,,5", throws, and that exception is
                                 ' not caught in this method.
-                                rg = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=delpos)
+                                rg = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=delpos)
                                 '定位删除行
                                 If Integer.Parse(delpos) < count Then '如果要删除的页码小于最大页码的情况
                                     ' The end point is the start of the next page, giving the same
                                     ' one-character-short delete and backspace as in the range
                                     ' case.
-                                    rgdo = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=(Integer.Parse(delpos) + 1).ToString)
+                                    rgdo = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=(Integer.Parse(delpos) + 1).ToString)
                                     '标记删除文字区间的终点为下一页的开始
                                 Else '如果要删除的页码大于等于最大页码的情况下
                                     ' For the last page, or a number beyond it, the end point is
                                     ' the end of the document.
-                                    ThisAddIn.application.Selection.EndKey(Unit:=Word.WdUnits.wdStory)
-                                    rgdo = ThisAddIn.application.Selection.Range
+                                    Globals.ThisAddIn.Application.Selection.EndKey(Unit:=Word.WdUnits.wdStory)
+                                    rgdo = Globals.ThisAddIn.Application.Selection.Range
                                 End If
 
                                 If rg.Start < rgdo.Start And Integer.Parse(delpos) < count Then
                                     '删除文本，要删除的页码小于最大页码的情况
-                                    delrg = ThisAddIn.application.ActiveDocument.Range(rg.Start, rgdo.Start - 1)
+                                    delrg = Globals.ThisAddIn.Application.ActiveDocument.Range(rg.Start, rgdo.Start - 1)
                                     Try
                                         delrg.Delete()
                                     Catch ex As Exception
                                     End Try
-                                    ThisAddIn.application.Selection.TypeBackspace()
+                                    Globals.ThisAddIn.Application.Selection.TypeBackspace()
                                 Else
                                     '删除文本，要删除的页码大于等于最大页码的情况下
-                                    delrg = ThisAddIn.application.ActiveDocument.Range(rg.Start, rgdo.End)
+                                    delrg = Globals.ThisAddIn.Application.ActiveDocument.Range(rg.Start, rgdo.End)
                                     Try
                                         delrg.Delete() '删除从delpos页到最后页的所有文字
                                     Catch ex As Exception
                                     End Try
-                                    ThisAddIn.application.Selection.TypeBackspace()
+                                    Globals.ThisAddIn.Application.Selection.TypeBackspace()
                                     ' The second backspace runs only when the deleted page was the
                                     ' last one.
                                     If Integer.Parse(delpos) >= count Then  '要删除的页码大于等于最大页码的情况下，删除文本后，删除最后多余的换行
-                                        ThisAddIn.application.Selection.TypeBackspace()
+                                        Globals.ThisAddIn.Application.Selection.TypeBackspace()
                                     End If
                                 End If
 
@@ -261,48 +260,48 @@ Partial Public Class pridetoRibbon
                 Else
                     ' Current-page mode: the page number is taken from the active end of the
                     ' selection.
-                    .StartCustomRecord(ObfuscatorRuntime.GetString(51630)) '当前页
-                    Dim pnum As Integer = ThisAddIn.application.Selection(Word.WdInformation.wdActiveEndPageNumber)
+                    .StartCustomRecord(StringProtection.StringTable.GetString(51630)) '当前页
+                    Dim pnum As Integer = Globals.ThisAddIn.Application.Selection.Information(Word.WdInformation.wdActiveEndPageNumber)
                     If pnum = 1 Then
-                        rg = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToPrevious, Count:=1)
+                        rg = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToPrevious, Count:=1)
                     Else
                         ' Going back one page and forward one again puts the selection at the
                         ' start of the current page; on page 1 only the backward GoTo is made and
                         ' its range is used as the start.
-                        ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToPrevious, Count:=1)
-                        rg = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Count:=1)
+                        Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToPrevious, Count:=1)
+                        rg = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Count:=1)
                     End If
 
                     '当前页码小于总页数的情况
                     If pnum < count Then
                         ' The end point is the start of the next page, or the end of the document
                         ' when pnum is the last page, matching the typed-page branches.
-                        rgdo = ThisAddIn.application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Count:=1)
+                        rgdo = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Count:=1)
                     Else
                         '当前页为最后一页的情况，删除区间的终点设为文档末尾
-                        ThisAddIn.application.Selection.EndKey(Unit:=Word.WdUnits.wdStory)
-                        rgdo = ThisAddIn.application.Selection.Range
+                        Globals.ThisAddIn.Application.Selection.EndKey(Unit:=Word.WdUnits.wdStory)
+                        rgdo = Globals.ThisAddIn.Application.Selection.Range
                     End If
 
 
                     If rg.Start < rgdo.Start And pnum < count Then
                         '删除文本，当前页小于总页数的情况
-                        delrg = ThisAddIn.application.ActiveDocument.Range(rg.Start, rgdo.Start - 1)
+                        delrg = Globals.ThisAddIn.Application.ActiveDocument.Range(rg.Start, rgdo.Start - 1)
                         Try
                             delrg.Delete()
                         Catch ex As Exception
                         End Try
-                        ThisAddIn.application.Selection.TypeBackspace()
+                        Globals.ThisAddIn.Application.Selection.TypeBackspace()
                     Else
                         '删除文本，当前页大于等于总页数的情况
-                        delrg = ThisAddIn.application.ActiveDocument.Range(rg.Start, rgdo.End)
+                        delrg = Globals.ThisAddIn.Application.ActiveDocument.Range(rg.Start, rgdo.End)
                         Try
                             delrg.Delete() '删除从最后一页的开始到结束之间的所有文字
                         Catch ex As Exception
                         End Try
-                        ThisAddIn.application.Selection.TypeBackspace()
+                        Globals.ThisAddIn.Application.Selection.TypeBackspace()
                         If pnum >= count Then '当前页大于等于总页数的情况
-                            ThisAddIn.application.Selection.TypeBackspace()     '删除最后一页剩下的的空行
+                            Globals.ThisAddIn.Application.Selection.TypeBackspace()     '删除最后一页剩下的的空行
                         End If
                     End If
                 End If
@@ -321,7 +320,7 @@ Partial Public Class pridetoRibbon
     ''' second copy.
     ''' </summary>
     Public Sub btnYearNumChange_Click(ByVal control As Office.IRibbonControl)
-        If ThisAddIn.IsFormClosed(Me._yearChangefm) Then
+        If Globals.ThisAddIn.IsFormClosed(Me._yearChangefm) Then
             Me._yearChangefm = New frmYearNumChange()
         End If
         _yearChangefm.Show()
@@ -333,7 +332,7 @@ Partial Public Class pridetoRibbon
     ''' can be open at once.
     ''' </summary>
     Public Sub btnSplitAnyPage_Click(ByVal control As Office.IRibbonControl)
-        If ThisAddIn.IsFormClosed(Me._splitpagefm) Then
+        If Globals.ThisAddIn.IsFormClosed(Me._splitpagefm) Then
             Me._splitpagefm = New frmSplitPage()
         End If
 

@@ -52,6 +52,23 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Dim eNriqWU049 As String
 
+    '开发时隐藏：开发时的开关，发布时关闭
+    Private Const 开发时隐藏 As Boolean = False
+
+    '本插件设置在注册表中的根路径
+    Private ReadOnly Property aAppRegRootPath As String
+        Get
+            Return "HKEY_CURRENT_USER\software\" & My.Application.Info.CompanyName & "\zaltavel\setting"
+        End Get
+    End Property
+
+    '字底纹按钮的图片：最近一次选中的底纹控件的图片
+    Private ReadOnly Property aBtnSetStyleShadingImg As String
+        Get
+            Return eNriqWU049
+        End Get
+    End Property
+
 #Region "字底纹"
     ''' <summary>
     ''' Toggle handler shared by several controls. The control Id and the remembered Id choose
@@ -84,18 +101,18 @@ Partial Public Class pridetoRibbon
 
         ' Everything between StartCustomRecord here and EndCustomRecord at the end of the method
         ' is undone as a single step, so both branches must open the record before editing.
-        Dim urCustom As UndoRecord = app.UndoRecord
+        Dim urCustom As UndoRecord = Globals.ThisAddIn.Application.UndoRecord
 
         If imageFlag = 0 Then
-            urCustom.StartCustomRecord(aBtnStartCustom1("设置字底纹与边框"))
+            urCustom.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("设置字底纹与边框"))
 
             If value Then
 
                 ' Indents are set both in points (2 cm) and in character units (4) on every
                 ' selected paragraph.
-                With app.Selection.ParagraphFormat
-                    .LeftIndent = app.CentimetersToPoints(2)
-                    .RightIndent = app.CentimetersToPoints(2)
+                With Globals.ThisAddIn.Application.Selection.ParagraphFormat
+                    .LeftIndent = Globals.ThisAddIn.Application.CentimetersToPoints(2)
+                    .RightIndent = Globals.ThisAddIn.Application.CentimetersToPoints(2)
                     .CharacterUnitLeftIndent = 4
                     .CharacterUnitRightIndent = 4
 
@@ -161,18 +178,18 @@ Partial Public Class pridetoRibbon
                 ' The old spacing is captured before it is overwritten, so removal can put it
                 ' back. Only the first paragraph's space before and the last paragraph's space
                 ' after are changed; Paragraphs(Count) is the last paragraph.
-                V0kOjDXxaO = app.Selection.Paragraphs(1).LineUnitBefore
-                a1qi0E9u4U = app.Selection.Paragraphs(1).SpaceBefore
-                app.Selection.Paragraphs(1).LineUnitBefore = 1
-                CfFOUg8X7q = app.Selection.Paragraphs(app.Selection.Paragraphs.Count).LineUnitAfter
-                tOxiZcjYao = app.Selection.Paragraphs(app.Selection.Paragraphs.Count).SpaceAfter
-                app.Selection.Paragraphs(app.Selection.Paragraphs.Count).LineUnitAfter = 0.5
+                V0kOjDXxaO = Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore
+                a1qi0E9u4U = Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore
+                Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = 1
+                CfFOUg8X7q = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter
+                tOxiZcjYao = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter
+                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = 0.5
 
             Else
 
                 ' Removal clears all five borders, zeroes both kinds of indent and drops the
                 ' texture, whatever colour was used.
-                With app.Selection.ParagraphFormat
+                With Globals.ThisAddIn.Application.Selection.ParagraphFormat
 
                     .Borders(Word.WdBorderType.wdBorderLeft).LineStyle = Word.WdLineStyle.wdLineStyleNone
                     .Borders(Word.WdBorderType.wdBorderRight).LineStyle = Word.WdLineStyle.wdLineStyleNone
@@ -182,8 +199,8 @@ Partial Public Class pridetoRibbon
 
                     .CharacterUnitLeftIndent = 0
                     .CharacterUnitRightIndent = 0
-                    .LeftIndent = app.CentimetersToPoints(0)
-                    .RightIndent = app.CentimetersToPoints(0)
+                    .LeftIndent = Globals.ThisAddIn.Application.CentimetersToPoints(0)
+                    .RightIndent = Globals.ThisAddIn.Application.CentimetersToPoints(0)
 
                     With .Shading
                         .Texture = Word.WdTextureIndex.wdTextureNone
@@ -196,11 +213,11 @@ Partial Public Class pridetoRibbon
                 ' The values written back are those saved by the most recent apply in either
                 ' handler. If no apply has run, the fields still hold their defaults.
                 ' FirstLineIndent of the first paragraph is also reset to 0.
-                app.Selection.Paragraphs(1).LineUnitBefore = V0kOjDXxaO
-                app.Selection.Paragraphs(1).FirstLineIndent = app.CentimetersToPoints(0)
-                app.Selection.Paragraphs(1).SpaceBefore = a1qi0E9u4U
-                app.Selection.Paragraphs(app.Selection.Paragraphs.Count).LineUnitAfter = CfFOUg8X7q
-                app.Selection.Paragraphs(app.Selection.Paragraphs.Count).SpaceAfter = tOxiZcjYao
+                Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = V0kOjDXxaO
+                Globals.ThisAddIn.Application.Selection.Paragraphs(1).FirstLineIndent = Globals.ThisAddIn.Application.CentimetersToPoints(0)
+                Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore = a1qi0E9u4U
+                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = CfFOUg8X7q
+                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter = tOxiZcjYao
 
             End If
 
@@ -212,8 +229,8 @@ Partial Public Class pridetoRibbon
             ' The image branch changes no paragraph formatting. It only runs the
             ' "ShowFormatRibbonTab" command and updates srcibC1cOS, though it still opens and
             ' closes an undo record.
-            urCustom.StartCustomRecord(aBtnStartCustom1("设置字底色图"))
-            app.CommandBars.ExecuteMso("ShowFormatRibbonTab")
+            urCustom.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("设置字底色图"))
+            Globals.ThisAddIn.Application.CommandBars.ExecuteMso("ShowFormatRibbonTab")
             SetCharShadingPress2(value)
 
         End If
@@ -234,17 +251,17 @@ Partial Public Class pridetoRibbon
         ' FromOle and ToOle convert between the integer form stored in the field and a
         ' System.Drawing.Color, so the dialog opens on the colour last used.
         dlg.Color = ColorTranslator.FromOle(CInt(F9diORPYwu))
-        If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             F9diORPYwu = ColorTranslator.ToOle(dlg.Color)
 
-            Dim urCustom As UndoRecord = app.UndoRecord
+            Dim urCustom As UndoRecord = Globals.ThisAddIn.Application.UndoRecord
 
-            urCustom.StartCustomRecord(aBtnStartCustom1("设置段落边框底纹"))
+            urCustom.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("设置段落边框底纹"))
 
-            With app.Selection.ParagraphFormat
+            With Globals.ThisAddIn.Application.Selection.ParagraphFormat
 
-                .LeftIndent = app.CentimetersToPoints(2)
-                .RightIndent = app.CentimetersToPoints(2)
+                .LeftIndent = Globals.ThisAddIn.Application.CentimetersToPoints(2)
+                .RightIndent = Globals.ThisAddIn.Application.CentimetersToPoints(2)
                 .CharacterUnitLeftIndent = 4
                 .CharacterUnitRightIndent = 4
 
@@ -302,12 +319,12 @@ Partial Public Class pridetoRibbon
 
             ' This overwrites the saved spacing again, so a later removal restores what was
             ' captured here rather than from an earlier toggle.
-            V0kOjDXxaO = app.Selection.Paragraphs(1).LineUnitBefore
-            a1qi0E9u4U = app.Selection.Paragraphs(1).SpaceBefore
-            app.Selection.Paragraphs(1).LineUnitBefore = 1
-            CfFOUg8X7q = app.Selection.Paragraphs(app.Selection.Paragraphs.Count).LineUnitAfter
-            tOxiZcjYao = app.Selection.Paragraphs(app.Selection.Paragraphs.Count).SpaceAfter
-            app.Selection.Paragraphs(app.Selection.Paragraphs.Count).LineUnitAfter = 0.5
+            V0kOjDXxaO = Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore
+            a1qi0E9u4U = Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore
+            Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = 1
+            CfFOUg8X7q = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter
+            tOxiZcjYao = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter
+            Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = 0.5
 
             SetCharShadingPress(True)
 
@@ -380,20 +397,20 @@ Partial Public Class pridetoRibbon
         ' unchanged.
         Select Case CInt(My.Computer.Registry.GetValue(aAppRegRootPath, "所见样式列表", 1))
             Case 0
-                app.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterFormattingRecommended
+                Globals.ThisAddIn.Application.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterFormattingRecommended
             Case 1
-                app.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterStylesInUse
+                Globals.ThisAddIn.Application.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterStylesInUse
             Case 2
-                app.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterStylesAvailable
+                Globals.ThisAddIn.Application.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterStylesAvailable
             Case 3
-                app.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterStylesAll
+                Globals.ThisAddIn.Application.ActiveDocument.FormattingShowFilter = Word.WdShowFilter.wdShowFilterStylesAll
         End Select
 
         ' The filter is set on the active document before the styles pane is opened, and the two
-        ' StylePaneHelper calls run after it opens.
-        app.CommandBars.ExecuteMso("ApplyStyles")
-        StylePaneHelper.PrepareStylePane()
-        StylePaneHelper.ApplyStylePaneLayout()
+        ' TaskPaneHelper calls run after it opens.
+        Globals.ThisAddIn.Application.CommandBars.ExecuteMso("ApplyStyles")
+        N7LIZXeTI8XqQWP2EV.TaskPaneHelper.ToggleFormattingPaneOption()
+        N7LIZXeTI8XqQWP2EV.TaskPaneHelper.ClickFormattingPaneButton()
     End Sub
 
 End Class

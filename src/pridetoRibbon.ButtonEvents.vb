@@ -17,16 +17,15 @@ Partial Public Class pridetoRibbon
     ''' writes the result back over the selection, all inside one custom undo record.
     ''' </summary>
     Public Sub btnClearSymbo_Click(ByVal control As Office.IRibbonControl)
-        ' Returns at once when CheckFunctionFlag(252) is True.
-        If CheckFunctionFlag(252) = True Then Exit Sub
+        If StringProtection.StringTable.IsEnabled(252) = False Then Exit Sub
         Dim strData As String = ""
         ' A collapsed selection (Start equal to End) has no text to strip, so nothing happens and
         ' no undo record is opened.
-        If WordApp.Selection.Start = WordApp.Selection.End Then
+        If Globals.ThisAddIn.Application.Selection.Start = Globals.ThisAddIn.Application.Selection.End Then
         Else
-            With WordApp.UndoRecord
-                .StartCustomRecord(GetUndoRecordName(""))
-                strData = WordApp.Selection.Text
+            With Globals.ThisAddIn.Application.UndoRecord
+                .StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource(""))
+                strData = Globals.ThisAddIn.Application.Selection.Text
                 strData = Replace(strData, "（", "")
                 strData = Replace(strData, "）", "")
                 ' Some characters are given by numeric code and others as literals; both forms go
@@ -52,7 +51,7 @@ Partial Public Class pridetoRibbon
                 strData = Replace(strData, Convert.ToChar(8221), "")
                 ' Setting Selection.Text replaces the whole selected range with the stripped
                 ' string, so character formatting inside the selection is not kept per character.
-                WordApp.Selection.Text = strData
+                Globals.ThisAddIn.Application.Selection.Text = strData
                 .EndCustomRecord()
             End With
         End If
@@ -69,16 +68,14 @@ Partial Public Class pridetoRibbon
     ''' alignment, bottom cell alignment, and the image "image_background|RightBottom".
     ''' </summary>
     Public Sub glyAlign_Click(ByVal control As Office.IRibbonControl, ByVal id As String, ByVal index As Integer)
-        ' This handler returns when CheckFunctionFlag(260) is False, which is the reverse of the
-        ' test in btnClearSymbo_Click.
-        If CheckFunctionFlag(260) = False Then Exit Sub
-        With WordApp.UndoRecord
-            .StartCustomRecord(GetUndoRecordName(""))
+        If StringProtection.StringTable.IsEnabled(260) = False Then Exit Sub
+        With Globals.ThisAddIn.Application.UndoRecord
+            .StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource(""))
             ' Any error from either assignment is swallowed. Paragraph alignment is set before
             ' cell alignment, so it stays applied if the Cells assignment fails, and Finally
             ' always closes the undo record.
             Try
-                With WordApp.Selection
+                With Globals.ThisAddIn.Application.Selection
                     hAKO6Ornrt = "image_background|" & id.Replace("word_alignment_", "")
                     Select Case id.Replace("word_alignment_", "")
                         Case "LeftTop"
@@ -135,24 +132,23 @@ Partial Public Class pridetoRibbon
     ''' remaining characters one by one and applies the same dialog settings to each.
     ''' </summary>
     Public Sub btnAddSymbolText_Click(ByVal control As Office.IRibbonControl)
-        If CheckFunctionFlag(264) = False Then Exit Sub
+        If StringProtection.StringTable.IsEnabled(264) = False Then Exit Sub
         Call Application.DoEvents()
         ' Errors are skipped from here on, so the undo record is still ended and screen updating
         ' is still restored when any step fails.
         On Error Resume Next
-        With WordApp
+        With Globals.ThisAddIn.Application
             .ScreenUpdating = False
 
-            With WordApp.UndoRecord
-                ' The undo record is named with the document language ID instead of
-                ' GetUndoRecordName.
-                .StartCustomRecord(WordApp.LanguageSettings.LanguageID(Word.WdLanguageSettingsType.wdLanguageSettingsDocument))
+            With Globals.ThisAddIn.Application.UndoRecord
+                ' The undo record is named with the UI language ID instead of a resource text.
+                .StartCustomRecord(Globals.ThisAddIn.Application.LanguageSettings.LanguageID(Office.MsoAppLanguageID.msoLanguageIDUI))
                 ' The original range is saved before the selection is narrowed to one character,
                 ' because its character count sets how many steps the loop takes.
-                Dim rngSel As Word.Range = WordApp.Selection.Range
-                Dim dlgBox1 As Word.Dialog
-                dlgBox1 = WordApp.Dialogs(Word.WdWordDialog.wdDialogFormatEncloseCharacters)
-                WordApp.Selection.Characters(1).Select()
+                Dim rngSel As Word.Range = Globals.ThisAddIn.Application.Selection.Range
+                Dim dlgBox1 As Object
+                dlgBox1 = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogFormatEncloseCharacters)
+                Globals.ThisAddIn.Application.Selection.Characters(1).Select()
                 ' Show applies the dialog to the first character only. Option and Option2 are then
                 ' read back so the same settings can be reused for the rest.
                 dlgBox1.Show()
@@ -160,29 +156,29 @@ Partial Public Class pridetoRibbon
                 Dim iOpt2 As Integer = dlgBox1.Option2
                 Dim iStart As Integer
                 Dim strName As String
-                WordApp.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
+                Globals.ThisAddIn.Application.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
                 ' The upper bound is read once when the loop starts, so characters the loop
                 ' changes do not alter the number of steps.
                 For i As Integer = 2 To rngSel.Characters.Count
-                    If WordApp.Selection.Range.Characters(1).Fields.Count > 0 Then
+                    If Globals.ThisAddIn.Application.Selection.Range.Characters(1).Fields.Count > 0 Then
                         ' When a character already carries a field, its field code text is cut
                         ' down to the part after the first double quote. With a code 10 characters
                         ' long and a quote at position 3, iStart is 4 and Mid takes 6 characters
                         ' (positions 4 to 9), so the last character is left out.
-                        strName = WordApp.Selection.Range.Characters(1).Fields(1).Code.Text
+                        strName = Globals.ThisAddIn.Application.Selection.Range.Characters(1).Fields(1).Code.Text
                         iStart = InStr(strName, Chr(34)) + 1
                         strName = Mid$(strName, _
                         InStr(strName, Chr(34)) + 1, Len(strName) - iStart)
-                        WordApp.Selection.Range.Characters(1).Text = strName
-                        WordApp.Selection.Range.Characters(1).Select()
+                        Globals.ThisAddIn.Application.Selection.Range.Characters(1).Text = strName
+                        Globals.ThisAddIn.Application.Selection.Range.Characters(1).Select()
                     End If
                     ' Execute applies the stored settings to the current character only when
                     ' Option2 is nonzero.
                     If iOpt2 Then dlgBox1.Execute()
                     ' The selection does not move past the last character of the original range.
-                    If i < rngSel.Characters.Count Then WordApp.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
+                    If i < rngSel.Characters.Count Then Globals.ThisAddIn.Application.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
                 Next
-                WordApp.ScreenUpdating = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 .EndCustomRecord()
             End With
         End With
@@ -194,6 +190,25 @@ Partial Public Class pridetoRibbon
         AdjustParagraph()
     End Sub
 
+    ''' <summary>
+    ''' Adjusts the selected paragraphs to the usual body layout in one undo record: no left or right
+    ''' indent, a first-line indent of two characters and justified alignment.
+    ''' </summary>
+    Private Sub AdjustParagraph()
+        With Globals.ThisAddIn.Application
+            .UndoRecord.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("段落调整"))
+            With .Selection.ParagraphFormat
+                .LeftIndent = 0
+                .RightIndent = 0
+                .CharacterUnitLeftIndent = 0
+                .CharacterUnitRightIndent = 0
+                .CharacterUnitFirstLineIndent = 2
+                .Alignment = Word.WdParagraphAlignment.wdAlignParagraphJustify
+            End With
+            .UndoRecord.EndCustomRecord()
+        End With
+    End Sub
+
 #End Region
 
 
@@ -203,13 +218,12 @@ Partial Public Class pridetoRibbon
     ''' before the first paragraph and half a line after the last.
     ''' </summary>
     Public Sub btnMyBullet_Click(ByVal control As Office.IRibbonControl)
-        ' Returns when CheckFunctionFlag(268) is True.
-        If CheckFunctionFlag(268) = True Then Exit Sub
+        If StringProtection.StringTable.IsEnabled(268) = False Then Exit Sub
         On Error Resume Next
         Application.DoEvents()
-        With WordApp
-            Dim myUndo As Microsoft.Office.Interop.Word.UndoRecord = WordApp.UndoRecord
-            myUndo.StartCustomRecord(WordApp.LanguageSettings.LanguageID(Word.WdLanguageSettingsType.wdLanguageSettingsDocument))
+        With Globals.ThisAddIn.Application
+            Dim myUndo As Microsoft.Office.Interop.Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
+            myUndo.StartCustomRecord(Globals.ThisAddIn.Application.LanguageSettings.LanguageID(Office.MsoAppLanguageID.msoLanguageIDUI))
             ' An empty selection skips all formatting, but the undo record is still opened and
             ' closed.
             If Len(.Selection.Range.Text) > 0 Then
@@ -251,10 +265,24 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnAlignPhoto_Click(ByVal control As Office.IRibbonControl)
         System.Windows.Forms.Application.DoEvents()
-        With WordApp
+        With Globals.ThisAddIn.Application
             .ScreenUpdating = False
             Call AlignPhotoCenter(control.Tag)
             .ScreenUpdating = True
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Centres the paragraphs that hold inline pictures, in one undo record: those in the selection
+    ''' when the Tag is "Selection", otherwise those of the whole document.
+    ''' </summary>
+    Private Sub AlignPhotoCenter(ByVal scope As String)
+        With Globals.ThisAddIn.Application
+            .UndoRecord.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("图片居中"))
+            For Each shp As Word.InlineShape In If(scope = "Selection", .Selection.InlineShapes, .ActiveDocument.InlineShapes)
+                shp.Range.ParagraphFormat.Alignment = Word.WdParagraphAlignment.wdAlignParagraphCenter
+            Next
+            .UndoRecord.EndCustomRecord()
         End With
     End Sub
     ''' <summary>
@@ -262,7 +290,7 @@ Partial Public Class pridetoRibbon
     ''' inside one undo record.
     ''' </summary>
     Public Sub btnZoomPhoto_Click(ByVal control As Office.IRibbonControl)
-        If CheckFunctionFlag(272) = True Then Exit Sub
+        If StringProtection.StringTable.IsEnabled(272) = False Then Exit Sub
 
         System.Windows.Forms.Application.DoEvents()
         On Error Resume Next
@@ -275,11 +303,11 @@ Partial Public Class pridetoRibbon
         FileEncryptionDialog.StartPage = 1
         ' The dialog's default page range runs from 1 to the page count of the first pane in the
         ' active window.
-        FileEncryptionDialog.EndPage = WordApp.ActiveDocument.ActiveWindow.Panes(1).Pages.Count
+        FileEncryptionDialog.EndPage = Globals.ThisAddIn.Application.ActiveDocument.ActiveWindow.Panes(1).Pages.Count
         If FileEncryptionDialog.ShowDialog = DialogResult.OK Then
-            With WordApp.UndoRecord
-                .StartCustomRecord(WordApp.LanguageSettings.LanguageID(Word.WdLanguageSettingsType.wdLanguageSettingsDocument))
-                With WordApp
+            With Globals.ThisAddIn.Application.UndoRecord
+                .StartCustomRecord(Globals.ThisAddIn.Application.LanguageSettings.LanguageID(Office.MsoAppLanguageID.msoLanguageIDUI))
+                With Globals.ThisAddIn.Application
                     .ScreenUpdating = False
                     Dim oImgShapes As Word.InlineShapes
 
@@ -290,14 +318,14 @@ Partial Public Class pridetoRibbon
                     intZoomHeight = FileEncryptionDialog.ZoomHeight
                     intZoomWidth = FileEncryptionDialog.ZoomWidth
                     'lngType 0：活动文档 
-                    'lngType 1：书签内 
+                    'lngType 1：当前页（书签 \Page）
                     'lngType 2:指定页 
                     Select Case FileEncryptionDialog.PageType
                         Case 0
                             oImgShapes = .ActiveDocument.InlineShapes
                         Case 1
-                            ' Scope 1 takes only the pictures inside the bookmark named "Content".
-                            .Selection.GoTo(What:=Word.WdGoToItem.wdGoToBookmark, Name:="Content")
+                            ' Scope 1 takes only the pictures on the current page (Word's \Page bookmark).
+                            .Selection.GoTo(What:=Word.WdGoToItem.wdGoToBookmark, Name:="\Page")
                             oImgShapes = .Selection.InlineShapes
                         Case 2
                             Dim lngStart As Integer
@@ -315,15 +343,16 @@ Partial Public Class pridetoRibbon
                     For Each oImgShape In oImgShapes
                         ' LockAspectRatio is set from the checkbox before the height and width are
                         ' assigned.
-                        oImgShape.LockAspectRatio = FileEncryptionDialog.cbxMainTitle.Checked
+                        oImgShape.LockAspectRatio = FileEncryptionDialog.chbLock.Checked
                         ' The / operator does floating-point division, so 50 gives a factor of
-                        ' 0.5: a 200 pt high picture becomes 100 pt high.
+                        ' 0.5: a 200 pt high picture becomes 100 pt high. With the aspect ratio
+                        ' locked, the new height already scales the width.
                         oImgShape.Height = oImgShape.Height * (intZoomHeight / 100)
-                        oImgShape.Width = oImgShape.Width * (intZoomWidth / 100)
+                        If Not oImgShape.LockAspectRatio Then oImgShape.Width = oImgShape.Width * (intZoomWidth / 100)
                     Next
                 End With
                 .EndCustomRecord()
-                WordApp.ScreenUpdating = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End With
         End If
 
@@ -336,7 +365,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnAlignMiddle_Click(ByVal control As Office.IRibbonControl)
         Try
-            With WordApp.Selection
+            With Globals.ThisAddIn.Application.Selection
                 .Cells.VerticalAlignment = Word.WdCellVerticalAlignment.wdCellAlignVerticalCenter
             End With
         Catch ex As Exception
@@ -350,7 +379,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnAlignCenter_Click(ByVal control As Office.IRibbonControl)
         Try
-            With WordApp.Selection
+            With Globals.ThisAddIn.Application.Selection
                 .ParagraphFormat.Alignment = Word.WdParagraphAlignment.wdAlignParagraphCenter
             End With
         Catch ex As Exception
@@ -372,7 +401,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnShowAutoCorrect_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         Call Application.DoEvents()
-        Dim oDialog As Word.Dialog = WordApp.Dialogs(Word.WdWordDialog.wdDialogToolsAutoCorrect)
+        Dim oDialog As Word.Dialog = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogToolsAutoCorrect)
         oDialog.Show()
     End Sub
 
