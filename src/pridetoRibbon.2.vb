@@ -7,11 +7,6 @@ Imports Dialogs
 Partial Public Class pridetoRibbon
     Implements IRibbonExtensibility
 
-    ''' <summary>
-    ''' SwitchTabs_Pressed reports the negation of this flag, so the toggle shows as pressed while
-    ''' the flag is False.
-    ''' </summary>
-    Private oNyOHL7gUv As Boolean
     '菜单可用标识
     Private Shared KdROm6IAlC As Boolean
 
@@ -198,7 +193,7 @@ Partial Public Class pridetoRibbon
         showHiddenTab(Not value)
     End Sub
     Public Function SwitchTabs_Pressed(ByVal control As IRibbonControl) As Object
-        Return Not oNyOHL7gUv
+        Return Not isShowHiddenTab
     End Function
     ''// 重置快速访问工具栏
     Public Sub btnResetQAT_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)

@@ -37,11 +37,6 @@ Namespace Microsoft.Office.Interop.Word
         Public Property Active As Integer
     End Class
 
-    Partial Public Class Style
-        ''' <summary>The order of the style in Word's lists: a lower number comes first.</summary>
-        Public Property Priority As Integer = 99
-    End Class
-
     Partial Public Class Font
         Public ReadOnly Property TextColor As ColorFormat
             Get
@@ -57,44 +52,6 @@ Namespace Microsoft.Office.Interop.Word
             End Get
             Set(ByVal value As Single)
                 SetV("Brightness", value)
-            End Set
-        End Property
-    End Class
-
-    Partial Public Class ParagraphFormat
-        Public Property AutoAdjustRightIndent As Integer
-            Get
-                Return GetV("AutoAdjustRightIndent", -1)
-            End Get
-            Set(ByVal value As Integer)
-                SetV("AutoAdjustRightIndent", If(value <> 0, -1, 0))
-            End Set
-        End Property
-
-        Public Property DisableLineHeightGrid As Integer
-            Get
-                Return GetV("DisableLineHeightGrid", 0)
-            End Get
-            Set(ByVal value As Integer)
-                SetV("DisableLineHeightGrid", If(value <> 0, -1, 0))
-            End Set
-        End Property
-
-        Public Property SpaceBeforeAuto As Integer
-            Get
-                Return GetV("SpaceBeforeAuto", 0)
-            End Get
-            Set(ByVal value As Integer)
-                SetV("SpaceBeforeAuto", If(value <> 0, -1, 0))
-            End Set
-        End Property
-
-        Public Property SpaceAfterAuto As Integer
-            Get
-                Return GetV("SpaceAfterAuto", 0)
-            End Get
-            Set(ByVal value As Integer)
-                SetV("SpaceAfterAuto", If(value <> 0, -1, 0))
             End Set
         End Property
     End Class

@@ -4,15 +4,6 @@
 
 Namespace Microsoft.Office.Interop.Word
 
-    Partial Public Class Section
-        ''' <summary>The footer of the given kind (Word reaches it as Footers(index)).</summary>
-        Public ReadOnly Property Footers(ByVal Index As WdHeaderFooterIndex) As HeaderFooter
-            Get
-                Return New HeadersFooters(setup, False).Item(Index)
-            End Get
-        End Property
-    End Class
-
     Partial Public Class View
         ''' <summary>The section whose header or footer is being edited.</summary>
         Public Property HeaderFooterSection As Integer = 1

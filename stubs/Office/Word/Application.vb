@@ -303,9 +303,9 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Public ReadOnly Property Panes As List(Of Pane)
+        Public ReadOnly Property Panes As Panes
             Get
-                Return New List(Of Pane) From {ActivePane}
+                Return New Panes(ActivePane)
             End Get
         End Property
 
@@ -316,6 +316,19 @@ Namespace Microsoft.Office.Interop.Word
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal RouteDocument As Object = Nothing)
             doc.Close(SaveChanges)
         End Sub
+    End Class
+
+    Partial Public Class Panes
+        Inherits WordList(Of Pane)
+        Private ReadOnly only As Pane
+
+        Friend Sub New(ByVal p As Pane)
+            only = p
+        End Sub
+
+        Friend Overrides Function Items() As IList(Of Pane)
+            Return New List(Of Pane) From {only}
+        End Function
     End Class
 
     Partial Public Class Pane

@@ -220,7 +220,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Bold", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Bold", If(value <> 0, -1, 0))
+                SetV("Bold", Flag("Bold", value))
             End Set
         End Property
 
@@ -229,7 +229,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Italic", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Italic", If(value <> 0, -1, 0))
+                SetV("Italic", Flag("Italic", value))
             End Set
         End Property
 
@@ -275,8 +275,8 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Superscript", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Superscript", If(value <> 0, -1, 0))
-                If value <> 0 Then SetV("Subscript", 0)
+                SetV("Superscript", Flag("Superscript", value))
+                If Superscript <> 0 Then SetV("Subscript", 0)
             End Set
         End Property
 
@@ -285,8 +285,8 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Subscript", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Subscript", If(value <> 0, -1, 0))
-                If value <> 0 Then SetV("Superscript", 0)
+                SetV("Subscript", Flag("Subscript", value))
+                If Subscript <> 0 Then SetV("Superscript", 0)
             End Set
         End Property
 
@@ -295,7 +295,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Hidden", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Hidden", If(value <> 0, -1, 0))
+                SetV("Hidden", Flag("Hidden", value))
             End Set
         End Property
 
@@ -304,7 +304,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("StrikeThrough", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("StrikeThrough", If(value <> 0, -1, 0))
+                SetV("StrikeThrough", Flag("StrikeThrough", value))
             End Set
         End Property
 
@@ -313,7 +313,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("DoubleStrikeThrough", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("DoubleStrikeThrough", If(value <> 0, -1, 0))
+                SetV("DoubleStrikeThrough", Flag("DoubleStrikeThrough", value))
             End Set
         End Property
 
@@ -322,7 +322,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("SmallCaps", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("SmallCaps", If(value <> 0, -1, 0))
+                SetV("SmallCaps", Flag("SmallCaps", value))
             End Set
         End Property
 
@@ -331,7 +331,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("AllCaps", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("AllCaps", If(value <> 0, -1, 0))
+                SetV("AllCaps", Flag("AllCaps", value))
             End Set
         End Property
 
@@ -340,7 +340,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Shadow", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Shadow", If(value <> 0, -1, 0))
+                SetV("Shadow", Flag("Shadow", value))
             End Set
         End Property
 
@@ -349,7 +349,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Outline", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Outline", If(value <> 0, -1, 0))
+                SetV("Outline", Flag("Outline", value))
             End Set
         End Property
 
@@ -358,7 +358,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Emboss", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Emboss", If(value <> 0, -1, 0))
+                SetV("Emboss", Flag("Emboss", value))
             End Set
         End Property
 
@@ -367,7 +367,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return GetV("Engrave", 0)
             End Get
             Set(ByVal value As Integer)
-                SetV("Engrave", If(value <> 0, -1, 0))
+                SetV("Engrave", Flag("Engrave", value))
             End Set
         End Property
 
@@ -430,6 +430,12 @@ Namespace Microsoft.Office.Interop.Word
                 Target.SetV(k, Nothing)
             Next
         End Sub
+
+        ''' <summary>Word's True/False for a format flag; wdToggle (9999998) turns the current value over.</summary>
+        Private Function Flag(ByVal name As String, ByVal value As Integer) As Integer
+            If value = 9999998 Then Return If(CInt(GetV(name, 0)) = -1, 0, -1)
+            Return If(value <> 0, -1, 0)
+        End Function
 
         Public ReadOnly Property Duplicate As Font
             Get

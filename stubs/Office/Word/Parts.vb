@@ -100,13 +100,13 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Public ReadOnly Property Headers(Optional ByVal Index As Object = Nothing) As HeadersFooters
+        Public ReadOnly Property Headers As HeadersFooters
             Get
                 Return New HeadersFooters(setup, True)
             End Get
         End Property
 
-        Public ReadOnly Property Footers(Optional ByVal Index As Object = Nothing) As HeadersFooters
+        Public ReadOnly Property Footers As HeadersFooters
             Get
                 Return New HeadersFooters(setup, False)
             End Get

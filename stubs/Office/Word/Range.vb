@@ -196,9 +196,12 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
+        ''' <summary>The cells the range touches; outside a table Word raises an error, as here.</summary>
         Public ReadOnly Property Cells As Cells
             Get
-                Return New Cells(Story.Doc.Tables.CellsIn(Me))
+                Dim found As List(Of Cell) = Story.Doc.Tables.CellsIn(Me)
+                If found.Count = 0 Then Throw New InvalidOperationException("This command is not available because the selection is not in a table.")
+                Return New Cells(found)
             End Get
         End Property
 
@@ -302,7 +305,9 @@ Namespace Microsoft.Office.Interop.Word
             Story.Replace(a, en, s)
             If kind = WdBreakType.wdSectionBreakContinuous OrElse kind = WdBreakType.wdSectionBreakNextPage Then
                 Story.SetProp(a, a + 1, "X.Break", kind)
-                Story.SetProp(a, a + 1, "X.Section", Story.Doc.Sections.NewSetup(a))
+                Dim setup As SectionSetup = Story.Doc.Sections.NewSetup(a)
+                If kind = WdBreakType.wdSectionBreakContinuous Then setup.PageSetup.SectionStart = WdSectionStart.wdSectionContinuous
+                Story.SetProp(a, a + 1, "X.Section", setup)
             End If
             SetRaw(a + 1, a + 1)
         End Sub
@@ -541,6 +546,7 @@ Namespace Microsoft.Office.Interop.Word
                         Case WdGoToDirection.wdGoToPrevious : target = current - If(Count Is Nothing, 1, n)
                         Case Else : target = If(Count Is Nothing, 1, n)
                     End Select
+                    If Name IsNot Nothing AndAlso IsNumeric(Name) Then target = CInt(Name)
                     target = Math.Max(1, Math.Min(total, target))
                     Dim p As Integer
                     Select Case item
