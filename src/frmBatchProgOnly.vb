@@ -38,6 +38,16 @@ Partial Public Class frmBatchProgOnly
         End Try
     End Sub
     ''' <summary>
+    ''' Set when the window goes away; the batch loops stop when they see it. Each window clears
+    ''' it as it loads, so a new batch starts uncancelled.
+    ''' </summary>
+    Public Shared lBatchProgCancel As Boolean
+
+    Private Sub frmBatchProgOnly_Load(sender As Object, e As EventArgs) Handles Me.Load
+        lBatchProgCancel = False
+    End Sub
+
+    ''' <summary>
     ''' Disposed, FormClosed and FormClosing all set the shared flag, so any way the dialog goes
     ''' away cancels the batch.
     ''' </summary>
@@ -50,7 +60,7 @@ Partial Public Class frmBatchProgOnly
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        If MsgBox(GetResString("AskStopBatch"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, strMessageBoxCaption) = MsgBoxResult.Yes Then
+        If MsgBox(AddinCommon.CommonModule.GetLocalizedResource("AskStopBatch"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle()) = MsgBoxResult.Yes Then
             lBatchProgCancel = True
             Me.Close()
         End If
@@ -63,7 +73,7 @@ Partial Public Class frmBatchProgOnly
         ' WM_SYSCOMMAND with SC_CLOSE is the title-bar close; on No, the message is dropped so the
         ' window stays open.
         If m.Msg = &H112 And m.WParam.ToInt32 = &HF060 Then
-            If MsgBox(GetResString("AskStopBatch"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, strMessageBoxCaption) = MsgBoxResult.Yes Then
+            If MsgBox(AddinCommon.CommonModule.GetLocalizedResource("AskStopBatch"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle()) = MsgBoxResult.Yes Then
                 lBatchProgCancel = True
                 Me.Close()
             Else

@@ -69,8 +69,8 @@ Public Class frmContentEncrypt
         '数据加密的时候要校验确认密码    数据解密时不需要    而且数据解密时没有确认密码文本框
         If (ShowType = 0 Or ShowType = 2) And sCurrentKey <> "" And Not chbActKey.Checked Then
             Dim sPassword As String = txtConfirm.Text.Trim
-            If sPassword.CompareTo(sCurrentKey) <> 0 Then
-                Global.WordTools.Utils.MsgBox(My.Resources.StrConfirmPasswordFialed, MsgBoxStyle.Exclamation, My.Resources.MsgTitle)
+            If sPassword.CompareTo(txtPwd.Text.Trim) <> 0 Then
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrConfirmPasswordFialed"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -79,12 +79,12 @@ Public Class frmContentEncrypt
         Dim oValue As String
         ' If more than one character is selected, that text is used. Otherwise the whole paragraph
         ' holding the caret is used, and startIndex records where the chosen text begins.
-        If ThisAddIn.CurrentWord.Selection.Characters.Count > 1 Then
-            startIndex = ThisAddIn.CurrentWord.Selection.Start
-            oValue = ThisAddIn.CurrentWord.Selection.Range.Text
+        If Globals.ThisAddIn.Application.Selection.Characters.Count > 1 Then
+            startIndex = Globals.ThisAddIn.Application.Selection.Start
+            oValue = Globals.ThisAddIn.Application.Selection.Range.Text
         Else
-            startIndex = ThisAddIn.CurrentWord.Selection.Paragraphs(1).Range.Start
-            oValue = ThisAddIn.CurrentWord.Selection.Paragraphs(1).Range.Text
+            startIndex = Globals.ThisAddIn.Application.Selection.Paragraphs(1).Range.Start
+            oValue = Globals.ThisAddIn.Application.Selection.Paragraphs(1).Range.Text
         End If
         ' The trailing paragraph mark is removed before the text is processed and remembered, so
         ' it can be added back after the replacement and the paragraph break survives.
@@ -114,9 +114,9 @@ Public Class frmContentEncrypt
                                 ' exception thrown while parsing is caught and the text is treated
                                 ' as plain.
                                 If strValue.LastIndexOf(strSign) >= 0 Then
-                                    encLen = strValue.Substring(strValue.LastIndexOf(strSign) + 1)
+                                    encLen = strValue.Substring(strValue.LastIndexOf(strSign) + strSign.Length)
                                     If IsNumeric(encLen) Then
-                                        If strValue.Length - encLen.Length = CLng(Integer.Parse(encLen)) + 1 Then
+                                        If strValue.Length - encLen.Length = CLng(Integer.Parse(encLen)) + strSign.Length Then
                                             isEnc = True
                                         End If
                                     End If
@@ -132,7 +132,7 @@ Public Class frmContentEncrypt
                                     ' The text is typed into an invisible scratch document so Word
                                     ' can report its line count. If reading the count fails, the
                                     ' count is 0 and encryption goes ahead.
-                                    Dim tmpDoc As Word.Document = ThisAddIn.CurrentWord.Documents.Add(, , , False)
+                                    Dim tmpDoc As Word.Document = Globals.ThisAddIn.Application.Documents.Add(, , , False)
                                     tmpDoc.ActiveWindow.Selection.TypeText(strValue)
                                     Try
                                         iCount = tmpDoc.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyLines).Value
@@ -144,9 +144,9 @@ Public Class frmContentEncrypt
                                     tmpDoc = Nothing
                                     ' Texts of more than ten lines are refused and left unchanged.
                                     If iCount > 10 Then
-                                        Global.WordTools.Utils.MsgBox(My.Resources.StrEncrpytMaxLineErr, MsgBoxStyle.Information, My.Resources.MsgTitle)
+                                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrEncrpytMaxLineErr"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                                     Else
-                                        strValue = Register.EncryptStringToString_Aes(strValue, sCurrentKey)
+                                        strValue = PowerToolCenter.Register.EncryptStringToString_Aes(strValue, sCurrentKey)
                                         ' Appends the marker and the ciphertext length. For
                                         ' example, a 24-character ciphertext ends with the marker
                                         ' followed by "24".
@@ -155,17 +155,17 @@ Public Class frmContentEncrypt
                                         ' With an insertion point, the whole paragraph is replaced
                                         ' and the hidden setting is applied to it. The caret is
                                         ' then stepped right and back left around that change.
-                                        If ThisAddIn.CurrentWord.Selection.Characters.Count = 1 Then
-                                            ThisAddIn.CurrentWord.Selection.Paragraphs(1).Range.Text = strValue
-                                            ThisAddIn.CurrentWord.Selection.MoveRight(Word.WdUnits.wdCharacter, 1)
-                                            ThisAddIn.CurrentWord.Selection.Paragraphs(1).Range.Font.Hidden = chbHidden.Checked
-                                            ThisAddIn.CurrentWord.Selection.MoveLeft(Word.WdUnits.wdCharacter, 1)
+                                        If Globals.ThisAddIn.Application.Selection.Characters.Count = 1 Then
+                                            Globals.ThisAddIn.Application.Selection.Paragraphs(1).Range.Text = strValue
+                                            Globals.ThisAddIn.Application.Selection.MoveRight(Word.WdUnits.wdCharacter, 1)
+                                            Globals.ThisAddIn.Application.Selection.Paragraphs(1).Range.Font.Hidden = chbHidden.Checked
+                                            Globals.ThisAddIn.Application.Selection.MoveLeft(Word.WdUnits.wdCharacter, 1)
                                         Else
-                                            ThisAddIn.CurrentWord.Selection.Range.Text = strValue
+                                            Globals.ThisAddIn.Application.Selection.Range.Text = strValue
                                             ' Extends the selection over the inserted characters
                                             ' so the hidden setting covers exactly the new text.
-                                            ThisAddIn.CurrentWord.Selection.MoveRight(Word.WdUnits.wdCharacter, strValue.Length, Word.WdMovementType.wdExtend)
-                                            ThisAddIn.CurrentWord.Selection.Font.Hidden = chbHidden.Checked
+                                            Globals.ThisAddIn.Application.Selection.MoveRight(Word.WdUnits.wdCharacter, strValue.Length, Word.WdMovementType.wdExtend)
+                                            Globals.ThisAddIn.Application.Selection.Font.Hidden = chbHidden.Checked
                                         End If
                                     End If
                                 End If
@@ -173,19 +173,19 @@ Public Class frmContentEncrypt
                                 If isEnc Then
                                     '解密
                                     strValue = strValue.Substring(0, strValue.LastIndexOf(strSign))
-                                    strValue = Register.DecryptStringFromString_Aes(strValue, sCurrentKey)
+                                    strValue = PowerToolCenter.Register.DecryptStringFromString_Aes(strValue, sCurrentKey)
                                     If lastParagraph Then strValue &= vbCr
-                                    If ThisAddIn.CurrentWord.Selection.Characters.Count = 1 Then
-                                        ThisAddIn.CurrentWord.Selection.Paragraphs(1).Range.Text = strValue
-                                        ThisAddIn.CurrentWord.Selection.MoveRight(Word.WdUnits.wdCharacter, 1)
+                                    If Globals.ThisAddIn.Application.Selection.Characters.Count = 1 Then
+                                        Globals.ThisAddIn.Application.Selection.Paragraphs(1).Range.Text = strValue
+                                        Globals.ThisAddIn.Application.Selection.MoveRight(Word.WdUnits.wdCharacter, 1)
                                         ' Decrypted text is always made visible again, whatever it
                                         ' was before.
-                                        ThisAddIn.CurrentWord.Selection.Paragraphs(1).Range.Font.Hidden = False
-                                        ThisAddIn.CurrentWord.Selection.MoveLeft(Word.WdUnits.wdCharacter, 1)
+                                        Globals.ThisAddIn.Application.Selection.Paragraphs(1).Range.Font.Hidden = False
+                                        Globals.ThisAddIn.Application.Selection.MoveLeft(Word.WdUnits.wdCharacter, 1)
                                     Else
-                                        ThisAddIn.CurrentWord.Selection.Range.Text = strValue
-                                        ThisAddIn.CurrentWord.Selection.MoveRight(Word.WdUnits.wdCharacter, strValue.Length, Word.WdMovementType.wdExtend)
-                                        ThisAddIn.CurrentWord.Selection.Font.Hidden = False
+                                        Globals.ThisAddIn.Application.Selection.Range.Text = strValue
+                                        Globals.ThisAddIn.Application.Selection.MoveRight(Word.WdUnits.wdCharacter, strValue.Length, Word.WdMovementType.wdExtend)
+                                        Globals.ThisAddIn.Application.Selection.Font.Hidden = False
                                     End If
                                 Else
                                     ' The text is not in encrypted form, so the tip below is shown
@@ -197,15 +197,15 @@ Public Class frmContentEncrypt
                         Catch et As Exception
                             ' The error is reported, and exp keeps the dialog open so the user can
                             ' try another password.
-                            Global.WordTools.Utils.MsgBox(et.Message, MsgBoxStyle.Exclamation, My.Resources.MsgTitle)
+                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(et.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                             exp = True
                         End Try
                     End If
                     If isEmpty And ShowType = 1 Then
-                        Global.WordTools.Utils.MsgBox(My.Resources.StrDecodeTips, MsgBoxStyle.Information, My.Resources.MsgTitle)
+                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrDecodeTips"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     End If
                 Catch ex As Exception
-                    Global.WordTools.Utils.MsgBox(ex.Message, MsgBoxStyle.Information, My.Resources.MsgTitle)
+                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Finally
                     ' Unless an error was reported, the dialog closes with OK. This includes the
                     ' case where the chosen text was empty and nothing was done.
@@ -233,8 +233,8 @@ Public Class frmContentEncrypt
     ''' </summary>
     Private Sub chbActKey_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbActKey.CheckedChanged
         If chbActKey.Checked Then
-            Dim regInfo As Register.UserInfo = Nothing
-            Register.GetRegInfo(regInfo)
+            Dim regInfo As PowerToolCenter.Register.UserInfo = Nothing
+            PowerToolCenter.Register.GetRegInfo(regInfo)
             Dim UserAuthLevel As Integer = CInt(CommonFunctions.GetUserAuthLevel())
             If regInfo.RegKey.Length > 8 Then
                 txtPwd.Text = regInfo.RegKey.Substring(regInfo.RegKey.Length - 8, 8)

@@ -1,18 +1,16 @@
 Imports Microsoft.Office.Interop
-Imports PowerToolCenter.ModAPI
-Imports PowerToolCenter.Go2WordDoc
-Imports PowerToolCenter.Go2WordApp
-Imports PowerToolCenter.ModExcel
-Imports PowerToolCenter.ModItem
 
 
 ''' <summary>
 ''' Fills the list box from the active Word document's bookmarks each time the dialog appears,
-''' keeping names that pass a fixed-string test and dropping their first five characters. Any
+''' keeping the names the add-bookmark job gives and dropping their common start. Any
 ''' failure while reading leaves the list empty or partly filled. Enter and Esc both trigger the
 ''' exit button.
 ''' </summary>
 Public Class frmEditPos
+
+    ''' <summary>The start of every name the add-bookmark job gives.</summary>
+    Private Const BookmarkHead As String = "编辑位置书签"
 
     Sub LoadBookmark()
 
@@ -21,15 +19,15 @@ Public Class frmEditPos
             ' Clearing first keeps entries from piling up if the list is reloaded.
             lstEditPos.Items.Clear()
             Dim OldDoc As Word.Document
-            OldDoc = ActiveDocument
+            OldDoc = Globals.ThisAddIn.Application.ActiveDocument
             Dim bkm As Word.Bookmark
             Dim bkmName As String
 
             For Each bkm In OldDoc.Bookmarks
 
-                ' The length test runs first so Substring(0, 5) cannot throw on shorter names.
-                If bkm.Name.Length >= 5 AndAlso bkm.Name.Substring(0, 5) = "prideto_" Then
-                    bkmName = bkm.Name.Substring(5)
+                ' The length test runs first so Substring cannot throw on shorter names.
+                If bkm.Name.Length >= BookmarkHead.Length AndAlso bkm.Name.Substring(0, BookmarkHead.Length) = BookmarkHead Then
+                    bkmName = bkm.Name.Substring(BookmarkHead.Length)
                     lstEditPos.Items.Add(bkmName)
                 End If
 
@@ -50,8 +48,31 @@ Public Class frmEditPos
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Selects the double-clicked bookmark's place in the document.
+    ''' </summary>
     Private Sub lstEditPos_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstEditPos.DoubleClick
+        If lstEditPos.SelectedItem Is Nothing Then Exit Sub
+        Globals.ThisAddIn.Application.ActiveDocument.Bookmarks(BookmarkHead & lstEditPos.SelectedItem).Select()
+    End Sub
 
+    Private Sub btnClearAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearAll.Click
+        DeleteBookmarks(lstEditPos.Items)
+    End Sub
+
+    Private Sub btnClearSelection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearSelection.Click
+        DeleteBookmarks(lstEditPos.SelectedItems)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the named bookmarks (their text stays) and lists what is left.
+    ''' </summary>
+    Private Sub DeleteBookmarks(ByVal names As IEnumerable)
+        Dim doc As Word.Document = Globals.ThisAddIn.Application.ActiveDocument
+        For Each bkmName As String In names
+            If doc.Bookmarks.Exists(BookmarkHead & bkmName) Then doc.Bookmarks(BookmarkHead & bkmName).Delete()
+        Next
+        LoadBookmark()
     End Sub
 
     Private Sub lstEditPos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEditPos.SelectedIndexChanged

@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports SharedCode
 
 Public Class frmFileEncrypt
     Const def_passphrase As String = "WhsRV3QRRzO83i4W70Biv4bzC"
@@ -54,7 +53,7 @@ Public Class frmFileEncrypt
 
             str = txtConfirm.Text.Trim
             If (str.CompareTo(tmppwd) <> 0) Then
-                MsgBox(MyMlsLng.GetString(10000), MsgBoxStyle.Exclamation, MyMlsLng.GetAtuLoad)
+                MsgBox(StringProtection.StringTable.GetString(10000), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -78,7 +77,7 @@ Public Class frmFileEncrypt
         ' 对每个文件进行处理
         Dim färbig As String
         For Each färbig In _FileName
-            frm.Number.Text = (ns + 1) & "/" & _FileName.Count
+            frm.lblState1.Text = (ns + 1) & "/" & _FileName.Count
             frm.SetProcessPath(IO.Path.GetDirectoryName(färbig))
             frm.SetProcessFileName(IO.Path.GetFileName(färbig))
             If Not frm.Visible Then
@@ -86,14 +85,16 @@ Public Class frmFileEncrypt
                 Exit For
             End If
             Try
-                If Not CommonFunctions.FileConverToBreakFormat(färbig, tmppwd, chbEncFileName.Checked, _
-                                                                False, retstr, "", True, frm) Then
+                ' ShowType 3 decrypts the files; the other types encrypt them.
+                If Not If(ShowType = 3, CommonFunctions.BreakFileConverToNewFormat(färbig, tmppwd, False, retstr, "", True, frm),
+                          CommonFunctions.FileConverToBreakFormat(färbig, tmppwd, chbEncFileName.Checked, _
+                                                                False, retstr, "", True, frm)) Then
                     fn.Add(färbig)
-                    Outstr = Outstr & färbig & MyMlsLng.GetString(10090) & vbCrLf & vbCrLf
+                    Outstr = Outstr & färbig & StringProtection.StringTable.GetString(10090) & vbCrLf & vbCrLf
                 End If
             Catch ex As Exception
                 fn.Add(färbig)
-                Outstr = Outstr & MyMlsLng.GetString(10140) & färbig & MyMlsLng.sStr1("(" & ex.Message & ")")
+                Outstr = Outstr & StringProtection.StringTable.GetString(10140) & färbig & "(" & ex.Message & ")"
                 ex.Data.Clear()
 
             End Try
@@ -108,7 +109,7 @@ Public Class frmFileEncrypt
         End If
 
         If Outstr = "" Then
-            Select Case MsgBox(MyMlsLng.GetString(20167), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, MyMlsLng.GetAtuLoad)
+            Select Case MsgBox(StringProtection.StringTable.GetString(20167), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Case MsgBoxResult.Yes
                     Dim tmp1 As String = "/select," & """" & retstr & """"
                     System.Diagnostics.Process.Start("explorer.exe", tmp1)
@@ -117,7 +118,7 @@ Public Class frmFileEncrypt
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Else
-            MsgBox(Outstr, MsgBoxStyle.Exclamation, MyMlsLng.GetAtuLoad)
+            MsgBox(Outstr, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             _FileName = fn
             Me.Show()
         End If
@@ -140,11 +141,11 @@ Public Class frmFileEncrypt
     Private Sub chbActKey_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chbActKey.CheckedChanged
 
         If chbActKey.Checked Then
-            Dim ui As Register.UserInfo
+            Dim ui As PowerToolCenter.Register.UserInfo
             Dim lev As Integer
 
-            ui = New Register.UserInfo
-            Register.GetRegInfo(ui)
+            ui = New PowerToolCenter.Register.UserInfo
+            PowerToolCenter.Register.GetRegInfo(ui)
             lev = CInt(CommonFunctions.GetUserAuthLevel)
             If ui.RegKey.Length > 8 Then
                 txtPwd.Text = ui.RegKey.Substring(ui.RegKey.Length - 8, 8)

@@ -15,7 +15,7 @@ Partial Public Class pridetoRibbon
     ''' come out as C, B, A.
     ''' </summary>
     Public Sub btnOutlineSort_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If checkAuth(408) = False Then Exit Sub
+        If (CommonFunctions.GetUserAuthLevel() > 0) = False Then Exit Sub
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Try
             Dim isBlank As Boolean = False
@@ -55,7 +55,7 @@ Partial Public Class pridetoRibbon
                 Do While .Find.Execute
                     ' Closing the progress form stops the loop early, but the last open section is
                     ' still copied below.
-                    If mfrmBatchProg Is Nothing OrElse mfrmBatchProg.IsDisposed Then Exit Do
+                    If mfrmBatchProg Is Nothing OrElse mfrmBatchProg.IsDisposed OrElse frmBatchProgOnly.lBatchProgCancel Then Exit Do
                     ' isBlank here only records that the first heading has been seen and that the
                     ' target document exists.
                     If Not isBlank Then
@@ -154,7 +154,7 @@ Partial Public Class pridetoRibbon
     ''' record named by the control's tag, so a single Undo reverses it.
     ''' </summary>
     Public Sub btnRemoveBlankNav_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If checkAuth(412) Then Exit Sub
+        If (CommonFunctions.GetUserAuthLevel() > 0) Then Exit Sub
         Globals.ThisAddIn.Application.ScreenUpdating = False
         With Globals.ThisAddIn.Application.UndoRecord
             .StartCustomRecord(control.Tag)
@@ -186,7 +186,7 @@ Partial Public Class pridetoRibbon
                     .Find.ClearFormatting()
                     .Find.ParagraphFormat.OutlineLevel = Word.WdOutlineLevel.wdOutlineLevel1
                     Do While .Find.Execute
-                        If mfrmBatchProg Is Nothing OrElse mfrmBatchProg.IsDisposed Then Exit Do
+                        If mfrmBatchProg Is Nothing OrElse mfrmBatchProg.IsDisposed OrElse frmBatchProgOnly.lBatchProgCancel Then Exit Do
                         If Not isBlank Then
                             '第一次
                             isBlank = True
@@ -318,7 +318,7 @@ Partial Public Class pridetoRibbon
     ''' parsing fails, and the loop below then makes it unique.
     ''' </summary>
     Public Sub btnAddBookmark_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If checkAuth(416) = False Then Exit Sub
+        If (CommonFunctions.GetUserAuthLevel() > 0) = False Then Exit Sub
         Try
             Dim frm As New frmAddQueryPosBookmark
             Dim doc As Word.Document = Globals.ThisAddIn.Application.ActiveDocument

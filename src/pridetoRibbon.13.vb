@@ -18,13 +18,13 @@ Partial Public Class pridetoRibbon
     ''' <param name="control"></param>
     ''' <remarks></remarks>
     Public Sub btnCreateSnapShot_Click(ByVal control As IRibbonControl)
-        If Not PermissionControl.VerifyPermission(420) Then Exit Sub
+        If Not (CommonFunctions.GetUserAuthLevel() > 0) Then Exit Sub
         Try
             Dim activeDoc = Globals.ThisAddIn.Application.ActiveDocument
             ' An empty Path means the document has never been saved to disk, so there is no file
             ' to copy and the user only gets a message.
             If (activeDoc.Path = "") Then
-                MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("51932")), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(51932)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Else
                 ' The snapshot is a file copy of what is on disk, so unsaved edits have to be
                 ' written first or the copy would miss them.
@@ -43,14 +43,14 @@ Partial Public Class pridetoRibbon
                 ' Looking up a custom property that does not exist raises an exception. It is
                 ' swallowed here, so prop stays Nothing and the property is created below.
                 Try
-                    prop = activeDoc.CustomDocumentProperties(ResourceProvider.GetMessage("51984"))
+                    prop = activeDoc.CustomDocumentProperties(StringProtection.StringTable.GetString(51984))
                 Catch ex As Exception
                 End Try
                 ' On the first snapshot the counter starts at 0 and is added as a number property.
                 ' Later snapshots read the stored value and increase it by one.
                 If prop Is Nothing Then
                     count = 0
-                    prop = activeDoc.CustomDocumentProperties.Add(ResourceProvider.GetMessage("52032"), False, MsoDocProperties.msoPropertyTypeNumber, count)
+                    prop = activeDoc.CustomDocumentProperties.Add(StringProtection.StringTable.GetString(51984), False, MsoDocProperties.msoPropertyTypeNumber, count)
                 Else
                     count = prop.Value + 1
                     prop.Value = count
@@ -65,7 +65,7 @@ Partial Public Class pridetoRibbon
 
                 ' The snapshot folder sits next to the document and is named from the document's
                 ' base name plus resource text.
-                folderName = IO.Path.Combine(folderName, nameFileWithoutExtension & ResourceProvider.GetMessage("52070") & Resource.Translate(ResourceProvider.GetMessage("52076")))
+                folderName = IO.Path.Combine(folderName, nameFileWithoutExtension & StringProtection.StringTable.GetString(52070) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52076)))
 
                 ' The folder is created only when missing, so later snapshots reuse it.
                 If Not My.Computer.FileSystem.DirectoryExists(folderName) Then
@@ -75,7 +75,7 @@ Partial Public Class pridetoRibbon
                 ' The target name is built from the base name, the timestamp, the sequence number
                 ' (formatted with a resource format string) and the original extension, inside the
                 ' snapshot folder.
-                nameFileWithoutExtension = IO.Path.Combine(folderName, nameFileWithoutExtension & formattedFromDate & xulie.ToString(ResourceProvider.GetMessage("52104")) & extFile)
+                nameFileWithoutExtension = IO.Path.Combine(folderName, nameFileWithoutExtension & formattedFromDate & xulie.ToString(StringProtection.StringTable.GetString(52104)) & extFile)
 
                 ' Overwrite is True, so a target with the same name replaces the existing file
                 ' instead of failing.
@@ -85,7 +85,7 @@ Partial Public Class pridetoRibbon
         Catch ex As Exception
             ' Any failure in the steps above, including the save, the property work or the copy,
             ' ends as a message box with the exception text.
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Resource.PRODUCT_NAME)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
 
@@ -107,7 +107,7 @@ Partial Public Class pridetoRibbon
                 frm.ShowType = 0
                 frm.Show()
             Else
-                MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52112")), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52112)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -123,11 +123,11 @@ Partial Public Class pridetoRibbon
         If doc IsNot Nothing Then
             Dim count = Globals.ThisAddIn.Application.Selection.Paragraphs.Item(1).Range.Text.Length
             If count > 0 Then
-                Dim frm As frmContentDecrypt = New frmContentDecrypt
+                Dim frm As frmContentEncrypt = New frmContentEncrypt
                 frm.ShowType = 1
                 frm.Show()
             Else
-                MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52148")), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52148)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -139,11 +139,11 @@ Partial Public Class pridetoRibbon
     ''' <param name="control"></param>
     ''' <remarks></remarks>
     Public Sub btnFileContentBreakSingle_Click(ByVal control As IRibbonControl)
-        If Not PermissionControl.VerifyPermission(424) Then Exit Sub
+        If Not (CommonFunctions.GetUserAuthLevel() > 0) Then Exit Sub
         Dim lstFiles As New List(Of String)
         ' The button's Tag chooses the mode. One tag acts on the active document, and every other
         ' tag goes through a file picker.
-        If control.Tag = ResourceProvider.GetMessage("52184") Then
+        If control.Tag = StringProtection.StringTable.GetString(52184) Then
             Dim doc = Globals.ThisAddIn.Application.ActiveDocument
             ' A document that already has a path is saved so the form works on the current content
             ' on disk.
@@ -152,10 +152,10 @@ Partial Public Class pridetoRibbon
             Else
                 ' For a document never saved, the user is asked first. OK runs a built-in Office
                 ' command and Cancel abandons the command.
-                Dim result = MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52214")).Replace(ResourceProvider.GetMessage("52250"), ResourceProvider.GetMessage("52264")), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Resource.PRODUCT_NAME)
+                Dim result = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52214)).Replace(StringProtection.StringTable.GetString(52250), StringProtection.StringTable.GetString(52264)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
 
                 If (result = Microsoft.VisualBasic.MsgBoxResult.Ok) Then
-                    Globals.ThisAddIn.Application.CommandBars.ExecuteMso(ResourceProvider.GetMessage("52272"))
+                    Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringProtection.StringTable.GetString(52272))
                 Else
                     Exit Sub
                 End If
@@ -176,24 +176,24 @@ Partial Public Class pridetoRibbon
         Else
             ' The filter and title depend on the Tag, so each button offers its own file types.
             Dim open As New OpenFileDialog
-            If (control.Tag = ResourceProvider.GetMessage("52292")) Then
-                open.Filter = ResourceProvider.GetMessage("52306")
-                open.Title = Resource.Translate(ResourceProvider.GetMessage("52336"))
+            If (control.Tag = StringProtection.StringTable.GetString(52516)) Then
+                open.Filter = StringProtection.StringTable.GetString(52306)
+                open.Title = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52336))
             Else
-                open.Filter = ResourceProvider.GetMessage("52372")
-                open.Title = Resource.Translate(ResourceProvider.GetMessage("52466"))
+                open.Filter = StringProtection.StringTable.GetString(52372)
+                open.Title = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52466))
             End If
             open.Multiselect = True
             If open.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim isLowversion As Boolean = False  '如果选择了低版本的文件则为True
                 Dim fileCount = 0
                 ' Each picked file is classified by GetBreakFileFormat. One tag keeps the files
-                ' for which it returns False, and every other tag keeps those for which it returns
-                ' True. Rejected files are counted in fileCount.
+                ' for which it returns 0 (not encrypted), and every other tag keeps the encrypted
+                ' ones. Rejected files are counted in fileCount.
                 For Each filename As String In open.FileNames()
                     Select Case control.Tag
-                        Case ResourceProvider.GetMessage("52502")
-                            If Not CommonFunctions.GetBreakFileFormat(filename, "") Then
+                        Case StringProtection.StringTable.GetString(52516)
+                            If CommonFunctions.GetBreakFileFormat(filename, "") = 0 Then
                                 lstFiles.Add(filename)
                             Else
                                 fileCount = fileCount + 1
@@ -211,32 +211,32 @@ Partial Public Class pridetoRibbon
                 ' The form to open is chosen by the Tag. A tag matching neither case opens no form
                 ' and shows no message.
                 Select Case control.Tag
-                    Case ResourceProvider.GetMessage("52516")
+                    Case StringProtection.StringTable.GetString(52516)
                         If isLowversion Then
                             ' The placeholder in the message is replaced with the number of
                             ' rejected files. For example, 2 rejected out of 5 picked reports 2,
                             ' and the remaining 3 still go to the form.
-                            MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52530")).Replace(ResourceProvider.GetMessage("52566"), fileCount.ToString()), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52530)).Replace(StringProtection.StringTable.GetString(52566), fileCount.ToString()), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                         End If
                         ' If every picked file was rejected, the list is empty, so the command
                         ' stops after the message instead of opening an empty form.
                         If lstFiles.Count = 0 Then
-                            MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52584")), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52584)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                             Exit Sub
                         End If
                         Dim frm As frmFileEncrypt = New frmFileEncrypt
                         frm.ShowType = 2
                         frm.FileName = lstFiles
                         frm.Show()
-                    Case ResourceProvider.GetMessage("52620")
+                    Case StringProtection.StringTable.GetString(52620)
                         If isLowversion Then
-                            MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52640")).Replace(ResourceProvider.GetMessage("52676"), fileCount.ToString()), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52640)).Replace(StringProtection.StringTable.GetString(52676), fileCount.ToString()), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                         End If
                         If lstFiles.Count = 0 Then
-                            MessageHelper.ShowMessage(Resource.Translate(ResourceProvider.GetMessage("52694")), MsgBoxStyle.Information, Resource.PRODUCT_NAME)
+                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52694)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                             Exit Sub
                         End If
-                        Dim frm As frmFileDecrypt = New frmFileDecrypt
+                        Dim frm As frmFileEncrypt = New frmFileEncrypt
                         ' ShowType 3 and the decrypt form are used here, while the other case
                         ' passes ShowType 2 to the encrypt form. Both get the filtered list.
                         frm.ShowType = 3

@@ -11,7 +11,6 @@ Partial Public Class pridetoRibbon
     ''' against the supported year range.
     ''' </summary>
     Dim yrStr As Object
-    Dim frmb As frmBatchProgOnly
     ''' <summary>
     ''' Path being watched; set in BackgroundWorker1_DoWork and read in
     ''' BackgroundWorker1_RunWorkerCompleted to build the prompt and the folder to open.
@@ -25,6 +24,13 @@ Partial Public Class pridetoRibbon
     Dim BeginDayCol As Integer
 
     ''' <summary>
+    ''' The Republic of China (Minguo) year of a Western year, 1912 being year 1.
+    ''' </summary>
+    Private Function rocYear(ByVal yearText As String) As String
+        Return (CInt(yearText) - 1911).ToString()
+    End Function
+
+    ''' <summary>
     ''' Writes a caption into the first cell of Tables(1), then fills each month's day numbers by
     ''' weekday column, starting below row 3.
     ''' </summary>
@@ -34,8 +40,8 @@ Partial Public Class pridetoRibbon
 
             Dim caption As String
             If ln = 0 Then '
-                caption = Format(yr, "") & ChrW(24180) & ChrW(64) & ChrW(30340) & rocYear(Format(yr, "")) & ChrW(24180) & lunarYear(Format(yr, "")) & ChrW(24180) & ChrW(24180)
-                .Tables(1).Cell(1, 1).Range.Text = ConvertText(caption)
+                caption = Format(yr, "") & ChrW(24180) & ChrW(64) & ChrW(30340) & rocYear(Format(yr, "")) & ChrW(24180) & AddinCommon.CommonModule.GetGanZhiYear(Format(yr, "")) & ChrW(24180) & ChrW(24180)
+                .Tables(1).Cell(1, 1).Range.Text = AddinCommon.CommonModule.LocalizeChinese(caption)
                 Dim s1 As Selection = dc.ActiveWindow.Selection
                 ' Extends the window's current selection five characters to the right so that span
                 ' can be italicised; a failure to set italics is ignored.
@@ -49,10 +55,10 @@ Partial Public Class pridetoRibbon
                 If b_DayMark Then
                     caption = Format(yr, "") & ChrW(24180) & ChrW(64) & ChrW(31532) _
                                 & Format(yr - BeginDayCol + 1, "") & ChrW(24180) & ChrW(24180)
-                    caption = caption & rocYear(Format(yr, "")) & ")" & lunarYear(Format(yr, "")) & ")"
+                    caption = caption & rocYear(Format(yr, "")) & ")" & AddinCommon.CommonModule.GetGanZhiYear(Format(yr, "")) & ")"
                 Else
                     caption = Format(yr, "") & ChrW(24180) & ChrW(64) & ChrW(30340) & rocYear(Format(yr, "")) & ChrW(24180)
-                    caption = caption & lunarYear(Format(yr, "")) & ChrW(24180) & ChrW(24180)
+                    caption = caption & AddinCommon.CommonModule.GetGanZhiYear(Format(yr, "")) & ChrW(24180) & ChrW(24180)
                 End If
 
                 .Tables(1).Cell(1, 1).Range.Text = caption
@@ -113,13 +119,13 @@ Partial Public Class pridetoRibbon
         Dim wa As Document
 
         'OpenDialog
-        With WordA.FileDialog(MsoFileDialogType.msoFileDialogSaveAs)
+        With Globals.ThisAddIn.Application.FileDialog(MsoFileDialogType.msoFileDialogSaveAs)
             .Show()
             If .SelectedItems.Count > 0 Then
                 sSavedFilename = .SelectedItems.Item(1)
                 _doc.ActiveWindow.Selection.WholeStory()
                 _doc.ActiveWindow.Selection.Copy()
-                wa = WordA.Documents.Add
+                wa = Globals.ThisAddIn.Application.Documents.Add
                 wa.ActiveWindow.Selection.PasteAndFormat(WdRecoveryType.wdFormatOriginalFormatting)
                 ' Two Delete calls act on the selection left after the paste, before the save.
                 wa.ActiveWindow.Selection.Delete()
@@ -128,7 +134,7 @@ Partial Public Class pridetoRibbon
                 ' The new document is closed without saving again, so only the SaveAs result is
                 ' kept.
                 wa.Close(SaveChanges:=False)
-                MsgBox(ConvertText("檔案另存為無巨集檔") + sSavedFilename, MsgBoxStyle.Information, Title())
+                MsgBox(AddinCommon.CommonModule.LocalizeChinese("檔案另存為無巨集檔") + sSavedFilename, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
         End With
 
@@ -152,25 +158,25 @@ Partial Public Class pridetoRibbon
             Dim dt As Date
             dt = Now
 
-            s2 = Translate("請輸入") & Year(Now).ToString & ChrW(24180) & Chr(13) & Chr(10)
+            s2 = AddinCommon.CommonModule.GetLocalizedResource("請輸入") & Year(Now).ToString & ChrW(24180) & Chr(13) & Chr(10)
 
-            s2 = s2 & Translate("請輸入年份")
-            yrStr = InputBox(ConvertText(s2), Translate("新增行事曆"), CStr(Year(Now)))
+            s2 = s2 & AddinCommon.CommonModule.GetLocalizedResource("請輸入年份")
+            yrStr = InputBox(AddinCommon.CommonModule.LocalizeChinese(s2), AddinCommon.CommonModule.GetLocalizedResource("新增行事曆"), CStr(Year(Now)))
             ' An empty or cancelled input ends the method quietly.
             If Trim(yrStr) = "" Then
                 Return
             End If
             If Not Integer.TryParse(yrStr, iyr) Then
-                MsgBox(Translate("請輸入數字"), MsgBoxStyle.Information, Title())
+                MsgBox(AddinCommon.CommonModule.GetLocalizedResource("請輸入數字"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Return
             End If
             ' Years 1920 through 2300 inclusive are accepted.
             If yrStr < 1920 Or yrStr > 2300 Then
-                MsgBox(Translate("超出可支援年分(1920~2300)"), MsgBoxStyle.Exclamation, Title())
+                MsgBox(AddinCommon.CommonModule.GetLocalizedResource("超出可支援年分(1920~2300)"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Else
                 Dim res As Byte()
 
-                If GetLanguage() = "0" Then
+                If AddinCommon.CommonModule.GetUILanguage() = AddinCommon.WordConstant.LanguageUI.zh_TW Then
                     res = My.Resources.CalendarCHT
                 Else
                     res = My.Resources.CalendarFile
@@ -181,7 +187,7 @@ Partial Public Class pridetoRibbon
                 If Not di.Exists Then di.Create()
 
                 'creates file 
-                Dim sfile As String = IO.Path.Combine(s, Translate("行事曆標題") & "行事曆" & yrStr & ".xlsm")
+                Dim sfile As String = IO.Path.Combine(s, AddinCommon.CommonModule.GetLocalizedResource("行事曆標題") & "行事曆" & yrStr & ".docx")
 
                 ' FileMode.Create overwrites an earlier calendar file for the same year.
                 Dim fs As IO.FileStream = New IO.FileStream(sfile, IO.FileMode.Create, IO.FileAccess.Write)
@@ -191,7 +197,7 @@ Partial Public Class pridetoRibbon
                 fs.Close()
 
                 ' Opened hidden so the cell writes run before the window is shown.
-                Dim doc2 As Document = WordA.Documents.Open(sfile, Visible:=False)
+                Dim doc2 As Document = Globals.ThisAddIn.Application.Documents.Open(sfile, Visible:=False)
                 MakeMonthCalendar(CInt(yrStr), 0, doc2)
                 With doc2
                     .ActiveWindow.Visible = True
@@ -250,14 +256,14 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Try
-            If frmb IsNot Nothing Then frmb.Close()
+            If frmProgress IsNot Nothing Then frmProgress.Close()
         Catch ex As Exception
 
         End Try
 
         ' The text "XXXX" in the prompt is replaced by the file path, and a literal \n by a line
         ' break.
-        Dim fdg As MsgBoxResult = MsgBox(Translate("檔案轉檔完成") + Translate("是否開啟檔案所在資料夾?").Replace("XXXX", ffile).Replace("\n", vbCrLf), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Title())
+        Dim fdg As MsgBoxResult = MsgBox(AddinCommon.CommonModule.GetLocalizedResource("檔案轉檔完成") + AddinCommon.CommonModule.GetLocalizedResource("是否開啟檔案所在資料夾?").Replace("XXXX", ffile).Replace("\n", vbCrLf), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
         If fdg = vbYes Then
             Process.Start("explorer.exe", System.IO.Path.GetDirectoryName(ffile))
         End If

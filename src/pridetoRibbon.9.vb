@@ -31,6 +31,14 @@ Partial Public Class pridetoRibbon
     ''' disposed, so a closed but undisposed dialog is shown again as the same instance.
     ''' </summary>
     Private calForm As frmCalendar
+    Private gIgnoreAutoControls As Boolean
+    Private Const LANG_VIETNAMESE As Integer = 1066
+    ''' <summary>
+    ''' The registry key and value that keep the add-in's interface language, as GetUILanguage reads
+    ''' them.
+    ''' </summary>
+    Private ReadOnly RegLanguageKey As String = StringProtection.StringTable.GetString(18676)
+    Private ReadOnly RegLanguageValue As String = StringProtection.StringTable.GetString(18778)
 
     ' Sub for making calendars (choice of years) 
     '======================================================================================
@@ -59,26 +67,26 @@ Partial Public Class pridetoRibbon
             Dim bWrite As BinaryWriter
             Dim tempPath As String
             If Not Integer.TryParse(selectionRange, test) Then
-                MsgBox(RM.GetString(21), MsgBoxStyle.Information, GetTitleText())
+                MsgBox(StringProtection.StringTable.GetString(21), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
             ' Start years outside 1949 to 2029 are rejected here, before the progress form appears
             ' or any file is written.
             If selectionRange < 1949 Or selectionRange > 2029 Then
-                MsgBox(RM.GetString(22), MsgBoxStyle.Exclamation, GetTitleText())
+                MsgBox(StringProtection.StringTable.GetString(22), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
 
             frmProgress = New frmBatchProgOnly
-            frmProgress.ProgressBar().Visible = False
+            frmProgress.pgbStatus.Visible = False
             frmProgress.Show()
-            If QI_SETTINGS() = LANG_VIETNAMESE Then
+            If AddinCommon.CommonModule.GetUILanguage() = LANG_VIETNAMESE Then
                 sFileData = My.Resources.CalendarYear 'Langauge selection
             Else
                 sFileData = My.Resources.CalendarYear
             End If
             Dim localAppPath1 As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
-            localAppPath1 = Path.Combine(localAppPath1, ReadFromResources(49))
+            localAppPath1 = Path.Combine(localAppPath1, StringProtection.StringTable.GetString(49))
             Dim dirAppPath1 As New DirectoryInfo(localAppPath1)
             ' Creates the working folder under local application data on first use, so that the
             ' FileStream below always has a folder to write into.
@@ -87,8 +95,8 @@ Partial Public Class pridetoRibbon
             tempPath = Path.GetTempPath
             frmProgress.Value = 10
             gIgnoreAutoControls = False
-            calFile = Path.Combine(localAppPath1, m_startYear & ReadFromResources(50) & RM.GetString(25) & ReadFromResources(51))
-            renamedCalFile = Path.Combine(localAppPath1, m_startYear & ReadFromResources(52) & RM.GetString(25) & ReadFromResources(53))
+            calFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(50) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(51))
+            renamedCalFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(52) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(53))
 
 
             ' If an earlier output file cannot be deleted, for example because it is still open,
@@ -101,7 +109,7 @@ Partial Public Class pridetoRibbon
                     My.Computer.FileSystem.DeleteFile(renamedCalFile)
                 Catch ex As Exception
                     Do While True
-                        renamedCalFile = Path.Combine(localAppPath1, m_startYear & ReadFromResources(54) & RM.GetString(25) & ReadFromResources(55) & fileIndex_04 & ReadFromResources(56))
+                        renamedCalFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(54) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(55) & fileIndex_04 & StringProtection.StringTable.GetString(56))
                         If Not My.Computer.FileSystem.FileExists(renamedCalFile) Then
                             fileIndex_04 = 0
                         Else
@@ -120,7 +128,7 @@ Partial Public Class pridetoRibbon
                     My.Computer.FileSystem.DeleteFile(calFile)
                 Catch ex As Exception
                     Do While True
-                        calFile = Path.Combine(localAppPath1, m_startYear & ReadFromResources(57) & RM.GetString(25) & ReadFromResources(58) & fileIndex_01 & ReadFromResources(59))
+                        calFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(57) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(58) & fileIndex_01 & StringProtection.StringTable.GetString(59))
                         If Not My.Computer.FileSystem.FileExists(calFile) Then
                             fileIndex_01 = 0
                         Else
@@ -143,7 +151,7 @@ Partial Public Class pridetoRibbon
             frmProgress.Value = 20
             ' The document is opened hidden so that the trimming and replacing below happen out of
             ' view. It is made visible only in the non-print branch.
-            Dim doc As Document = WordApp.Documents.Open(calFile, Visible:=False)
+            Dim doc As Document = Globals.ThisAddIn.Application.Documents.Open(calFile, Visible:=False)
             Dim activeDoc As Document = doc
             System.Windows.Forms.Application.DoEvents()
             frmProgress.Value = 30
@@ -190,9 +198,9 @@ Partial Public Class pridetoRibbon
                     Else
                         calculateYearNotes = (m_startYear - m_birth + 1)
                     End If
-                    Dim txtAge As String = " (" & calculateYearNotes & ReadFromResources(60)
+                    Dim txtAge As String = " (" & calculateYearNotes & StringProtection.StringTable.GetString(60)
                     With selection.Find
-                        .Text = RM.GetString(25)
+                        .Text = StringProtection.StringTable.GetString(25)
                         .Replacement.Text = txtAge
                         .Forward = True
                         .Wrap = WdFindWrap.wdFindContinue
@@ -211,7 +219,7 @@ Partial Public Class pridetoRibbon
                 ' With wrap set to stop, Execute returns False after the last remaining marker, so
                 ' this loop ends. Every marker still in the document loses its italic formatting.
                 With selection.Find
-                    .Text = RM.GetString(25)
+                    .Text = StringProtection.StringTable.GetString(25)
                     .Forward = True
                     .Wrap = WdFindWrap.wdFindStop
                     .Format = False
@@ -234,15 +242,15 @@ Partial Public Class pridetoRibbon
                 ' Starts from Word's current printer. It is replaced by the first installed
                 ' printer whose lowercased name contains the resource text at an index greater
                 ' than zero.
-                Dim wdAdvanced As String = WordApp.ActivePrinter
+                Dim wdAdvanced As String = Globals.ThisAddIn.Application.ActivePrinter
 
                 For Each Printers As String In PrinterSettings.InstalledPrinters
-                    If (Printers.ToLower.IndexOf(ReadFromResources(67))) > 0 Then
+                    If (Printers.ToLower.IndexOf(StringProtection.StringTable.GetString(67))) > 0 Then
                         wdAdvanced = Printers
                         Exit For
                     End If
                 Next
-                WordApp.ActivePrinter = wdAdvanced
+                Globals.ThisAddIn.Application.ActivePrinter = wdAdvanced
                 ' Prints to the file renamedCalFile, with PrintToFile set to True, instead of to
                 ' paper.
                 activeDoc.PrintOut(, , , renamedCalFile, , , , , , , True, , , , 3, 3, , 25500)
@@ -250,9 +258,9 @@ Partial Public Class pridetoRibbon
                 bg.WorkerReportsProgress = True
                 bg.WorkerSupportsCancellation = True
 
-                AddHandler bg.DoWork, AddressOf bg_DoWork
-                AddHandler bg.ProgressChanged, AddressOf bg_ProgressChanged
-                AddHandler bg.RunWorkerCompleted, AddressOf bg_Rworker
+                AddHandler bg.DoWork, AddressOf BackgroundWorker1_DoWork
+                AddHandler bg.ProgressChanged, AddressOf BackgroundWorker1_ProgressChanged
+                AddHandler bg.RunWorkerCompleted, AddressOf BackgroundWorker1_RunWorkerCompleted
                 ' The output path is passed as the worker's argument. The worker's handlers run
                 ' while the steps below empty and close the document.
                 bg.RunWorkerAsync(renamedCalFile)
@@ -285,27 +293,23 @@ Partial Public Class pridetoRibbon
             frmProgress.Close()
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Information, GetTitleText())
+            MsgBox(ex.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         Finally
             ' Runs on every path, including errors and early exits, so Word's screen updating is
             ' always turned back on.
-            WordApp.ScreenUpdating = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
     End Sub
 
 
     Sub btnLanguage_Click(ByVal control As Office.IRibbonControl, ByVal value As Boolean)
         ' Stores the clicked control's Tag as the chosen language. The value is then read back
-        ' through QI_SETTINGS to pick the thread's UI culture.
+        ' through GetUILanguage to pick the thread's UI culture.
         My.Computer.Registry.SetValue(RegLanguageKey, RegLanguageValue, control.Tag)
-        Dim the_language As Integer = QI_SETTINGS()
+        Dim the_language As Integer = AddinCommon.CommonModule.GetUILanguage()
         Select Case the_language
-            Case 1028
-                Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(RegEnglish)
-            Case 2052
-                Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(RegVietnamese)
-            Case 1033
-                Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(RegFrench)
+            Case 1028, 2052, 1033
+                Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(the_language)
         End Select
         ' Makes Word query the ribbon again, so every language button refreshes its pressed state
         ' from the registry.
