@@ -1213,7 +1213,7 @@ Public Class CommonFunctions
         Try
             Using fs As New System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 If fs.Length >= 13 Then
-                    Dim ary(16) As Byte
+                    Dim ary(15) As Byte
                     Dim iRead As Integer, flagV As Integer
                     iRead = fs.Read(ary, 0, 16)
                     fs.Seek(-1, IO.SeekOrigin.End)
@@ -1230,9 +1230,9 @@ Public Class CommonFunctions
 
                     If kk.ToString.CompareTo(flagV.ToString) = 0 Then
                         extName = System.Text.Encoding.Unicode.GetString(ary)
-                        If extName.IndexOf(StringProtection.StringTable.GetString(12270)) >= 0 Then
+                        If extName.IndexOf(StringProtection.StringTable.GetString(13192)) >= 0 Then
                             Return 1
-                        ElseIf extName.IndexOf(StringProtection.StringTable.GetString(12282)) >= 0 Then
+                        ElseIf extName.IndexOf(StringProtection.StringTable.GetString(13180)) >= 0 Then
                             Return 2
                         Else
                             Return 0
@@ -1388,13 +1388,13 @@ Public Class CommonFunctions
                         If bLong Then
                             fileFullName = Path.Combine(Path.GetDirectoryName(filePath), tempFileName + Path.GetExtension(filePath))
                         Else
-                            fileFullName = Path.Combine(Path.GetDirectoryName(filePath), Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(12726), "").Replace(StringProtection.StringTable.GetString(12748), "") + Path.GetExtension(filePath))
+                            fileFullName = Path.Combine(Path.GetDirectoryName(filePath), Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13590), "").Replace(StringProtection.StringTable.GetString(13612), "") + Path.GetExtension(filePath))
                         End If
                     Else
                         If bLong Then
                             fileFullName = Path.Combine(newPath, tempFileName + Path.GetExtension(filePath))
                         Else
-                            fileFullName = Path.Combine(newPath, Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(12760), "").Replace(StringProtection.StringTable.GetString(12782), "") + Path.GetExtension(filePath))
+                            fileFullName = Path.Combine(newPath, Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13664), "").Replace(StringProtection.StringTable.GetString(13686), "") + Path.GetExtension(filePath))
                         End If
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
@@ -1557,13 +1557,10 @@ Public Class CommonFunctions
                 Else
                     If newPath.Length = 0 Or Not My.Computer.FileSystem.DirectoryExists(newPath) Then
                         Dim aa As String = Path.GetDirectoryName(filePath)
-                        If Microsoft.VisualBasic.Right(aa, 1) <> StringProtection.StringTable.GetString(13548) Then
-                            aa = aa + StringProtection.StringTable.GetString(13554)
-                        End If
                         If encrypt_filename Then
-                            fileFullName = aa + StringProtection.StringTable.GetString(13560) + Path.GetExtension(filePath)
+                            fileFullName = Path.Combine(aa, StringProtection.StringTable.GetString(13560) + Path.GetExtension(filePath))
                         Else
-                            fileFullName = aa + StringProtection.StringTable.GetString(13590) + Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13612), "") + Path.GetExtension(filePath)
+                            fileFullName = Path.Combine(aa, StringProtection.StringTable.GetString(13590) + Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13612), "") + Path.GetExtension(filePath))
                         End If
                     Else
                         If encrypt_filename Then

@@ -83,7 +83,10 @@ Namespace Microsoft.Office.Interop.Word
             If ReplaceWith IsNot Nothing Then Replacement.Text = CStr(ReplaceWith)
             Dim mode As WdReplace = If(Replace Is Nothing, WdReplace.wdReplaceNone, CType(Replace, WdReplace))
             Dim story As Story = owner.Story
-            Dim rx As Regex = Pattern(Me.Text, Me.MatchWildcards, Me.MatchCase, Me.MatchWholeWord)
+            ' Formatting alone (no text) finds each paragraph that holds it; Word then searches with Format on.
+            Dim formatOnly As Boolean = Me.Text = "" AndAlso (Font.HasValues OrElse ParagraphFormat.HasValues OrElse Style IsNot Nothing)
+            If formatOnly Then Me.Format = True
+            Dim rx As Regex = If(formatOnly, New Regex("[^\r]*\r"), Pattern(Me.Text, Me.MatchWildcards, Me.MatchCase, Me.MatchWholeWord))
 
             Dim isSelection As Boolean = TypeOf owner Is Selection
             Dim areas As New List(Of Integer())
@@ -143,11 +146,22 @@ Namespace Microsoft.Office.Interop.Word
             Return n
         End Function
 
+        ''' <summary>With formatting to find, a match must hold it (as the range's own Font and ParagraphFormat read it).</summary>
         Private Function FormatMatches(ByVal story As Story, ByVal m As Match) As Boolean
             If Not Format Then Return True
             Dim r As New Range(story, m.Index, m.Index + m.Length)
-            For Each k As String In Font.Target.Keys
-                If Not Object.Equals(Font.Target.GetV(k, Nothing), New CharTarget(r).GetV(k, Nothing)) Then Return False
+            For Each part As FormatObject In {CType(Font, FormatObject), ParagraphFormat}
+                Dim found As Object = If(TypeOf part Is Font, CObj(r.Font), r.ParagraphFormat)
+                For Each k As String In part.Target.Keys.Where(Function(x) x.StartsWith(part.Prefix))
+                    Dim prop As System.Reflection.PropertyInfo = found.GetType().GetProperty(k.Substring(part.Prefix.Length))
+                    Dim have As Object = If(prop Is Nothing, New CharTarget(r).GetV(k, Nothing), prop.GetValue(found))
+                    Dim want As Object = part.Target.GetV(k, Nothing)
+                    If IsNumeric(want) AndAlso IsNumeric(have) Then
+                        If CDbl(want) <> CDbl(have) Then Return False
+                    ElseIf Not String.Equals(CStr(want), CStr(have)) Then
+                        Return False
+                    End If
+                Next
             Next
             If Style IsNot Nothing AndAlso Not String.Equals(CType(r.Style, Style).NameLocal, story.Doc.Styles(Style).NameLocal) Then Return False
             Return True

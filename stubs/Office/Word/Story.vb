@@ -90,7 +90,7 @@ Namespace Microsoft.Office.Interop.Word
         ''' <summary>
         ''' Replaces [a, b) by s. New characters take the character format of the one before them and
         ''' a new paragraph mark takes the paragraph format of the mark it splits from. Ranges after the
-        ''' change move by its length; a range ending at b takes in the new text.
+        ''' change move by its length; a range starting at a or ending at b takes in the new text.
         ''' </summary>
         Friend Sub Replace(ByVal a As Integer, ByVal b As Integer, ByVal s As String, Optional ByVal fmtFor As Props = Nothing)
             a = Math.Max(0, Math.Min(a, Text.Length))
@@ -125,7 +125,7 @@ Namespace Microsoft.Office.Interop.Word
                     Dim r As Range = TryCast(w.Target, Range)
                     If r Is Nothing Then Continue For
                     Dim st As Integer = r.RawStart, en As Integer = r.RawEnd
-                    If st >= b AndAlso (st > a OrElse a = b) Then
+                    If st >= b AndAlso st > a Then
                         st += delta
                     ElseIf st > a Then
                         st = a
