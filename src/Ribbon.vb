@@ -78,9 +78,9 @@ Partial Public Class pridetoRibbon
             ' reused; only a missing node ends the scan, leaving i at that free slot. CompareTo is
             ' case-sensitive, so paths that differ only in letter case count as different.
             For i = 1 To 8
-                oXmlnode = GetOneValue(StringProtection.StringTable.GetString(62808), StringProtection.StringTable.GetString(62844) + i.ToString, "")
+                oXmlnode = ReadCustomFileNode(customFileGroup, customFileSecondary + i.ToString, "")
                 If oXmlnode Is Nothing Then Exit For
-                If oXmlnode.Attributes(StringProtection.StringTable.GetString(62880)).Value <> "" Then
+                If oXmlnode.Attributes(strLabelAttribute).Value <> "" Then
                     If sCurrentFile.CompareTo(oXmlnode.InnerText) = 0 Then
                         bFound = True
                         Exit For
@@ -98,12 +98,12 @@ Partial Public Class pridetoRibbon
                     ' Example: slots 1 to 3 exist with other paths and slot 4 is missing, so i is
                     ' 4; for D:\Docs\report.docx slot 4 gets the display name report and the full
                     ' path, and for the folder D:\Docs the name is Docs.
-                    If SetValue(StringProtection.StringTable.GetString(62950), StringProtection.StringTable.GetString(62986) + i.ToString, Path.GetFileNameWithoutExtension(sCurrentFile), sCurrentFile, "", "") Then
+                    If WriteCustomFileNode(customFileGroup, customFileSecondary + i.ToString, Path.GetFileNameWithoutExtension(sCurrentFile), sCurrentFile, "", "") Then
                         ' Only after a successful write is the ribbon told to re-query the list
                         ' control and the new slot's button, so their callbacks show the new
                         ' entry.
-                        ribbon.InvalidateControl(StringProtection.StringTable.GetString(63022))
-                        ribbon.InvalidateControl(StringProtection.StringTable.GetString(63038) + i.ToString)
+                        ribbon.InvalidateControl(customFileGroup)
+                        ribbon.InvalidateControl(customFileBtnTagStr + i.ToString)
                     End If
                 End If
             End If

@@ -26,29 +26,24 @@ Public Class frmFileRename
                     Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled, _
                     Word.WdSaveFormat.wdFormatXMLTemplate, _
                     Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
-                    cobFileType.Items.Add(My.Resources.strFileTypeName + " " + _
-                                          Globals.PowerTools.EnumsCommon.GetEnumName(My.Resources.ResourceManager, _
-                                                                                        Word.WdSaveFormat.wdFormatXMLDocument) + _
-                                          My.Resources.strFileTypeOpen)
-                    cobFileType.Items.Add(Globals.PowerTools.EnumsCommon.GetEnumName(My.Resources.ResourceManager, _
-                                                                                        Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled) + _
-                                          My.Resources.strFileTypeName + " " + _
-                                          My.Resources.strFileTypeOpen)
-                    cobFileType.Items.Add(My.Resources.strFileTypeName + " " + _
-                                          Globals.PowerTools.EnumsCommon.GetEnumName(My.Resources.ResourceManager, _
-                                                                                        Word.WdSaveFormat.wdFormatXMLTemplate) + _
-                                          My.Resources.strFileTypeTem)
-                    cobFileType.Items.Add(Globals.PowerTools.EnumsCommon.GetEnumName(My.Resources.ResourceManager, _
-                                                                                        Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled) + _
-                                          My.Resources.strFileTypeName + " " + _
-                                          My.Resources.strFileTypeTem)
+                    cobFileType.Items.Add(AddinCommon.CommonModule.GetLocalizedResource("strFileTypeName") + " " + _
+                                          AddinCommon.CommonModule.GetLocalizedResource(Word.WdSaveFormat.wdFormatXMLDocument.ToString()) + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeOpen"))
+                    cobFileType.Items.Add(AddinCommon.CommonModule.GetLocalizedResource(Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled.ToString()) + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeName") + " " + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeOpen"))
+                    cobFileType.Items.Add(AddinCommon.CommonModule.GetLocalizedResource("strFileTypeName") + " " + _
+                                          AddinCommon.CommonModule.GetLocalizedResource(Word.WdSaveFormat.wdFormatXMLTemplate.ToString()) + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeTem"))
+                    cobFileType.Items.Add(AddinCommon.CommonModule.GetLocalizedResource(Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled.ToString()) + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeName") + " " + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeTem"))
                 ' Every other incoming format, for example wdFormatDocument, is offered only one
                 ' entry, the standard document at index 0.
                 Case Else
-                    cobFileType.Items.Add(My.Resources.strFileTypeName + " " + _
-                                          Globals.PowerTools.EnumsCommon.GetEnumName(My.Resources.ResourceManager, _
-                                                                                        Word.WdSaveFormat.wdFormatXMLDocument) + _
-                                          My.Resources.strFileTypeOpen)
+                    cobFileType.Items.Add(AddinCommon.CommonModule.GetLocalizedResource("strFileTypeName") + " " + _
+                                          AddinCommon.CommonModule.GetLocalizedResource(Word.WdSaveFormat.wdFormatXMLDocument.ToString()) + _
+                                          AddinCommon.CommonModule.GetLocalizedResource("strFileTypeOpen"))
             End Select
 
             ' Selects the entry that matches the incoming format. For example, wdFormatXMLTemplate

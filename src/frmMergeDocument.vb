@@ -18,12 +18,12 @@ Public Class frmMergeDocument
 #Region "Private Member"
 
     ' 待合并文档列表
-    Private mMemberCollection As ArrayList
+    Private mMemberCollection As New ArrayList
 
     ' 当前活动文档合并后的文档
     Private mbIsNewMergeDocument As Boolean
     ' Word Application
-    Private mApp As Word.Application
+    Private mApp As Word.Application = Globals.ThisAddIn.Application
     ''' <summary>
     ''' 如果生成的结果放到当前文档后面的处理
     ''' </summary>
@@ -40,7 +40,7 @@ Public Class frmMergeDocument
     ''' 待合并文档集合
     ''' </summary>
     ''' <remarks></remarks>
-    Private WithEvents mBooks As ObjectModel.ObservableCollection(Of CWordMergeBook)
+    Private WithEvents mBooks As New ObjectModel.ObservableCollection(Of CWordMergeBook)
 
     ''' <summary>
     ''' 共通枚举数
@@ -160,17 +160,17 @@ Public Class frmMergeDocument
             With fdlg
                 .AllowMultiSelect = True
 
-                .Filters.Add("Word " & GetLangText("Document Files(*.doc,*.docx)"), "*.doc;*.docx")
+                .Filters.Add("Word " & AddinCommon.CommonModule.GetLocalizedResource("Document Files(*.doc,*.docx)"), "*.doc;*.docx")
 
                 ' Show returns -1 if the user clicked OK
                 If .Show = -1 Then
-                    For dialogResult = 0 To .SelectedItems.Count - 1
+                    For dialogResult = 1 To .SelectedItems.Count
                         Dim sEachFile As String
                         Dim sPageLabel As String
                         Dim sPageCount As String
 
                         sEachFile = .SelectedItems(dialogResult).ToString
-                        sPageLabel = GetLangText("Page Count : ")
+                        sPageLabel = AddinCommon.CommonModule.GetLocalizedResource("Page Count : ")
 
                         ' Duplicates are skipped by exact comparison of the full path, so picking
                         ' the same file twice adds it once.
@@ -207,7 +207,7 @@ Public Class frmMergeDocument
                                 End If
                             End With
 
-                            oneItem.DocName = GetLangText("文档")
+                            oneItem.DocName = AddinCommon.CommonModule.GetLocalizedResource("文档")
                             ' Each Add raises CollectionChanged, so the list is rebuilt once per
                             ' added file.
                             Me.mBooks.Add(oneItem)
@@ -218,7 +218,7 @@ Public Class frmMergeDocument
 
 
         Catch ex As Exception
-            MsgBoxES(ex.Message, MsgBoxStyle.Exclamation, GetAppTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
 
     End Sub
@@ -260,7 +260,7 @@ Public Class frmMergeDocument
         Next
 
         If Me.mMemberCollection.Count > 0 Then
-            Me.mbKeepPageOption = chbUseBookName.Checked
+            Me.mbKeepPageOption = chbKeepPageOption.Checked
             ' Screen updating is turned off here and turned back on only in
             ' bwk1_RunWorkerCompleted or btnCancel_Click.
             mApp.ScreenUpdating = False
@@ -327,6 +327,36 @@ Public Class frmMergeDocument
         AddFiles()
     End Sub
 
+    ''' <summary>
+    ''' 合并文档: each listed file in list order goes to the end of the target, after a page break,
+    ''' or a section break when its page setup is kept; with chbAddFileName its name comes first
+    ''' as a paragraph of its own (the name without extension with chbUseBookName), and with
+    ''' chbAddOutline that paragraph is an outline heading. The target itself is not inserted again.
+    ''' </summary>
+    Private Sub bwk1_DoWork(sender As Object, e As DoWorkEventArgs) Handles bwk1.DoWork
+        Dim docMerged As Word.Document = CType(e.Argument, Word.Document)
+        For nIndex As Integer = 0 To Me.mMemberCollection.Count - 1
+            If Me.bwk1.CancellationPending Then
+                e.Cancel = True
+                Exit For
+            End If
+            Dim sFile As String = CStr(Me.mMemberCollection(nIndex))
+            If sFile <> docMerged.FullName Then
+                Dim rng As Word.Range = docMerged.Range(docMerged.Content.End - 1, docMerged.Content.End - 1)
+                If rng.Start > 0 Then
+                    rng.InsertBreak(If(Me.mbKeepPageOption, Word.WdBreakType.wdSectionBreakNextPage, Word.WdBreakType.wdPageBreak))
+                End If
+                If chbAddFileName.Checked Then
+                    rng.InsertAfter(If(chbUseBookName.Checked, Path.GetFileNameWithoutExtension(sFile), Path.GetFileName(sFile)) & vbCr)
+                    If chbAddOutline.Checked Then rng.Paragraphs(1).OutlineLevel = Word.WdOutlineLevel.wdOutlineLevel1
+                    rng.Collapse(Word.WdCollapseDirection.wdCollapseEnd)
+                End If
+                rng.InsertFile(sFile)
+            End If
+            Me.bwk1.ReportProgress((nIndex + 1) * 100 \ Me.mMemberCollection.Count)
+        Next
+    End Sub
+
     Private Sub bwk1_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles bwk1.ProgressChanged
         ' Runs on the UI thread. pgb1 keeps its default range of 0 to 100, and a reported
         ' percentage outside that range throws.
@@ -340,9 +370,9 @@ Public Class frmMergeDocument
         ShowDataToList()
 
         If e.Error IsNot Nothing Then
-            MsgBoxES(e.Error.Message, MsgBoxStyle.Exclamation, GetAppTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(e.Error.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         Else
-            MsgBoxES(GetLangText("合并文档操作已成功完成。"), MsgBoxStyle.Information, GetAppTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("合并文档操作已成功完成。"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         End If
         mApp.ScreenUpdating = True
         Me.btnOK.Enabled = True
@@ -354,7 +384,7 @@ Public Class frmMergeDocument
         If Me.lvFiles.SelectedItems.Count > 0 Then
             ' The confirmation message includes the selected count, and DefaultButton2 makes No
             ' the default answer.
-            Dim sResult As MsgBoxResult = MsgBoxES(GetLangText("确定要删除所选择的{0}个项目吗？").Replace("{0}", Me.lvFiles.SelectedItems.Count.ToString), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, GetAppTitle())
+            Dim sResult As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("确定要删除所选择的{0}个项目吗？").Replace("{0}", Me.lvFiles.SelectedItems.Count.ToString), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
             If sResult = MsgBoxResult.Yes Then
                 Dim arrToBeRemove As New List(Of String)
                 ' Keys are gathered first because removing from mBooks rebuilds lvFiles and
@@ -581,10 +611,10 @@ Public Class frmMergeDocument
             Case 2 ' 文档页数排序
                 If mnSortType = 4 Then
                     mnSortType = 5
-                    arySortItems = Me.mBooks.OrderBy(Function(o) o.PageCount).ToArray
+                    arySortItems = Me.mBooks.OrderBy(Function(o) Val(o.PageCount)).ToArray
                 Else
                     mnSortType = 4
-                    arySortItems = Me.mBooks.OrderByDescending(Function(o) o.PageCount).ToArray
+                    arySortItems = Me.mBooks.OrderByDescending(Function(o) Val(o.PageCount)).ToArray
                 End If
         End Select
 

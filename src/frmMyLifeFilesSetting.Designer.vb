@@ -64,7 +64,7 @@ Partial Class frmMyLifeFilesSetting
 		resources.ApplyResources(Me.trvFiles, "trvFiles")
 		Me.trvFiles.ImageList = Me.ImageList1
 		Me.trvFiles.Name = "trvFiles"
-		Me.trvFiles.Nodes.AddRange(New System.Windows.Forms.TreeNode() {CType(resources.GetObject("trvFiles.Nodes"), System.Windows.Forms.TreeNode)})
+		Me.trvFiles.Nodes.AddRange(New System.Windows.Forms.TreeNode() {CType(resources.GetObject("trvFiles.Nodes"), System.Windows.Forms.TreeNode), CType(resources.GetObject("trvFiles.Nodes1"), System.Windows.Forms.TreeNode)})
 		Me.ToolTip1.SetToolTip(Me.trvFiles, resources.GetString("trvFiles.ToolTip"))
 		'
 		'ImageList1

@@ -38,6 +38,10 @@ Public Class frmMyLifeFilesSetting
     ''' as well as its contents.
     ''' </summary>
     Private TempFileStorage As List(Of MyCustomFile)
+    ''' <summary>
+    ''' Name prefix of the slots 1 to 8, as the ribbon reads them.
+    ''' </summary>
+    Private Const MyFilePath As String = pridetoRibbon.customFileSecondary
 
     ''' <summary>
     ''' Order matters: the designer tree must exist before LoadFiles, and LoadFiles removes an
@@ -45,12 +49,23 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' The roots' names are the file's groups; they are set here as a layout may not keep them.
+        trvFiles.Nodes(0).Name = "MySaveFilesPath"
+        trvFiles.Nodes(1).Name = "MySaveFilesPathType"
         LoadFiles()
         InspFiles()
         ' Reset after construction; a caller that wants a particular entry selected assigns
         ' strSetFocus before the form is shown.
         trvFiles.Nodes(0).ExpandAll()
         strSetFocus = "emptyroot"
+    End Sub
+
+    ''' <summary>
+    ''' The form as the custom-file buttons open it (2); callers then name the slot to select in
+    ''' strSetFocus.
+    ''' </summary>
+    Public Sub New(ByVal nShowType As Integer)
+        Me.New()
     End Sub
 
     Public Property GetPath() As String
@@ -80,7 +95,7 @@ Public Class frmMyLifeFilesSetting
         Dim root As String
 
         root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        root &= "\Microsoft\Word2010\QuickStart.xml"
+        root &= pridetoRibbon.strCustomFileSavePath
 
         Dim fileXml As IO.FileInfo
         fileXml = New IO.FileInfo(root)
@@ -121,7 +136,7 @@ Public Class frmMyLifeFilesSetting
         Dim root As String
 
         root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        root &= "\Microsoft\Word2010\QuickStart.xml"
+        root &= pridetoRibbon.strCustomFileSavePath
 
         Dim fileXml As IO.FileInfo
         fileXml = New IO.FileInfo(root)
@@ -180,7 +195,7 @@ Public Class frmMyLifeFilesSetting
         Try
             Dim root As String
             root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-            root &= "\Microsoft\Word2010\QuickStart.xml"
+            root &= pridetoRibbon.strCustomFileSavePath
             Dim fileXml As IO.FileInfo
             fileXml = New IO.FileInfo(root)
             ' The first save creates the folder and a file with an empty QuickStart root, so the
@@ -313,7 +328,7 @@ Public Class frmMyLifeFilesSetting
 
         Dim root As String
         root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        root &= "\Microsoft\Word2010\QuickStart.xml"
+        root &= pridetoRibbon.strCustomFileSavePath
         Dim fileXml As IO.FileInfo
         fileXml = New IO.FileInfo(root)
 
@@ -434,13 +449,13 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub SelectFiles(ByVal MainNode As String, ByVal SubNode As String, Optional ByVal lastNode As String = "", Optional ByVal lastName As String = "")
         Dim _path As String
-        _path = CStr(My.Computer.Registry.GetValue("QuickStart", "root", ""))
-        If _path <> "" And _path = "root" Then
+        _path = CStr(My.Computer.Registry.GetValue(pridetoRibbon.constRegDirection, pridetoRibbon.constRegAutoInput, ""))
+        If _path <> "" And _path = pridetoRibbon.constRegValueYes Then
             Dim _pathArray As String()
             _pathArray = System.Environment.GetLogicalDrives()
             Dim _FilePath As String = txtMemberPath.Text
             If _FilePath <> "" And Not My.Computer.FileSystem.FileExists(_FilePath) Then
-                Dim _drives As String = _FilePath.Substring(0, _FilePath.IndexOf(":\") + 1)
+                Dim _drives As String = _FilePath.Substring(0, _FilePath.IndexOf(":\") + 2)
                 If (_drives.Length > 0 And _drives.IndexOf("\") > 0) Then
                     For Each _driveLetter As String In _pathArray
                         Dim _currFilePath As String = _FilePath.Replace(_drives, _driveLetter)
@@ -579,7 +594,7 @@ Public Class frmMyLifeFilesSetting
                     trvFiles.ContextMenuStrip = Me.cmsPopup
                     btnMemberFilePath.Enabled = True
 
-                    lblTip.Text = _Msg("WordSettingGenericPathTip")
+                    lblTip.Text = AddinCommon.CommonModule.GetLocalizedResource("WordSettingGenericPathTip")
                 Else
                     trvFiles.ContextMenuStrip = Nothing
                     btnMemberFilePath.Enabled = True
@@ -608,7 +623,7 @@ Public Class frmMyLifeFilesSetting
                     tsp1.Visible = pvisible
 
                     trvFiles.ContextMenuStrip = Me.cmsPopup
-                    lblTip.Text = _Msg("WordSettingGenericNodeTip")
+                    lblTip.Text = AddinCommon.CommonModule.GetLocalizedResource("WordSettingGenericNodeTip")
                 Else
                     trvFiles.ContextMenuStrip = Nothing
                     lblTip.Text = ""
@@ -617,7 +632,7 @@ Public Class frmMyLifeFilesSetting
         Else
             ' Only the root node with this exact Name gets the add-entry and add-type menu; every
             ' other root gets no context menu.
-            If e.Node.Name = "LvYEzyBgcT" Then
+            If e.Node.Name = "MySaveFilesPath" Then
                 mnuAddCurrentFile.Visible = False
                 mnuAddNote.Visible = True
                 mnuRemoveNote.Visible = False
@@ -627,7 +642,7 @@ Public Class frmMyLifeFilesSetting
                 mnuBackward.Visible = False
 
                 trvFiles.ContextMenuStrip = Me.cmsPopup
-                lblTip.Text = _Msg("WordSettingGenericRootTip")
+                lblTip.Text = AddinCommon.CommonModule.GetLocalizedResource("WordSettingGenericRootTip")
             Else
                 trvFiles.ContextMenuStrip = Nothing
                 lblTip.Text = ""
@@ -649,7 +664,7 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If _stateUser = False Then
-            Select Case MyMsgBox(_Msg("WordsettingBeforeExitTip"), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, GetMsgTitle())
+            Select Case O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingBeforeExitTip"), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                 Case MsgBoxResult.Yes
                     sbtnOptimization_ButtonClick(sbtnOptimization, e)
                 Case MsgBoxResult.Cancel
@@ -677,9 +692,9 @@ Public Class frmMyLifeFilesSetting
     Private Sub btnMemberFilePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMemberFilePath.Click
         Dim _path As String
         If trvFiles.SelectedNode.ImageIndex = 3 Then
-            _path = CommonFunctions.GetFileFolder("", _Msg("Find MyLife file folder!"))
+            _path = CommonFunctions.GetFileFolder("", AddinCommon.CommonModule.GetLocalizedResource("Find MyLife file folder!"))
         Else
-            _path = CommonFunctions.GetFilePath("", _Msg("Find MyLife file path!"), False)
+            _path = CommonFunctions.GetFilePath("", AddinCommon.CommonModule.GetLocalizedResource("Find MyLife file path!"), False)
         End If
 
         If _path <> "" Then
@@ -769,7 +784,7 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuAddNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddNote.Click
         If trvFiles.SelectedNode.Nodes.Count = 8 Then
-            MyMsgBox(_Msg("WordSettingNodeOverflow"), MsgBoxStyle.Information, GetMsgTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingNodeOverflow"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         Else
             Dim _tn As TreeNode
@@ -824,13 +839,13 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuAddType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddType.Click
         If trvFiles.SelectedNode.Nodes.Count = 8 Then
-            MyMsgBox(_Msg("WordSettingNodeOverflow"), MsgBoxStyle.Information, GetMsgTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingNodeOverflow"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         Else
             Dim _tn As TreeNode
             Dim _typeText As String
             Dim _mn As String = CreateMyTypename()
-            _typeText = _Msg("路径类别")
+            _typeText = AddinCommon.CommonModule.GetLocalizedResource("路径类别")
             _tn = trvFiles.SelectedNode.Nodes.Add(_mn, _typeText & _mn.Replace("MyFilePathType", ""), 3)
             _tn.ImageIndex = 3
             _tn.SelectedImageIndex = 3
@@ -879,8 +894,8 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub btnResetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetFile.Click
         Dim i As MsgBoxResult
-        i = MyMsgBox(_Msg("WordsettingResetTip"),
-                         MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, GetMsgTitle())
+        i = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetTip"),
+                         MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
         If i = MsgBoxResult.No Then Exit Sub
 
         Dim tmpNote As Xml.XmlNode = Nothing
@@ -898,8 +913,8 @@ Public Class frmMyLifeFilesSetting
             End If
         Next
         InspFiles()
-        MyMsgBox(_Msg("WordsettingResetOK"), _
-                        MsgBoxStyle.Information, GetMsgTitle())
+        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetOK"), _
+                        MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         SaveSetting = Windows.Forms.DialogResult.OK
     End Sub
 
@@ -956,7 +971,7 @@ Public Class frmMyLifeFilesSetting
             End If
         Next
         _stateUser = True
-        MyMsgBox(_Msg("WordSettingOptimized"), MsgBoxStyle.Information, GetMsgTitle())
+        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingOptimized"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         InspFiles()
 
         ' Reselects by FullPath after the rebuild. If nothing matches, the selection is cleared,
@@ -978,23 +993,23 @@ Public Class frmMyLifeFilesSetting
     Private Sub mnuExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExport.Click
         Dim root As String
         root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        root &= "\Microsoft\Word2010\QuickStart.xml"
+        root &= pridetoRibbon.strCustomFileSavePath
         Try
             Dim fileXml As New IO.FileInfo(root)
             If fileXml.Exists Then
-                Dim exportPath As String = CommonFunctions.GetFileSavePath("QuickStart.xml", _Msg("是否要导出文件?"))
+                Dim exportPath As String = CommonFunctions.GetFileSavePath("QuickStart.xml", AddinCommon.CommonModule.GetLocalizedResource("是否要导出文件?"))
                 If exportPath <> "" Then
 
                     fileXml.CopyTo(exportPath, True)
-                    MyMsgBox(_Msg("Successfully Export the quick start setting file! File Dir:") & vbNewLine & exportPath, MsgBoxStyle.Exclamation, GetMsgTitle())
+                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully Export the quick start setting file! File Dir:") & vbNewLine & exportPath, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 End If
             Else
-                MyMsgBox(_Msg("Error: quick setting file is not exists!"), MsgBoxStyle.Exclamation, GetMsgTitle())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: quick setting file is not exists!"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             End If
             fileXml = Nothing
             SaveSetting = Windows.Forms.DialogResult.None
         Catch ex As Exception
-            MyMsgBox(_Msg("Error: "), MsgBoxStyle.Exclamation, GetMsgTitle())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: "), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
 
@@ -1005,11 +1020,11 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImport.Click
         Try
-            Dim exportPath As String = CommonFunctions.GetFilePath("outlook |outlook_*.xml", _Msg("是否要导入文件?"), False)
+            Dim exportPath As String = CommonFunctions.GetFilePath("outlook |outlook_*.xml", AddinCommon.CommonModule.GetLocalizedResource("是否要导入文件?"), False)
             If My.Computer.FileSystem.FileExists(exportPath) Then
                 Dim root As String
                 root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-                root &= "\Microsoft\Word2010\QuickStart.xml"
+                root &= pridetoRibbon.strCustomFileSavePath
                 Dim fileXml As New IO.FileInfo(root)
                 If Not fileXml.Exists Then
                     Dim rootPath As New IO.DirectoryInfo(fileXml.DirectoryName)
@@ -1024,8 +1039,8 @@ Public Class frmMyLifeFilesSetting
                 End If
                 fileXml = Nothing
                 My.Computer.FileSystem.CopyFile(exportPath, root, True)
-                MyMsgBox(_Msg("Successfully import the quick setting file!" & vbNewLine & _
-                     "Please restart the Word Application to use the quick start settings."), MsgBoxStyle.Exclamation, GetMsgTitle())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully import the quick setting file!" & vbNewLine & _
+                     "Please restart the Word Application to use the quick start settings."), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Call InspFiles()
                 SaveSetting = Windows.Forms.DialogResult.OK
             End If
@@ -1084,13 +1099,13 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuAddCurrentFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAddCurrentFile.Click
         Try
-            Dim _path As String = WordApp.ActiveDocument.Path
+            Dim _path As String = Globals.ThisAddIn.Application.ActiveDocument.Path
             If _path = "" Then
-                MyMsgBox(_Msg("Error: Current file is not saved yet!"), MsgBoxStyle.Exclamation, GetMsgTitle())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: Current file is not saved yet!"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
-            txtTitle1.Text = System.IO.Path.GetFileNameWithoutExtension(WordApp.ActiveDocument.Name)
-            txtMemberPath.Text = WordApp.ActiveDocument.FullName
+            txtTitle1.Text = System.IO.Path.GetFileNameWithoutExtension(Globals.ThisAddIn.Application.ActiveDocument.Name)
+            txtMemberPath.Text = Globals.ThisAddIn.Application.ActiveDocument.FullName
         Catch ex As Exception
 
         End Try

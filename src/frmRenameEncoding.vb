@@ -44,13 +44,13 @@ Public Class frmRenameEncoding
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If txtNewFileName.Text.Trim = "" Then
-            MsgBox(Language.Instance.FileNameNotNull, MsgBoxStyle.Exclamation, Language.Instance.Tip)
+            MsgBox(AddinCommon.CommonModule.GetLocalizedResource("FileNameNotNull"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Return
         End If
         ' The name is rejected when CommonFunctions.Invalid returns False for the FileName
         ' pattern.
         If Not CommonFunctions.Invalid(CommonFunctions.RegexType.FileName, txtNewFileName.Text.Trim) Then
-            MsgBox(Language.Instance.InvalidFileName, MsgBoxStyle.Exclamation, Language.Instance.Tip)
+            MsgBox(AddinCommon.CommonModule.GetLocalizedResource("InvalidFileName"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Return
         End If
         _newFileName = txtNewFileName.Text

@@ -10,13 +10,13 @@ Public Class frmSetTemplatePath
     ''' <summary>
     ''' Its Version string picks the Office version subkey in both registry paths.
     ''' </summary>
-    Dim wdTemp As Word.Application
+    Dim wdTemp As Word.Application = Globals.ThisAddIn.Application
 
     Private Sub btnPath1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPath1.Click
         Dim stPath As String
         ' The current box text is passed as the starting folder, and an empty result leaves the
         ' box as it was.
-        stPath = CommonFunctions.GetFilePath(txtUserPath.Text, GetLangText("选择个人公用模板路径"), True)
+        stPath = CommonFunctions.GetFilePath(txtUserPath.Text, AddinCommon.CommonModule.GetLocalizedResource("选择个人公用模板路径"), True)
         If stPath <> "" Then
             txtUserPath.Text = stPath
         End If
@@ -24,7 +24,7 @@ Public Class frmSetTemplatePath
 
     Private Sub btnPath2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPath2.Click
         Dim stPath As String
-        stPath = CommonFunctions.GetFilePath(txtGroupPath.Text, GetLangText("选择共享公用模板路径"), True)
+        stPath = CommonFunctions.GetFilePath(txtGroupPath.Text, AddinCommon.CommonModule.GetLocalizedResource("选择共享公用模板路径"), True)
         If stPath <> "" Then
             txtGroupPath.Text = stPath
         End If
@@ -40,7 +40,7 @@ Public Class frmSetTemplatePath
             ' A blank box is skipped silently, so clearing it never removes a stored path.
             If txtUserPath.Text.Trim <> "" Then
                 blhasErr = True
-                GblUICtrlFun.ShowMessage(GetLangText("个人模板路径输入错误！"), MsgBoxStyle.Exclamation, msgboxtitle)
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("个人模板路径输入错误！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             End If
 
         End If
@@ -50,7 +50,7 @@ Public Class frmSetTemplatePath
         Else
             If txtGroupPath.Text.Trim <> "" Then
                 blhasErr = True
-                GblUICtrlFun.ShowMessage(GetLangText("共享模板路径输入错误！"), MsgBoxStyle.Exclamation, msgboxtitle)
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("共享模板路径输入错误！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             End If
 
         End If

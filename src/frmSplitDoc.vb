@@ -2,7 +2,7 @@ Imports Microsoft.Office.Interop.Word
 
 Public Class frmSplitDoc
 
-    Dim App As Microsoft.Office.Interop.Word.Application
+    Dim App As Microsoft.Office.Interop.Word.Application = Globals.ThisAddIn.Application
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
@@ -31,11 +31,11 @@ Public Class frmSplitDoc
         Dim rngNext As Range
         Dim intx As Integer = 0
         If Me.txtPath.Text = "" Then
-            MsgBox(My.Resources.String8, MsgBoxStyle.Exclamation, My.Resources.String4)
+            MsgBox(AddinCommon.CommonModule.GetLocalizedResource("String8"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         End If
         '检查路径
-        Dim strPath As String = IIf(Me.txtPath.Text.Substring(Me.txtPath.Text.Length - 1) = "\", Me.txtPath.Text, Me.txtPath.Text & "\")
+        Dim strPath As String = IIf(Me.txtPath.Text.Substring(Me.txtPath.Text.Length - 1) = IO.Path.DirectorySeparatorChar, Me.txtPath.Text, Me.txtPath.Text & IO.Path.DirectorySeparatorChar)
         '获取页数
         Dim page As Integer = Convert.ToInt32(Me.nudPageCount.Value)
         If page < 1 Then Exit Sub
@@ -106,9 +106,9 @@ Public Class frmSplitDoc
             rng.SetRange(rng.Start, rngNext.End)
             intx = intx + 1
             Dim strNum As String = strOldDocName & intx.ToString
-            ' Keeps the last intTemp+1 characters, where intTemp is the chunk count divided by
-            ' ten. For example, 12 chunks give intTemp 1, so two characters are kept.
-            strNum = strNum.Substring(strNum.Length - (intTemp + 1))
+            ' The number is padded with zeros to the digits of the chunk count, e.g. 12 chunks
+            ' give 01 to 12.
+            strNum = intx.ToString.PadLeft(CStr(intDiv \ page).Length, "0"c)
             Dim strDoc As String = strDocName & "第 " & strNum & " 页.docx"
             rng.Copy()
             ' The last argument makes the new blank document invisible. It is filled, saved and
@@ -140,7 +140,7 @@ Public Class frmSplitDoc
         doc.Characters(1).Copy()
         App.DisplayAlerts = WdAlertLevel.wdAlertsAll
         App.ScreenUpdating = True
-        Dim result As MsgBoxResult = MsgBox(My.Resources.String9, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Resources.String4)
+        Dim result As MsgBoxResult = MsgBox(AddinCommon.CommonModule.GetLocalizedResource("String9"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
         If result = MsgBoxResult.Yes Then
             ' Following a hyperlink to the folder path opens that folder.
             doc.FollowHyperlink(strPath)

@@ -25,6 +25,11 @@ Public Class frmSplitPage
     ''' </summary>
     Private m_App As Microsoft.Office.Interop.Word.Application
 
+    ''' <summary>
+    ''' This build is not the enterprise edition.
+    ''' </summary>
+    Private Const IS_ENTERPRISE As Boolean = False
+
     Public Sub New()
         Me.m_App = Globals.ThisAddIn.Application
         '
@@ -112,7 +117,7 @@ Public Class frmSplitPage
                                     ' typed, e.g. "3-5". The method returns without hiding the
                                     ' form and without handling later segments.
                                     Dim pagestr As String = s
-                                    MsgBox(PublicApp.GetLangString("MSG_SPLIT_COPY_FAIL").Replace("{page}", pagestr), MsgBoxStyle.Exclamation, PublicApp.APP_TITLE())
+                                    MsgBox(AddinCommon.CommonModule.GetLocalizedResource("MSG_SPLIT_COPY_FAIL").Replace("{page}", pagestr), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                                     Me.m_App.ScreenUpdating = True
                                     Exit Sub
                                 End Try
@@ -223,7 +228,7 @@ Public Class frmSplitPage
                                 wdrng_copy.Copy()
                             Catch ex As Exception
                                 ' Here {page} receives the single page number as typed.
-                                MsgBox(PublicApp.GetLangString("MSG_SPLIT_COPY_FAIL").Replace("{page}", s), MsgBoxStyle.Exclamation, PublicApp.APP_TITLE())
+                                MsgBox(AddinCommon.CommonModule.GetLocalizedResource("MSG_SPLIT_COPY_FAIL").Replace("{page}", s), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                                 Me.m_App.ScreenUpdating = True
                                 Exit Sub
                             End Try
@@ -525,7 +530,7 @@ Public Class frmSplitPage
         Catch ex As Exception
             ' Any unhandled failure from the modes above is reported with its raw message.
             ' Documents already created stay open.
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, PublicApp.APP_TITLE())
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
         ' Also reached after the outer Catch. The form is hidden rather than closed, so the same
         ' instance keeps its settings between uses.
@@ -546,7 +551,7 @@ Public Class frmSplitPage
     Private Sub frmSplitPage_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Only enterprise builds preset the options and the page box. Other builds keep whatever
         ' the user chose last.
-        If PublicApp.IS_ENTERPRISE = False Then
+        If IS_ENTERPRISE = False Then
             Exit Sub
         End If
         '如果所选范围为文档结尾回车，就默认选择所选范围
@@ -616,7 +621,7 @@ Public Class frmSplitPage
         dialog.Show()
         ' A cancelled dialog leaves SelectedItems empty, and the path box keeps its previous text.
         If dialog.SelectedItems.Count > 0 Then
-            Me.txtUserPath.Text = dialog.SelectedItems(0)
+            Me.txtUserPath.Text = dialog.SelectedItems(1)
         End If
     End Sub
 End Class

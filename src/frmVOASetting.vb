@@ -2,6 +2,10 @@ Imports Microsoft.Office.Interop
 Public Class frmVOASetting
 
     Dim app As Word.Application = Globals.ThisAddIn.Application
+    ''' <summary>
+    ''' The replace (title) format and the restore format last confirmed in the Font dialog.
+    ''' </summary>
+    Dim fontvala, fontvalb As Word.Font
 
     ''' <summary>
     ''' Builds the form, then loads the saved paragraph indent so the spinner opens with the user's
@@ -48,6 +52,14 @@ Public Class frmVOASetting
     End Sub
 
     ''' <summary>
+    ''' The number in a dialog field's text, such as "1.5" in "1.5 磅"; "0" when there is none.
+    ''' </summary>
+    Private Shared Function ExtractNumber(ByVal strValue As String) As String
+        Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(strValue, "-?\d+(\.\d+)?")
+        Return If(m.Success, m.Value, "0")
+    End Function
+
+    ''' <summary>
     ''' Saves only the indent. The two font formats are written to the registry as soon as their own
     ''' font dialog is confirmed, so cancelling this form does not undo them.
     ''' </summary>
@@ -77,12 +89,11 @@ Public Class frmVOASetting
     ''' show the dialog, save, then restore the selection.
     ''' </summary>
     Private Sub btnFindFont_Click(sender As System.Object, e As System.EventArgs) Handles btnFindFont.Click
-        ' Class ID used to create a standalone Font object. This object only holds values: it is
-        ' not attached to any text in the document.
-        Dim g1 As New Guid("{00020905-0000-0000-C000-000000000046}")
+        ' A standalone Font object only holds values: it is not attached to any text in the
+        ' document.
         ' fontvala is replaced on every click. It collects the fallback defaults first and then
         ' receives the values confirmed in the dialog.
-        fontvala = CType(System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(g1)), Word.Font)
+        fontvala = New Word.Font
         ' The selection is captured before HomeKey moves it, so rng.Select at the end can put the
         ' user back where they were.
         Dim rng As Word.Range = app.Selection.Range
@@ -157,7 +168,7 @@ Public Class frmVOASetting
                 .UnderlineColor = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\software\" & My.Application.Info.CompanyName & "\zaltavel\setting\replacefont", "UnderlineColor", Integer.Parse(fontvala.UnderlineColor)))
             End With
             ' dlg is late bound, so its properties below are resolved at run time by name.
-            Dim dlg = app.Dialogs(Word.WdWordDialog.wdDialogFormatFont)
+            Dim dlg As Object = app.Dialogs(Word.WdWordDialog.wdDialogFormatFont)
             ' Display shows the dialog without applying its settings to the document and returns
             ' -1 when the user clicks OK; any other result leaves fontvala and the registry
             ' unchanged.
@@ -255,10 +266,9 @@ Public Class frmVOASetting
     ''' the restorefont key, and it does not force the colour fallback to black.
     ''' </summary>
     Private Sub btnRepFont_Click(sender As System.Object, e As System.EventArgs) Handles btnRepFont.Click
-        Dim g1 As New Guid("{00020905-0000-0000-C000-000000000046}")
         ' fontvalb is replaced on each click, so values from a previous click never leak into this
         ' one.
-        fontvalb = CType(System.Activator.CreateInstance(System.Type.GetTypeFromCLSID(g1)), Word.Font)
+        fontvalb = New Word.Font
         ' Saved before the selection is moved, so the user's position can be restored at the end.
         Dim rng As Word.Range = app.Selection.Range
         app.ScreenUpdating = False
@@ -319,7 +329,7 @@ Public Class frmVOASetting
                 .UnderlineColor = CInt(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\software\" & My.Application.Info.CompanyName & "\zaltavel\setting\restorefont", "UnderlineColor", Integer.Parse(fontvalb.UnderlineColor)))
             End With
             ' A fresh late-bound Font dialog, built the same way as in the highlight path.
-            Dim dlg = app.Dialogs(Word.WdWordDialog.wdDialogFormatFont)
+            Dim dlg As Object = app.Dialogs(Word.WdWordDialog.wdDialogFormatFont)
             ' Only an OK result (-1) replaces fontvalb and rewrites the restorefont values.
             If dlg.Display = -1 Then
                 ' A failure part-way through leaves earlier writes in place and skips the rest.

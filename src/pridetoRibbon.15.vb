@@ -6,7 +6,30 @@ Partial Public Class pridetoRibbon
 
 
 #Region "vardecl"
-
+    ' The custom-file slots live in the quick-start file that frmMyLifeFilesSetting edits:
+    ' QuickStart/MySaveFilesPath/MyFilePath1..8, each with its DisplayName and the path as text.
+    ' The ribbon group has the same id; both setting buttons refresh it.
+    Friend Const strCustomFileSavePath As String = "/Microsoft/Word2010/QuickStart.xml"
+    Friend Const strXmlRoot As String = "QuickStart"
+    Friend Const customFileGroup As String = "MySaveFilesPath"
+    Friend Const customFileSecondary As String = "MyFilePath"
+    Friend Const customFileBtnTagStr As String = "btnCustomFile"
+    Friend Const sysGroup As String = customFileGroup
+    Friend Const sysBtnTagStr As String = customFileBtnTagStr
+    Friend Const strLabelAttribute As String = "DisplayName"
+    Friend Const strValueLabelName As String = "DisplayName"
+    ' chbAutoPath switches the drive-letter repair of stored paths on and off.
+    Friend Const constRegDirection As String = "HKEY_CURRENT_USER\Software\melvavan\QuickStart"
+    Friend Const constRegAutoInput As String = "AutoPath"
+    Friend Const constRegValueYes As String = "True"
+    Friend Const constDefaultAutoInput As String = "False"
+    Friend Const constRegInputDefiSymbol As String = constRegAutoInput
+    Friend Const constRegInputExePathDevide As String = constRegValueYes
+    Friend Const constDefaultDefiSymbol As String = constDefaultAutoInput
+    Friend Const constRegVS As String = constRegDirection
+    Friend Const constLinkList As String = "LinkList"
+    Private Const strPathShow As String = "Path"
+    Private Const strLineSpace As String = vbCrLf
 #End Region
 
 #Region "swift通用"
@@ -26,6 +49,37 @@ Partial Public Class pridetoRibbon
             Call VoaLoadInfoXml()
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Applies the title-paragraph formats that frmVOASetting stores: the selected paragraphs take
+    ''' the replace font and the stored indent in characters; paragraphs that already carry the
+    ''' replace font's name and size take the restore font and lose the indent.
+    ''' </summary>
+    Private Sub VoaLoadInfoXml()
+        Dim strSetting As String = "software\" & My.Application.Info.CompanyName & "\zaltavel\setting\"
+        Dim varRange As Microsoft.Office.Interop.Word.Range = Globals.ThisAddIn.Application.Selection.Range
+        varRange.Expand(Microsoft.Office.Interop.Word.WdUnits.wdParagraph)
+        Dim strFont As String = "replacefont"
+        Dim sngIndent As Single = CSng(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & strSetting & "parfmt", "indentSize", 1.5))
+        Using varKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(strSetting & strFont)
+            If varKey IsNot Nothing AndAlso varRange.Font.Name = CStr(varKey.GetValue("Name", "")) AndAlso varRange.Font.Size = CSng(varKey.GetValue("Size", 0)) Then
+                strFont = "restorefont"
+                sngIndent = 0
+            End If
+        End Using
+        Using varKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(strSetting & strFont)
+            If varKey IsNot Nothing Then
+                For Each strName As String In varKey.GetValueNames()
+                    If strName = "TextColor" Then
+                        varRange.Font.TextColor.RGB = CInt(varKey.GetValue(strName))
+                    Else
+                        CallByName(varRange.Font, strName, CallType.Let, varKey.GetValue(strName))
+                    End If
+                Next
+            End If
+        End Using
+        varRange.ParagraphFormat.CharacterUnitLeftIndent = sngIndent
     End Sub
 
     Public Sub btnSetFilePath_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
@@ -360,7 +414,7 @@ Partial Public Class pridetoRibbon
     ''' in no slot changes nothing.
     ''' </summary>
     Private Sub UpdateCustomFile(ByVal strPath As String, ByVal strNewValue As String, Optional ByVal boolEdit As Boolean = False)
-        If bolOffTrial = True Then Return
+        If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return
         Dim intCount As Integer
         Dim boolFind As Boolean = False
         Dim varNode As XmlNode = Nothing
@@ -442,7 +496,7 @@ Partial Public Class pridetoRibbon
                           Optional ByVal strThGroup As String = "",
                           Optional ByVal strLangCharacter As String = "",
                           Optional ByVal strLangLabel As String = "") As String
-        If bolOffTrial = True Then Return strPath
+        If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return strPath
         Dim varInputSymbol As String
         ' Repair runs only when this registry text equals constRegInputExePathDevide; a missing
         ' value falls back to constDefaultDefiSymbol.
@@ -498,7 +552,7 @@ Partial Public Class pridetoRibbon
     ''' read below is nonzero. Slots 6 to 8 are not consulted here.
     ''' </summary>
     Public Function GetCustomFileGroupVisible(ByVal control As Microsoft.Office.Core.IRibbonControl) As Boolean
-        If bolOffTrial = True Then Return False
+        If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return False
         Dim varNode As XmlNode
         Dim varVisibleCount As Boolean = False
         varNode = ReadCustomFileNode(customFileGroup, customFileSecondary & "1")
@@ -578,14 +632,14 @@ Partial Public Class pridetoRibbon
         Dim varIcon As System.Drawing.Icon
         varIcon = GetFileIcon.GetIcon(str1, False)
         ' A Nothing result from GetIcon falls back to the same string; otherwise the icon is
-        ' turned into a bitmap with ToBitmap for the button.
+        ' turned into a picture for the button.
         If varIcon Is Nothing Then
             Return "ToolbarInfo"
         End If
-        Return varIcon.ToBitmap()
+        Return RunTime.ActiveXImage.IconToPicture(varIcon)
     End Function
     Public Function btnCustomFile_getLabel(ByVal control As IRibbonControl) As String
-        If bolOffTrial = True Then Return ""
+        If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return ""
         Dim varCustomFileNode1 As XmlNode
         varCustomFileNode1 = ReadCustomFileNode(customFileGroup, control.Tag)
         If varCustomFileNode1 Is Nothing Then
@@ -628,9 +682,9 @@ Partial Public Class pridetoRibbon
         Else
             path = ""
         End If
-        ' The tip is the GetLangText(strPathShow) text, then strLineSpace, then only the folder
+        ' The tip is the translated strPathShow text, then strLineSpace, then only the folder
         ' part, e.g. 'C:\Docs\a.docx' shows 'C:\Docs'.
-        Return GetLangText(strPathShow) & strLineSpace & System.IO.Path.GetDirectoryName(path)
+        Return AddinCommon.CommonModule.GetLocalizedResource(strPathShow) & strLineSpace & System.IO.Path.GetDirectoryName(path)
     End Function
 
     Public Function btnCustomFile_getScreentip(ByVal control As Microsoft.Office.Core.IRibbonControl) As String

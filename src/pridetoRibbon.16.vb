@@ -15,10 +15,21 @@ Imports System.Management
 Partial Public Class pridetoRibbon
     Implements Office.IRibbonExtensibility
 
+    Private Const isDebug As Boolean = False
+
+    ''' <summary>
+    ''' A file Word opens as a document or template: its extension holds ".do" or ".ot", as the
+    ''' open step below decides.
+    ''' </summary>
+    Private Shared Function IsDoc(ByVal strFile As String) As Boolean
+        Dim strExt As String = Path.GetExtension(strFile).ToLower
+        Return strExt.IndexOf(".do") >= 0 Or strExt.IndexOf(".ot") >= 0
+    End Function
+
 
     ''' <summary>
     ''' Builds the menu as a RibbonX string: each element child of the node stored under control.Tag
-    ''' that has content becomes one button, using the element name as its id and its fileType
+    ''' that has content becomes one button, using the element name as its id and its DisplayName
     ''' attribute as its label, so that attribute must be present on every listed element.
     ''' </summary>
     Public Function dmCustomFile1_getContent(ByVal control As Office.IRibbonControl) As String 'getContent="dmCustomFile1_getContent"
@@ -27,14 +38,14 @@ Partial Public Class pridetoRibbon
         ' The parent is the same group that the click handler invalidates after a delete, and the
         ' long run of W characters sets a fixed menu width.
         strTmp = "<menu   parent =""grpoiioUserTool""  sizeString=""WWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWW"">"
-        xnP = getOneCustomNode("MyLifeFiles", control.Tag, "")
+        xnP = ReadCustomFileNode(customFileGroup, control.Tag, "")
         For Each node As XmlNode In xnP.ChildNodes
             If node.NodeType = XmlNodeType.Element Then
                 Dim xEle As System.Xml.XmlElement = node
                 If Not xEle.FirstChild Is Nothing Then
-                    ' Every button gets the menu's tag rather than a tag of its own, and
-                    ' btnCustomFile_Click looks the shortcut up from that tag alone.
-                    strTmp = strTmp & "<button id=""" & xEle.Name & """ " & "tag=""" & control.Tag & """ label = """ & xEle.Attributes("fileType").Value & """ onAction=""btnCustomFile_Click""/>"
+                    ' Each button's tag is the path from the group to its entry, which
+                    ' btnCustomFile_Click looks the shortcut up by.
+                    strTmp = strTmp & "<button id=""" & xEle.Name & """ " & "tag=""" & control.Tag & "/" & xEle.Name & """ label = """ & xEle.Attributes(strLabelAttribute).Value & """ onAction=""btnCustomFile_Click""/>"
                 End If
             End If
         Next
@@ -52,24 +63,24 @@ Partial Public Class pridetoRibbon
         Dim blCheckSub As Boolean = False
         Dim blNeedRefreshSet As Boolean = False
         Dim xn As XmlNode = Nothing
-        xn = getOneCustomNode("MyLifeFiles", control.Tag, "")
+        xn = ReadCustomFileNode(customFileGroup, control.Tag, "")
         If xn Is Nothing = False Then
             Try
                 If Not xn.FirstChild Is Nothing Then
                     ' The node's first child holds the saved path. An empty node leaves strFile
                     ' blank, which sends the second phase to the "edit or stop" question.
                     strFile = CType(xn, XmlElement).FirstChild.Value
-                    If Not xn.Attributes("checkSubFolder") Is Nothing Then
+                    If Not xn.Attributes("PerOpenAll") Is Nothing Then
                         ' Boolean.Parse accepts only "True" or "False" in any case. Any other text
-                        ' throws and lands in the Catch below, as does a missing desc attribute at
+                        ' throws and lands in the Catch below, as does a missing DisplayName attribute at
                         ' the next step.
-                        blCheckSub = Boolean.Parse(xn.Attributes("checkSubFolder").Value)
+                        blCheckSub = Boolean.Parse(xn.Attributes("PerOpenAll").Value)
                     End If
                     ' FileExists is also False for folders, so a saved folder path always passes
-                    ' through insertOneCustomNode, and strFile then holds whatever that call
+                    ' through CheckFileVersion, and strFile then holds whatever that call
                     ' returns.
                     If My.Computer.FileSystem.FileExists(strFile) = False Then
-                        strFile = insertOneCustomNode("MyLifeFiles", control.Tag, strFile, xn.Attributes("desc").Value, "", "")
+                        strFile = CheckFileVersion(customFileGroup, control.Tag, strFile, xn.Attributes(strLabelAttribute).Value, "", "")
                         Me.ribbon.InvalidateControl(control.Id)
                     End If
                 Else
@@ -79,10 +90,10 @@ Partial Public Class pridetoRibbon
                 ' Reached when the node could not be read. Yes opens the settings dialog, No
                 ' deletes the shortcut, and Cancel ends the click.
                 Dim strMsg As String = ""
-                strMsg = gogetNotEmptyString(RM.GetString("CustomDefine")) '自定義快捷工具欄定義
-                Select Case MsgBox(gogetNotEmptyString(strMsg), _
+                strMsg = AddinCommon.CommonModule.GetLocalizedResource("CustomDefine") '自定義快捷工具欄定義
+                Select Case MsgBox(strMsg, _
                                     MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, _
-                           gogetSystemName())
+                           Globals.ThisAddIn.GetMsgTitle())
                     Case MsgBoxResult.Yes '走"修改"流程
                         Dim frm As New frmMyLifeFilesSetting(2)
                         frm.strSetFocus = control.Tag
@@ -92,7 +103,7 @@ Partial Public Class pridetoRibbon
                             ' The node is read again only when the dialog returns OK. Otherwise
                             ' strFile keeps its earlier value and the second phase still runs with
                             ' it.
-                            xn = getOneCustomNode("MyLifeFiles", control.Tag, "")
+                            xn = ReadCustomFileNode(customFileGroup, control.Tag, "")
                             If xn Is Nothing = False Then
                                 If Not xn.FirstChild Is Nothing Then
                                     strFile = CType(xn, XmlElement).FirstChild.Value
@@ -102,8 +113,8 @@ Partial Public Class pridetoRibbon
                                     If (strFile = "" Or My.Computer.FileSystem.FileExists(strFile) = False And My.Computer.FileSystem.DirectoryExists(strFile) = False) Then
                                         strFile = ""
                                     End If
-                                    If Not xn.Attributes("checkSubFolder") Is Nothing Then
-                                        blCheckSub = Boolean.Parse(xn.Attributes("checkSubFolder").Value)
+                                    If Not xn.Attributes("PerOpenAll") Is Nothing Then
+                                        blCheckSub = Boolean.Parse(xn.Attributes("PerOpenAll").Value)
                                     End If
                                 Else
                                     strFile = ""
@@ -113,7 +124,7 @@ Partial Public Class pridetoRibbon
                             End If
                         End If
                     Case MsgBoxResult.No
-                        deleteOneCustomNode("MyLifeFiles", control.Tag, "")
+                        DeleteCustomFileNode(customFileGroup, control.Tag, "")
                         Me.ribbon.InvalidateControl(control.Id)       '刷新"設置"
                         ' The group is invalidated as well as the menu so that the removed entry
                         ' disappears from the whole group.
@@ -136,16 +147,16 @@ Partial Public Class pridetoRibbon
 
                 If fi.Exists = False And My.Computer.FileSystem.DirectoryExists(strFile) = False Then '兩個都不存在
                     Dim strMsg As String = ""
-                    strMsg = gogetNotEmptyString(RM.GetString("CFileNS")) '自定義檔「?」目前不存在.要修改設定嗎?    
-                    Select Case MsgBox(gogetNotEmptyString(strMsg), _
+                    strMsg = AddinCommon.CommonModule.GetLocalizedResource("CFileNS") '自定義檔「?」目前不存在.要修改設定嗎?    
+                    Select Case MsgBox(strMsg, _
                                         MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, _
-                            gogetSystemName())
+                            Globals.ThisAddIn.GetMsgTitle())
                         Case MsgBoxResult.Yes '走"修改"流程
                             ' Only sets the flag here; the settings dialog is opened further down,
                             ' after this If block.
                             blNeedRefreshSet = True
                         Case MsgBoxResult.No
-                            deleteOneCustomNode("MyLifeFiles", control.Tag, "")
+                            DeleteCustomFileNode(customFileGroup, control.Tag, "")
                             Me.ribbon.InvalidateControl(control.Id)       '刷新"設置"
                             Me.ribbon.InvalidateControl("grpoiioUserTool") '刷新表單
                             Exit Sub
@@ -170,25 +181,25 @@ Partial Public Class pridetoRibbon
                             ' For example, 13 matching files trigger the question, while 12 open
                             ' without asking.
                             If strSubFiles.Count > 12 Then
-                                Select Case MsgBox(gogetNotEmptyString(RM.GetString("moreWithAsk")), _
+                                Select Case MsgBox(AddinCommon.CommonModule.GetLocalizedResource("moreWithAsk"), _
                                                     MsgBoxStyle.Information + MsgBoxStyle.YesNo, _
-                                                    gogetSystemName())
+                                                    Globals.ThisAddIn.GetMsgTitle())
                                     Case MsgBoxResult.No
                                         Exit Sub
                                 End Select
                             ElseIf strSubFiles.Count = 0 Then
                                 ' The reply is ignored and the click ends whichever button is
                                 ' pressed.
-                                MsgBox(gogetNotEmptyString(RM.GetString("noSubFile")), _
+                                MsgBox(AddinCommon.CommonModule.GetLocalizedResource("noSubFile"), _
                                                        MsgBoxStyle.Information + MsgBoxStyle.YesNo, _
-                                         gogetSystemName())
+                                         Globals.ThisAddIn.GetMsgTitle())
                                 Exit Sub
                             End If
                             For Each strTmpFileName In strSubFiles
                                 objFiles.Add(strTmpFileName)
                             Next
                         Else    '不顯示子資料集 直接開啟資料夾
-                            ' With checkSubFolder off, objFiles stays empty, so the loop below
+                            ' With PerOpenAll off, objFiles stays empty, so the loop below
                             ' opens nothing more after Explorer.
                             Process.Start("explorer.exe", strFile)
                         End If
@@ -239,9 +250,9 @@ Partial Public Class pridetoRibbon
             Else
                 ' A blank path comes from an empty node or a failed check. Yes leads to the
                 ' settings dialog, and No ends the click.
-                If MsgBox(gogetNotEmptyString(RM.GetString("CFileNS")), _
+                If MsgBox(AddinCommon.CommonModule.GetLocalizedResource("CFileNS"), _
                     MsgBoxStyle.Question + MsgBoxStyle.YesNo, _
-                     gogetSystemName()) = MsgBoxResult.No Then
+                     Globals.ThisAddIn.GetMsgTitle()) = MsgBoxResult.No Then
                     Exit Sub
                 End If
                 blNeedRefreshSet = True
@@ -263,15 +274,15 @@ Partial Public Class pridetoRibbon
                     Next
                     ' The node is read again after the edit, and the path is cleared under the
                     ' same rule as in the Catch path.
-                    xn = getOneCustomNode("MyLifeFiles", control.Tag, "")
+                    xn = ReadCustomFileNode(customFileGroup, control.Tag, "")
                     If xn Is Nothing = False Then
                         If Not xn.FirstChild Is Nothing Then
                             strFile = CType(xn, XmlElement).FirstChild.Value
                             If (strFile = "" Or My.Computer.FileSystem.FileExists(strFile) = False And My.Computer.FileSystem.DirectoryExists(strFile) = False) Then
                                 strFile = ""
                             End If
-                            If Not xn.Attributes("checkSubFolder") Is Nothing Then
-                                blCheckSub = Boolean.Parse(xn.Attributes("checkSubFolder").Value)
+                            If Not xn.Attributes("PerOpenAll") Is Nothing Then
+                                blCheckSub = Boolean.Parse(xn.Attributes("PerOpenAll").Value)
                             End If
                         Else
                             strFile = ""
@@ -295,16 +306,16 @@ Partial Public Class pridetoRibbon
                                 strSubFiles = (From file In strSubFiles Where IsDoc(file)).ToArray
 
                                 If strSubFiles.Count > 12 Then
-                                    Select Case MsgBox(gogetNotEmptyString(RM.GetString("moreWithAsk")), _
+                                    Select Case MsgBox(AddinCommon.CommonModule.GetLocalizedResource("moreWithAsk"), _
                                                         MsgBoxStyle.Information + MsgBoxStyle.YesNo, _
-                                                        gogetSystemName())
+                                                        Globals.ThisAddIn.GetMsgTitle())
                                         Case MsgBoxResult.No
                                             Exit Sub
                                     End Select
                                 ElseIf strSubFiles.Count = 0 Then
-                                    MsgBox(gogetNotEmptyString(RM.GetString("noSubFile")), _
+                                    MsgBox(AddinCommon.CommonModule.GetLocalizedResource("noSubFile"), _
                                            MsgBoxStyle.Information + MsgBoxStyle.YesNo, _
-                                           gogetSystemName())
+                                           Globals.ThisAddIn.GetMsgTitle())
                                     Exit Sub
                                 End If
                                 For Each strTmpFileName In strSubFiles

@@ -34,7 +34,7 @@ Partial Public Class pridetoRibbon
                 ' Path is empty for a document that was never saved, so there is no folder on disk
                 ' to rename within.
                 If filePath = "" Then
-                    ShowMessageBox(Globals.ThisAddIn.Translate("当前文档必须保存到硬盘才能使用该功能！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetWindow())
+                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate("当前文档必须保存到硬盘才能使用该功能！"), MsgBoxStyle.Exclamation)
                     Exit Sub
                 End If
 
@@ -51,7 +51,7 @@ Partial Public Class pridetoRibbon
                 ' An Id that matches neither resource leaves strFileName empty, and the guard
                 ' below then skips the whole rename.
                 Select Case control.Id
-                    Case GetResString(45370)
+                    Case StringProtection.StringTable.GetString(45370)
                         Dim fxFileRename = New frmFileRename() With {
                             .FileName = strFileNameOnly,
                             .FileFormat = Globals.ThisAddIn.Application.ActiveDocument.SaveFormat
@@ -64,7 +64,7 @@ Partial Public Class pridetoRibbon
                             Exit Sub
                         End If
 
-                    Case GetResString(45400)
+                    Case StringProtection.StringTable.GetString(45400)
                         Dim fxRenameEncoding = New frmRenameEncoding() With {
                             .OldFileName = strFileNameOnly
                         }
@@ -85,15 +85,15 @@ Partial Public Class pridetoRibbon
                     ' shares the fallback.
                     Select Case oWrdFormat
                         Case WdSaveFormat.wdFormatXMLTemplate
-                            strFileNameExt = GetResString(45438)
+                            strFileNameExt = StringProtection.StringTable.GetString(45438)
                         Case WdSaveFormat.wdFormatXMLTemplateMacroEnabled
-                            strFileNameExt = GetResString(45452)
+                            strFileNameExt = StringProtection.StringTable.GetString(45452)
                         Case WdSaveFormat.wdFormatXMLDocument
-                            strFileNameExt = GetResString(45466)
+                            strFileNameExt = StringProtection.StringTable.GetString(45466)
                         Case WdSaveFormat.wdFormatXMLDocumentMacroEnabled
-                            strFileNameExt = GetResString(45480)
+                            strFileNameExt = StringProtection.StringTable.GetString(45480)
                         Case Else
-                            strFileNameExt = GetResString(45494)
+                            strFileNameExt = StringProtection.StringTable.GetString(45494)
                     End Select
 
                     ' IndexOf tests whether the extension text appears anywhere in the typed name,
@@ -104,7 +104,7 @@ Partial Public Class pridetoRibbon
                     Dim bReadOnly As Boolean = Globals.ThisAddIn.Application.ActiveDocument.ReadOnly
                     ' Joins the original folder, a resource string and the new name, so the new
                     ' file stays in the same folder.
-                    filePath = filePath & GetResString(45506) & strFileName
+                    filePath = filePath & StringProtection.StringTable.GetString(45506) & strFileName
 
                     ' Alerts are switched off only around the save and close, so that neither step
                     ' raises a prompt.
@@ -121,17 +121,26 @@ Partial Public Class pridetoRibbon
                     ' ignoring case, so a rename that changes only letter case keeps the file.
                     If Not strFullName = "" And Not String.Equals(strFullName, filePath, StringComparison.OrdinalIgnoreCase) Then
                         My.Computer.FileSystem.DeleteFile(strFullName)
-                        MoveFile(strFullName, filePath, False)
+                        UpdateCustomFile(strFullName, filePath, False)
                     End If
                 End If
             Else
                 ' Reached when a protected-view window is active; ActiveDocument is never read in
                 ' that case.
-                ShowMessageBox(Globals.ThisAddIn.Translate(GetResString(45512)), MsgBoxStyle.Information, Globals.ThisAddIn.GetWindow())
+                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate(StringProtection.StringTable.GetString(45512)), MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-            ShowMessageBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetWindow())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the dialog that merges chosen .doc/.docx files into one document.
+    ''' </summary>
+    Public Sub btnMergeDocument_Click(control As Office.IRibbonControl)
+        Using frmMerge As New frmMergeDocument()
+            frmMerge.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -146,7 +155,7 @@ Partial Public Class pridetoRibbon
     ''' resource string, so the toggle reflects changes made outside the add-in.
     ''' </summary>
     Public Function btnDeveloper_getPressed(control As Office.IRibbonControl) As Boolean
-        Return Globals.ThisAddIn.Application.CommandBars.GetVisibleMso(GetResString(45552))
+        Return Globals.ThisAddIn.Application.CommandBars.GetVisibleMso(StringProtection.StringTable.GetString(45552))
     End Function
 
     ''' <summary>
@@ -155,9 +164,9 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub btnText_Click(control As Office.IRibbonControl)
         Select Case m_sSettingType
-            Case "", GetResString(45580) : btnTrimSpace_Click(control)
-            Case GetResString(45608) : btnBanToQuan_Click(control)
-            Case GetResString(45636) : btnDouToDun_Click(control)
+            Case "", StringProtection.StringTable.GetString(45580) : btnTrimSpace_Click(control)
+            Case StringProtection.StringTable.GetString(45608) : btnBanToQuan_Click(control)
+            Case StringProtection.StringTable.GetString(45636) : btnDouToDun_Click(control)
         End Select
     End Sub
 
@@ -172,29 +181,29 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Function btnText_getImage(control As Office.IRibbonControl) As Object
         Select Case m_sSettingType
-            Case "", GetResString(45662) : Return GetResString(45690)
-            Case GetResString(45744)
+            Case "", StringProtection.StringTable.GetString(45662) : Return StringProtection.StringTable.GetString(45690)
+            Case StringProtection.StringTable.GetString(45744)
                 Dim TypeRet As Type
                 ' 获得向资源中添加的 Bitmap 的类型。
-                TypeRet = My.Resources.ResourceManager.GetObject(GetResString(45772)).GetType()
+                TypeRet = My.Resources.ResourceManager.GetObject(StringProtection.StringTable.GetString(45772)).GetType()
                 ' 判断类型是否为 Icon 类型。
-                If TypeRet.Name = GetResString(45790) Then
-                    Return GetPictureDispFromIcon(CType(My.Resources.ResourceManager.GetObject("trimSpace"), Icon))
+                If TypeRet.Name = StringProtection.StringTable.GetString(45790) Then
+                    Return RunTime.ActiveXImage.IconToPicture(CType(My.Resources.ResourceManager.GetObject("trimSpace"), Icon))
                 End If
-                Return GetPictureDispFromPicture(CType(My.Resources.ResourceManager.GetObject("trimSpace"), Image))
+                Return RunTime.ActiveXImage.ImageToPicture(CType(My.Resources.ResourceManager.GetObject("trimSpace"), Image))
 
-            Case GetResString(45838)
+            Case StringProtection.StringTable.GetString(45838)
                 Dim TypeRet As Type
                 ' 获得向资源中添加的 Bitmap 的类型。
-                TypeRet = My.Resources.ResourceManager.GetObject(GetResString(45864)).GetType()
+                TypeRet = My.Resources.ResourceManager.GetObject(StringProtection.StringTable.GetString(45864)).GetType()
                 ' 判断类型是否为 Icon 类型。
-                If TypeRet.Name = GetResString(45882) Then
-                    Return GetPictureDispFromIcon(CType(My.Resources.ResourceManager.GetObject("lightEdit"), Icon))
+                If TypeRet.Name = StringProtection.StringTable.GetString(45882) Then
+                    Return RunTime.ActiveXImage.IconToPicture(CType(My.Resources.ResourceManager.GetObject("lightEdit"), Icon))
                 End If
-                Return GetPictureDispFromPicture(CType(My.Resources.ResourceManager.GetObject("lightEdit"), Image))
+                Return RunTime.ActiveXImage.ImageToPicture(CType(My.Resources.ResourceManager.GetObject("lightEdit"), Image))
 
             Case Else
-                Return GetResString(45930)
+                Return StringProtection.StringTable.GetString(45930)
 
         End Select
     End Function
@@ -203,11 +212,11 @@ Partial Public Class pridetoRibbon
         ' Looks for the program in the Windows system folder and starts it only if the file exists
         ' there; otherwise it shows a warning.
         Dim dirFile As String = Environment.GetFolderPath(Environment.SpecialFolder.System)
-        Dim strFileName As String = Path.Combine(dirFile, GetResString(45984))
+        Dim strFileName As String = Path.Combine(dirFile, StringProtection.StringTable.GetString(45984))
         If My.Computer.FileSystem.FileExists(strFileName) Then
             Process.Start(strFileName)
         Else
-            ShowMessageBox(Globals.ThisAddIn.Translate(GetResString(46010)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetWindow())
+            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate(StringProtection.StringTable.GetString(46010)), MsgBoxStyle.Exclamation)
         End If
     End Sub
 
@@ -224,7 +233,7 @@ Partial Public Class pridetoRibbon
             ' Reads the resource string as consecutive two-character numbers: iteration i takes
             ' characters 2i-1 and 2i and adds 1 to their numeric value to get the table index. For
             ' example, i = 3 reads characters 5 and 6.
-            Dim strT1 As String = GetResString(46038)
+            Dim strT1 As String = StringProtection.StringTable.GetString(46038)
             Dim whichTable As Integer = CInt(Val(Mid(strT1, 2 * (i - 1) + 1, 2)) + 1)
             Dim b As Word.Table = myDoc.Tables(whichTable)
             '删除整行
@@ -247,7 +256,7 @@ Partial Public Class pridetoRibbon
 
             ' Uses the same two-character table-index scheme as RemoveTailTable, but reads a
             ' different resource string.
-            Dim strT1 As String = GetResString(46090)
+            Dim strT1 As String = StringProtection.StringTable.GetString(46090)
             Dim whichTable As Integer = CInt(Val(Mid(strT1, 2 * (i - 1) + 1, 2)) + 1)
             Dim b As Word.Table = myDoc.Tables(whichTable)
             '删除整行
@@ -256,7 +265,7 @@ Partial Public Class pridetoRibbon
         Next
         ' The leading page is removed only when the document's page-count property is greater than
         ' 1.
-        If myDoc.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages) > 1 Then Call DeletePages(myDoc)
+        If myDoc.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages).Value > 1 Then Call DeletePages(myDoc)
         Call myDoc.UndoClear()
     End Sub
 
@@ -264,7 +273,7 @@ Partial Public Class pridetoRibbon
         ' Screen updating stays off while the range is deleted and the cursor moves, and is
         ' switched back on at the end.
         Globals.ThisAddIn.Application.ScreenUpdating = False
-        Dim totalPages As Integer = CInt(myDoc.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages))
+        Dim totalPages As Integer = CInt(myDoc.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages).Value)
         Dim rngPRE As Word.Range
         ' GoTo with a count of 2 from the first page finds where page 2 begins, and the range is
         ' built from one character before that position.
