@@ -85,7 +85,7 @@ Public Class CommonFunctions
                 dia.InitialFileName = hDocument.Document.Name
                 dia.Show()
                 If dia.SelectedItems.Count > 0 Then
-                    strFilePath = dia.SelectedItems(0)
+                    strFilePath = dia.SelectedItems(1)
                     hDocument.Document.SaveAs2(strFilePath)
                     hDocument.Close(False)
                 End If
@@ -246,7 +246,7 @@ Public Class CommonFunctions
             .Title = Title
             .Show()
             If .SelectedItems.Count > 0 Then
-                Return .SelectedItems(0)
+                Return .SelectedItems(1)
             Else
                 Return ""
             End If
@@ -296,7 +296,7 @@ Public Class CommonFunctions
             End If
             .Show()
             If .SelectedItems.Count > 0 Then
-                Return .SelectedItems(0)
+                Return .SelectedItems(1)
             Else
                 Return ""
             End If
@@ -317,7 +317,7 @@ Public Class CommonFunctions
             .Title = Title
             .Show()
             If .SelectedItems.Count > 0 Then
-                Return .SelectedItems(0)
+                Return .SelectedItems(1)
             Else
                 Return ""
             End If

@@ -354,7 +354,7 @@ Partial Public Class pridetoRibbon
                                 ' is updated only when the destination differs from the source.
                                 My.Computer.FileSystem.CopyFile(source, topath, True)
                                 If topath <> source Then
-                                    UpdateHistoryPath(source, topath, False)
+                                    UpdateCustomFile(source, topath, False)
                                 End If
                                 Exit Select
                             Case Else
@@ -365,7 +365,7 @@ Partial Public Class pridetoRibbon
                                     ' MoveFile without the overwrite argument throws if the
                                     ' destination already exists.
                                     My.Computer.FileSystem.MoveFile(source, topath)
-                                    UpdateHistoryPath(source, topath, False)
+                                    UpdateCustomFile(source, topath, False)
                                     ' The moved file is reopened from its new location, so the
                                     ' user keeps working on it.
                                     Globals.ThisAddIn.Application.Documents.Open(topath)

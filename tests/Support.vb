@@ -12,6 +12,8 @@ Public Class Session
 
     ''' <summary>A document holding the text (paragraphs split at vbCr), saved as doc.docx in a new folder.</summary>
     Public Sub New(Optional ByVal text As String = "", Optional ByVal save As Boolean = True)
+        ' Each test starts as a new user: none of the add-in's settings or registration is stored.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\melvavan", False)
         IO.Directory.CreateDirectory(Folder)
         Dim d As Word.Document = App.Documents.Add()
         If text <> "" Then d.Content.Text = text

@@ -4,187 +4,184 @@
 Imports System.Drawing
 Imports Word = Microsoft.Office.Interop.Word
 
-Namespace WordHost
 
-    Public Class HostForm
-        Inherits Form
+Public Class HostForm
+    Inherits Form
 
-        Private ReadOnly host As RibbonHost
-        Private ReadOnly app As Word.Application
-        Private ReadOnly tabs As New TabControl With {.Dock = DockStyle.Top, .Height = 190}
-        Private ReadOnly docText As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Font = New Font(FontFamily.GenericMonospace, 10)}
-        Private ReadOnly log As New ListBox With {.Dock = DockStyle.Bottom, .Height = 110}
-        Private ReadOnly docs As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 300}
-        Private seen As Integer
+    Private ReadOnly host As RibbonHost
+    Private ReadOnly app As Word.Application
+    Private ReadOnly tabs As New TabControl With {.Dock = DockStyle.Top, .Height = 190}
+    Private ReadOnly docText As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Font = New Font(FontFamily.GenericMonospace, 10)}
+    Private ReadOnly log As New ListBox With {.Dock = DockStyle.Bottom, .Height = 110}
+    Private ReadOnly docs As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 300}
+    Private seen As Integer
 
-        Public Sub New(ByVal h As RibbonHost)
-            host = h
-            app = h.App
-            Text = "Word (stand-in)"
-            Size = New Size(1000, 700)
-            Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 30}
-            Dim openBtn As New Button With {.Text = "Open...", .AutoSize = True}
-            Dim newBtn As New Button With {.Text = "New", .AutoSize = True}
-            Dim saveBtn As New Button With {.Text = "Save", .AutoSize = True}
-            AddHandler openBtn.Click, Sub()
-                                          Using dlg As New OpenFileDialog With {.Filter = "Word|*.docx;*.docm;*.dotx;*.dotm;*.doc;*.dot|Text|*.txt|All|*.*"}
-                                              If dlg.ShowDialog(Me) = DialogResult.OK Then Run(Sub() app.Documents.Open(dlg.FileName))
-                                          End Using
-                                      End Sub
-            AddHandler newBtn.Click, Sub() Run(Sub() app.Documents.Add())
-            AddHandler saveBtn.Click, Sub() Run(Sub() app.ActiveDocument.Save())
-            AddHandler docs.SelectionChangeCommitted, Sub() Run(Sub() app.Documents(docs.SelectedIndex + 1).Activate())
-            bar.Controls.AddRange(New Control() {openBtn, newBtn, saveBtn, New Label With {.Text = "Document:", .AutoSize = True, .Padding = New Padding(0, 6, 0, 0)}, docs})
-            Controls.Add(docText)
-            Controls.Add(log)
-            Controls.Add(tabs)
-            Controls.Add(bar)
-            Refresh2()
-        End Sub
+    Public Sub New(ByVal h As RibbonHost)
+        host = h
+        app = h.App
+        Text = "Word (stand-in)"
+        Size = New Size(1000, 700)
+        Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 30}
+        Dim openBtn As New Button With {.Text = "Open...", .AutoSize = True}
+        Dim newBtn As New Button With {.Text = "New", .AutoSize = True}
+        Dim saveBtn As New Button With {.Text = "Save", .AutoSize = True}
+        AddHandler openBtn.Click, Sub()
+                                      Using dlg As New OpenFileDialog With {.Filter = "Word|*.docx;*.docm;*.dotx;*.dotm;*.doc;*.dot|Text|*.txt|All|*.*"}
+                                          If dlg.ShowDialog(Me) = DialogResult.OK Then Run(Sub() app.Documents.Open(dlg.FileName))
+                                      End Using
+                                  End Sub
+        AddHandler newBtn.Click, Sub() Run(Sub() app.Documents.Add())
+        AddHandler saveBtn.Click, Sub() Run(Sub() app.ActiveDocument.Save())
+        AddHandler docs.SelectionChangeCommitted, Sub() Run(Sub() app.Documents(docs.SelectedIndex + 1).Activate())
+        bar.Controls.AddRange(New Control() {openBtn, newBtn, saveBtn, New Label With {.Text = "Document:", .AutoSize = True, .Padding = New Padding(0, 6, 0, 0)}, docs})
+        Controls.Add(docText)
+        Controls.Add(log)
+        Controls.Add(tabs)
+        Controls.Add(bar)
+        Refresh2()
+    End Sub
 
-        ''' <summary>Runs an action of the user's; an error is logged, then everything is shown again.</summary>
-        Private Sub Run(ByVal action As Action)
-            Try
-                action()
-            Catch ex As Exception
-                Note("error: " & ex.GetType().Name & ": " & ex.Message)
-            End Try
-            If app.HasQuit Then Close() : Return
-            Refresh2()
-        End Sub
+    ''' <summary>Runs an action of the user's; an error is logged, then everything is shown again.</summary>
+    Private Sub Run(ByVal action As Action)
+        Try
+            action()
+        Catch ex As Exception
+            Note("error: " & ex.GetType().Name & ": " & ex.Message)
+        End Try
+        If app.HasQuit Then Close() : Return
+        Refresh2()
+    End Sub
 
-        Private Sub Note(ByVal line As String)
-            log.Items.Add(line)
-            log.TopIndex = Math.Max(0, log.Items.Count - 1)
-        End Sub
+    Private Sub Note(ByVal line As String)
+        log.Items.Add(line)
+        log.TopIndex = Math.Max(0, log.Items.Count - 1)
+    End Sub
 
-        ''' <summary>Asks a callback; an error counts as Office's default and is logged.</summary>
-        Private Function Safe(Of T)(ByVal f As Func(Of T), ByVal dflt As T) As T
-            Try
-                Return f()
-            Catch ex As Exception
-                Note("callback error: " & ex.Message)
-                Return dflt
-            End Try
-        End Function
+    ''' <summary>Asks a callback; an error counts as Office's default and is logged.</summary>
+    Private Function Safe(Of T)(ByVal f As Func(Of T), ByVal dflt As T) As T
+        Try
+            Return f()
+        Catch ex As Exception
+            Note("callback error: " & ex.Message)
+            Return dflt
+        End Try
+    End Function
 
-        Private Sub Refresh2()
-            Dim selected As Integer = tabs.SelectedIndex
-            tabs.TabPages.Clear()
-            For Each tab As XElement In host.Xml.Descendants(RibbonHost.CustomUI + "tab")
-                Dim e As XElement = tab
-                Dim visible As Boolean = Safe(Function() host.Visible(e), True)
-                Dim page As New TabPage(Safe(Function() host.Label(e), "?") & If(visible, "", " (hidden)"))
-                Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
-                If visible Then
-                    For Each g As XElement In tab.Elements(RibbonHost.CustomUI + "group")
-                        flow.Controls.Add(GroupBox(g))
-                    Next
-                End If
-                page.Controls.Add(flow)
-                tabs.TabPages.Add(page)
-            Next
-            If selected >= 0 AndAlso selected < tabs.TabPages.Count Then tabs.SelectedIndex = selected
-            docs.Items.Clear()
-            For Each d As Word.Document In app.Documents
-                docs.Items.Add(d.FullName)
-            Next
-            If app.Windows.Count > 0 Then
-                docs.SelectedIndex = app.Documents.ToList().IndexOf(app.ActiveDocument)
-                Dim d As Word.Document = app.ActiveDocument
-                Text = d.Name & " - Word (stand-in), page count " & CStr(d.Content.Information(Word.WdInformation.wdNumberOfPagesInDocument))
-                docText.Text = Shown(d.Content.Text)
-            Else
-                Text = "Word (stand-in)"
-                docText.Text = ""
+    Private Sub Refresh2()
+        Dim selected As Integer = tabs.SelectedIndex
+        tabs.TabPages.Clear()
+        For Each tab As XElement In host.Xml.Descendants(RibbonHost.CustomUI + "tab")
+            Dim e As XElement = tab
+            Dim visible As Boolean = Safe(Function() host.Visible(e), True)
+            Dim page As New TabPage(Safe(Function() host.Label(e), "?") & If(visible, "", " (hidden)"))
+            Dim flow As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True}
+            If visible Then
+                For Each g As XElement In tab.Elements(RibbonHost.CustomUI + "group")
+                    flow.Controls.Add(GroupBox(g))
+                Next
             End If
-            For Each line As String In app.CommandBars.Executed.Skip(seen)
-                Note("Word command: " & line)
-            Next
-            seen = app.CommandBars.Executed.Count
-        End Sub
+            page.Controls.Add(flow)
+            tabs.TabPages.Add(page)
+        Next
+        If selected >= 0 AndAlso selected < tabs.TabPages.Count Then tabs.SelectedIndex = selected
+        docs.Items.Clear()
+        For Each d As Word.Document In app.Documents
+            docs.Items.Add(d.FullName)
+        Next
+        If app.Windows.Count > 0 Then
+            docs.SelectedIndex = app.Documents.ToList().IndexOf(app.ActiveDocument)
+            Dim d As Word.Document = app.ActiveDocument
+            Text = d.Name & " - Word (stand-in), page count " & CStr(d.Content.Information(Word.WdInformation.wdNumberOfPagesInDocument))
+            docText.Text = ShowMarks(d.Content.Text)
+        Else
+            Text = "Word (stand-in)"
+            docText.Text = ""
+        End If
+        For Each line As String In app.CommandBars.Executed.Skip(seen)
+            Note("Word command: " & line)
+        Next
+        seen = app.CommandBars.Executed.Count
+    End Sub
 
-        ''' <summary>Word's text with its marks made visible.</summary>
-        Public Shared Function Shown(ByVal t As String) As String
-            Return t.Replace(ChrW(13) & ChrW(7), "¤").Replace(ChrW(7), "").Replace(ChrW(11), "↵" & vbCrLf).Replace(ChrW(12), vbCrLf & "──── break ────" & vbCrLf).Replace(ChrW(1), "[picture]").Replace(vbCr, "¶" & vbCrLf)
-        End Function
+    ''' <summary>Word's text with its marks made visible.</summary>
+    Public Shared Function ShowMarks(ByVal t As String) As String
+        Return t.Replace(ChrW(13) & ChrW(7), "¤").Replace(ChrW(7), "").Replace(ChrW(11), "↵" & vbCrLf).Replace(ChrW(12), vbCrLf & "──── break ────" & vbCrLf).Replace(ChrW(1), "[picture]").Replace(vbCr, "¶" & vbCrLf)
+    End Function
 
-        Private Function GroupBox(ByVal g As XElement) As Control
-            Dim box As New GroupBox With {.Text = Safe(Function() host.Label(g), "?"), .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
-            Dim flow As New FlowLayoutPanel With {.AutoSize = True, .Dock = DockStyle.Fill, .MaximumSize = New Size(420, 150), .FlowDirection = FlowDirection.TopDown, .WrapContents = True}
-            AddControls(flow, g)
-            box.Controls.Add(flow)
-            Return box
-        End Function
+    Private Function GroupBox(ByVal g As XElement) As Control
+        Dim box As New GroupBox With {.Text = Safe(Function() host.Label(g), "?"), .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
+        Dim flow As New FlowLayoutPanel With {.AutoSize = True, .Dock = DockStyle.Fill, .MaximumSize = New Size(420, 150), .FlowDirection = FlowDirection.TopDown, .WrapContents = True}
+        AddControls(flow, g)
+        box.Controls.Add(flow)
+        Return box
+    End Function
 
-        Private Sub AddControls(ByVal flow As FlowLayoutPanel, ByVal parent As XElement)
-            For Each e As XElement In parent.Elements()
-                Dim c As XElement = e
-                If Not Safe(Function() host.Visible(c), True) Then Continue For
-                Select Case e.Name.LocalName
-                    Case "box", "buttonGroup"
-                        AddControls(flow, e)
-                    Case "separator", "menuSeparator"
-                    Case "button"
-                        Dim b As New Button With {.Text = Safe(Function() host.Label(c), "?"), .AutoSize = True, .Enabled = Safe(Function() host.Enabled(c), True)}
-                        AddHandler b.Click, Sub() Run(Sub() host.Click(host.Control(c).Id))
-                        flow.Controls.Add(b)
-                    Case "toggleButton", "checkBox"
-                        Dim b As New CheckBox With {.Text = Safe(Function() host.Label(c), "?"), .AutoSize = True, .Checked = Safe(Function() host.Pressed(c), False), .Enabled = Safe(Function() host.Enabled(c), True)}
-                        If e.Name.LocalName = "toggleButton" Then b.Appearance = Appearance.Button
-                        AddHandler b.Click, Sub() Run(Sub() host.Click(host.Control(c).Id, b.Checked))
-                        flow.Controls.Add(b)
-                    Case "labelControl"
-                        flow.Controls.Add(New Label With {.Text = Safe(Function() host.Label(c), ""), .AutoSize = True})
-                    Case "menu", "splitButton", "dynamicMenu", "gallery"
-                        Dim b As New Button With {.Text = Safe(Function() host.Label(If(c.Name.LocalName = "splitButton", If(c.Elements().FirstOrDefault(), c), c)), "?") & " ▾", .AutoSize = True}
-                        AddHandler b.Click, Sub() Safe(Function() ShowMenu(b, c), False)
-                        flow.Controls.Add(b)
-                End Select
-            Next
-        End Sub
-
-        Private Function ShowMenu(ByVal owner As Control, ByVal e As XElement) As Boolean
-            Dim strip As New ContextMenuStrip
+    Private Sub AddControls(ByVal flow As FlowLayoutPanel, ByVal parent As XElement)
+        For Each e As XElement In parent.Elements()
+            Dim c As XElement = e
+            If Not Safe(Function() host.Visible(c), True) Then Continue For
             Select Case e.Name.LocalName
-                Case "dynamicMenu"
-                    Dim menu As XElement = host.Content(CStr(e.Attribute("id")))
-                    For Each item As XElement In menu.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
-                        Dim it As XElement = item
-                        strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.ClickIn(menu, CStr(it.Attribute("id")))))
-                    Next
-                Case "gallery"
-                    For Each item As XElement In e.Elements(RibbonHost.CustomUI + "item")
-                        Dim it As XElement = item
-                        strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.Choose(CStr(e.Attribute("id")), CStr(it.Attribute("id")))))
-                    Next
-                Case Else
-                    For Each item As XElement In e.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
-                        Dim it As XElement = item
-                        Dim kind As String = it.Name.LocalName
-                        Dim label As String = Safe(Function() host.Label(it), "?")
-                        If Not Safe(Function() host.Visible(it), True) Then Continue For
-                        Dim mi As New ToolStripMenuItem(label) With {.Enabled = Safe(Function() host.Enabled(it), True)}
-                        If kind = "toggleButton" OrElse kind = "checkBox" Then mi.Checked = Safe(Function() host.Pressed(it), False)
-                        AddHandler mi.Click, Sub() Run(Sub() host.Click(host.Control(it).Id, If(kind = "toggleButton" OrElse kind = "checkBox", New Boolean?(Not mi.Checked), Nothing)))
-                        strip.Items.Add(mi)
-                    Next
+                Case "box", "buttonGroup"
+                    AddControls(flow, e)
+                Case "separator", "menuSeparator"
+                Case "button"
+                    Dim b As New Button With {.Text = Safe(Function() host.Label(c), "?"), .AutoSize = True, .Enabled = Safe(Function() host.Enabled(c), True)}
+                    AddHandler b.Click, Sub() Run(Sub() host.Click(host.Control(c).Id))
+                    flow.Controls.Add(b)
+                Case "toggleButton", "checkBox"
+                    Dim b As New CheckBox With {.Text = Safe(Function() host.Label(c), "?"), .AutoSize = True, .Checked = Safe(Function() host.Pressed(c), False), .Enabled = Safe(Function() host.Enabled(c), True)}
+                    If e.Name.LocalName = "toggleButton" Then b.Appearance = Appearance.Button
+                    AddHandler b.Click, Sub() Run(Sub() host.Click(host.Control(c).Id, b.Checked))
+                    flow.Controls.Add(b)
+                Case "labelControl"
+                    flow.Controls.Add(New Label With {.Text = Safe(Function() host.Label(c), ""), .AutoSize = True})
+                Case "menu", "splitButton", "dynamicMenu", "gallery"
+                    Dim b As New Button With {.Text = Safe(Function() host.Label(If(c.Name.LocalName = "splitButton", If(c.Elements().FirstOrDefault(), c), c)), "?") & " ▾", .AutoSize = True}
+                    AddHandler b.Click, Sub() Safe(Function() ShowMenu(b, c), False)
+                    flow.Controls.Add(b)
             End Select
-            strip.Show(owner, New Point(0, owner.Height))
-            Return True
-        End Function
-    End Class
+        Next
+    End Sub
 
-    Public Module Program
-        ''' <summary>WordHost [document]: opens the document (or a new one) and starts the add-in.</summary>
-        <STAThread()>
-        Public Sub Main(ByVal args() As String)
-            Application.EnableVisualStyles()
-            Dim app As New Word.Application()
-            If args.Length > 0 Then app.Documents.Open(args(0)) Else app.Documents.Add()
-            Dim host As New RibbonHost(app)
-            Application.Run(New HostForm(host))
-        End Sub
-    End Module
+    Private Function ShowMenu(ByVal owner As Control, ByVal e As XElement) As Boolean
+        Dim strip As New ContextMenuStrip
+        Select Case e.Name.LocalName
+            Case "dynamicMenu"
+                Dim menu As XElement = host.Content(CStr(e.Attribute("id")))
+                For Each item As XElement In menu.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
+                    Dim it As XElement = item
+                    strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.ClickIn(menu, CStr(it.Attribute("id")))))
+                Next
+            Case "gallery"
+                For Each item As XElement In e.Elements(RibbonHost.CustomUI + "item")
+                    Dim it As XElement = item
+                    strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.Choose(CStr(e.Attribute("id")), CStr(it.Attribute("id")))))
+                Next
+            Case Else
+                For Each item As XElement In e.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
+                    Dim it As XElement = item
+                    Dim kind As String = it.Name.LocalName
+                    Dim label As String = Safe(Function() host.Label(it), "?")
+                    If Not Safe(Function() host.Visible(it), True) Then Continue For
+                    Dim mi As New ToolStripMenuItem(label) With {.Enabled = Safe(Function() host.Enabled(it), True)}
+                    If kind = "toggleButton" OrElse kind = "checkBox" Then mi.Checked = Safe(Function() host.Pressed(it), False)
+                    AddHandler mi.Click, Sub() Run(Sub() host.Click(host.Control(it).Id, If(kind = "toggleButton" OrElse kind = "checkBox", New Boolean?(Not mi.Checked), Nothing)))
+                    strip.Items.Add(mi)
+                Next
+        End Select
+        strip.Show(owner, New Point(0, owner.Height))
+        Return True
+    End Function
+End Class
 
-End Namespace
+Public Module Program
+    ''' <summary>WordHost [document]: opens the document (or a new one) and starts the add-in.</summary>
+    <STAThread()>
+    Public Sub Main(ByVal args() As String)
+        Application.EnableVisualStyles()
+        Dim app As New Word.Application()
+        If args.Length > 0 Then app.Documents.Open(args(0)) Else app.Documents.Add()
+        Dim host As New RibbonHost(app)
+        Application.Run(New HostForm(host))
+    End Sub
+End Module

@@ -37,13 +37,6 @@ Namespace Microsoft.Office.Interop.Word
         Public Property Active As Integer
     End Class
 
-    Partial Public Class Font
-        Public ReadOnly Property TextColor As ColorFormat
-            Get
-                Return New ColorFormat(Target, Prefix & "TextColor.")
-            End Get
-        End Property
-    End Class
 
     Partial Public Class ColorFormat
         Public Property Brightness As Single

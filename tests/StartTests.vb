@@ -1,0 +1,63 @@
+Imports System.Reflection
+Imports WordHost
+
+''' <summary>S1-S4: the add-in starts in Word, gives its ribbon and keeps its tab choices.</summary>
+Public Class StartTests
+
+    ''' <summary>Every callback the ribbon XML names exists on the ribbon object with the signature Office calls.</summary>
+    <Fact>
+    Public Sub RibbonXmlNamesOnlyCallbacksOfficeCanCall()
+        Using s As New Session()
+            Dim t As Type = s.Host.Extensibility.GetType()
+            Dim arity As New Dictionary(Of String, Integer) From {{"getLabel", 1}, {"getVisible", 1}, {"getEnabled", 1}, {"getPressed", 1}, {"getImage", 1}, {"getContent", 1}, {"getScreentip", 1}, {"getSupertip", 1}}
+            Dim missing As New List(Of String)
+            For Each e As XElement In s.Host.Xml.Descendants()
+                For Each a As XAttribute In e.Attributes()
+                    Dim n As Integer
+                    If a.Name.LocalName = "onAction" Then
+                        n = If(e.Name.LocalName = "gallery", 3, If(e.Name.LocalName = "toggleButton" OrElse e.Name.LocalName = "checkBox", 2, 1))
+                    ElseIf Not arity.TryGetValue(a.Name.LocalName, n) Then
+                        Continue For
+                    End If
+                    If Not t.GetMethods().Any(Function(m) m.Name = a.Value AndAlso m.GetParameters().Length = n) Then missing.Add(a.Value & "/" & n)
+                Next
+            Next
+            Assert.Empty(missing)
+            Assert.Equal("Ribbon_Load", CStr(s.Host.Xml.Root.Attribute("onLoad")))
+        End Using
+    End Sub
+
+    ''' <summary>Ribbon_Load keeps the ribbon: a job's invalidation reaches the host.</summary>
+    <Fact>
+    Public Sub RibbonLoadKeepsTheRibbonForInvalidation()
+        Using s As New Session()
+            s.Host.Click("mnuDisplayRuler", False)
+            Assert.Contains("mnuDisplayRuler", s.Host.UI.Invalidated)
+        End Using
+    End Sub
+
+    ''' <summary>S2: unregistered, the licence-level controls stay hidden; texts come from the resources or the id.</summary>
+    <Fact>
+    Public Sub LicenceLevelControlsStayHiddenWhenUnregistered()
+        Using s As New Session()
+            For Each id As String In {"lblLevel1", "lblLevel2", "lblLevel3", "lblLevel9", "lblRegistered"}
+                Assert.False(s.Host.Visible(s.Host.Find(id)), id)
+            Next
+            Assert.Equal("grpFile", s.Host.Label(s.Host.Find("grpFile")).Replace("文件", "grpFile"))
+            Assert.NotNull(s.Host.Ask(s.Host.Find("btnAboutMe"), "getSupertip", Nothing))
+        End Using
+    End Sub
+
+    ''' <summary>S3: hiding the add-in's extra tab is kept across a restart of Word.</summary>
+    <Fact>
+    Public Sub HidingTheExtraTabIsKeptAcrossARestart()
+        Using s As New Session()
+            Dim tab As XElement = s.Host.Find("tabHidden")
+            s.Host.Click("SwitchTabs", True)
+            Assert.False(s.Host.Visible(tab))
+            Dim again As New RibbonHost(s.App)
+            Assert.False(again.Visible(again.Find("tabHidden")))
+        End Using
+    End Sub
+
+End Class
