@@ -43,8 +43,10 @@ Public Class StartTests
             For Each id As String In {"lblLevel1", "lblLevel2", "lblLevel3", "lblLevel9", "lblRegistered"}
                 Assert.False(s.Host.Visible(s.Host.Find(id)), id)
             Next
-            Assert.Equal("grpFile", s.Host.Label(s.Host.Find("grpFile")).Replace("文件", "grpFile"))
-            Assert.NotNull(s.Host.Ask(s.Host.Find("btnAboutMe"), "getSupertip", Nothing))
+            Assert.Equal("文件", s.Host.Label(s.Host.Find("grpFile")))
+            Assert.Equal("版本、注册与设置中心", s.Host.Ask(s.Host.Find("btnAboutMe"), "getSupertip", Nothing))
+            Assert.Equal("grpHidden", s.Host.Invoke("GetRibbonTitle", s.Host.Control(s.Host.Find("grpHidden"))))
+            Assert.NotNull(s.Host.Invoke(CStr(s.Host.Xml.Root.Attribute("loadImage")), "_19686"))
         End Using
     End Sub
 
