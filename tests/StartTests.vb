@@ -62,4 +62,17 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>S4: a built-in tab's box in the Word-tabs menu stores the tab settings and refreshes that tab.</summary>
+    <Fact>
+    Public Sub BuiltInTabChoiceIsStoredAndItsTabRefreshed()
+        Using s As New Session()
+            Dim menu As XElement = s.Host.Content("dmnuDisplay")
+            Dim box As XElement = menu.Elements().First()
+            s.Host.ClickIn(menu, CStr(box.Attribute("id")), False)
+            Assert.Contains(CStr(box.Attribute("tag")), s.Host.UI.Invalidated)
+            Dim stored As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\melvavan", "", ""))
+            Assert.Matches("^[01]{10}$", stored)
+        End Using
+    End Sub
+
 End Class

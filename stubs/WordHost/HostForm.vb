@@ -145,30 +145,24 @@ Public Class HostForm
 
     Private Function ShowMenu(ByVal owner As Control, ByVal e As XElement) As Boolean
         Dim strip As New ContextMenuStrip
-        Select Case e.Name.LocalName
-            Case "dynamicMenu"
-                Dim menu As XElement = host.Content(CStr(e.Attribute("id")))
-                For Each item As XElement In menu.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
-                    Dim it As XElement = item
-                    strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.ClickIn(menu, CStr(it.Attribute("id")))))
-                Next
-            Case "gallery"
-                For Each item As XElement In e.Elements(RibbonHost.CustomUI + "item")
-                    Dim it As XElement = item
-                    strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.Choose(CStr(e.Attribute("id")), CStr(it.Attribute("id")))))
-                Next
-            Case Else
-                For Each item As XElement In e.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
-                    Dim it As XElement = item
-                    Dim kind As String = it.Name.LocalName
-                    Dim label As String = Safe(Function() host.Label(it), "?")
-                    If Not Safe(Function() host.Visible(it), True) Then Continue For
-                    Dim mi As New ToolStripMenuItem(label) With {.Enabled = Safe(Function() host.Enabled(it), True)}
-                    If kind = "toggleButton" OrElse kind = "checkBox" Then mi.Checked = Safe(Function() host.Pressed(it), False)
-                    AddHandler mi.Click, Sub() Run(Sub() host.Click(host.Control(it).Id, If(kind = "toggleButton" OrElse kind = "checkBox", New Boolean?(Not mi.Checked), Nothing)))
-                    strip.Items.Add(mi)
-                Next
-        End Select
+        If e.Name.LocalName = "gallery" Then
+            For Each item As XElement In e.Elements(RibbonHost.CustomUI + "item")
+                Dim it As XElement = item
+                strip.Items.Add(If(CStr(it.Attribute("label")), CStr(it.Attribute("id"))), Nothing, Sub() Run(Sub() host.Choose(CStr(e.Attribute("id")), CStr(it.Attribute("id")))))
+            Next
+        Else
+            Dim menu As XElement = If(e.Name.LocalName = "dynamicMenu", host.Content(CStr(e.Attribute("id"))), e)
+            For Each item As XElement In menu.Descendants().Where(Function(x) x.Attribute("onAction") IsNot Nothing)
+                Dim it As XElement = item
+                Dim toggle As Boolean = it.Name.LocalName = "toggleButton" OrElse it.Name.LocalName = "checkBox"
+                If Not Safe(Function() host.Visible(it), True) Then Continue For
+                Dim mi As New ToolStripMenuItem(Safe(Function() host.Label(it), "?")) With {.Enabled = Safe(Function() host.Enabled(it), True)}
+                If toggle Then mi.Checked = Safe(Function() host.Pressed(it), False)
+                Dim pressed As Boolean? = If(toggle, New Boolean?(Not mi.Checked), Nothing)
+                AddHandler mi.Click, Sub() Run(Sub() host.ClickIn(menu, CStr(it.Attribute("id")), pressed))
+                strip.Items.Add(mi)
+            Next
+        End If
         strip.Show(owner, New Point(0, owner.Height))
         Return True
     End Function

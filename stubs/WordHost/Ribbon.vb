@@ -125,9 +125,12 @@ Public Class RibbonHost
 
     ''' <summary>A click: buttons get onAction(control); toggles and check boxes also the new state.</summary>
     Public Sub Click(ByVal id As String, Optional ByVal pressed As Boolean? = Nothing)
-        Dim e As XElement = Find(id)
+        Activate(Find(id), pressed)
+    End Sub
+
+    Private Sub Activate(ByVal e As XElement, ByVal pressed As Boolean?)
         Dim action As String = CStr(e.Attribute("onAction"))
-        If action Is Nothing Then Throw New InvalidOperationException(id & " has no onAction")
+        If action Is Nothing Then Throw New InvalidOperationException(Control(e).Id & " has no onAction")
         If e.Name.LocalName = "toggleButton" OrElse e.Name.LocalName = "checkBox" Then
             Invoke(action, Control(e), If(pressed, Not Me.Pressed(e)))
         Else
@@ -149,9 +152,8 @@ Public Class RibbonHost
         Return XElement.Parse(text)
     End Function
 
-    ''' <summary>A click on a button of a dynamic menu (it names its own onAction).</summary>
-    Public Sub ClickIn(ByVal menu As XElement, ByVal id As String)
-        Dim e As XElement = menu.DescendantsAndSelf().First(Function(x) CStr(x.Attribute("id")) = id)
-        Invoke(CStr(e.Attribute("onAction")), Control(e))
+    ''' <summary>A click on a control of a dynamic menu (it names its own callbacks).</summary>
+    Public Sub ClickIn(ByVal menu As XElement, ByVal id As String, Optional ByVal pressed As Boolean? = Nothing)
+        Activate(menu.DescendantsAndSelf().First(Function(x) CStr(x.Attribute("id")) = id), pressed)
     End Sub
 End Class
