@@ -2,6 +2,9 @@ Imports System.Windows.Forms
 Imports WordHost
 Imports Word = Microsoft.Office.Interop.Word
 
+' The add-in keeps its ribbon and settings in shared state, as in Word: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Starts Word's stand-in on a document and the add-in in it, as the host example does.</summary>
 Public Class Session
     Implements IDisposable
@@ -73,20 +76,25 @@ Public Class Answers
             seen.Add(f)
             Shown.Add(f.Text & ": " & String.Join(" | ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
             Dim answer As Object = If(pending.Count > 0, pending.Dequeue(), "Cancel")
-            If TypeOf answer Is Action(Of Form) Then
-                CType(answer, Action(Of Form))(f)
-                Continue For
-            End If
-            Dim text As String = CStr(answer)
-            Dim buttons As List(Of Button) = All(f).OfType(Of Button)().ToList()
-            Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = text)
-            If b Is Nothing Then
-                Dim box As TextBox = All(f).OfType(Of TextBox)().FirstOrDefault()
-                If box IsNot Nothing Then box.Text = text
-                b = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = "OK")
-            End If
-            If b IsNot Nothing Then b.PerformClick() Else f.Close()
+            ' The answer runs once this tick is over, so a dialog it opens gets answered in turn.
+            f.BeginInvoke(New Action(Sub() Reply(f, answer)))
         Next
+    End Sub
+
+    Private Shared Sub Reply(ByVal f As Form, ByVal answer As Object)
+        If TypeOf answer Is [Delegate] Then
+            CType(answer, [Delegate]).DynamicInvoke(f)
+            Return
+        End If
+        Dim text As String = CStr(answer)
+        Dim buttons As List(Of Button) = All(f).OfType(Of Button)().ToList()
+        Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = text)
+        If b Is Nothing Then
+            Dim box As TextBox = All(f).OfType(Of TextBox)().FirstOrDefault()
+            If box IsNot Nothing Then box.Text = text
+            b = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = "OK")
+        End If
+        If b IsNot Nothing Then b.PerformClick() Else f.Close()
     End Sub
 
     Public Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
