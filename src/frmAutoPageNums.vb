@@ -536,9 +536,9 @@ Public Class frmAutoPageNums
                 If .PageSetup.SectionStart <> Word.WdSectionStart.wdSectionContinuous Then Continue For '只处理连续分节的节
 
                 rng = sect.Range
-                ' Narrows the range to the section's last character, which is its section break,
-                ' so Delete removes just that break.
-                rng.SetRange(rng.End - 1, rng.End) '分节符
+                ' A section starts continuously by the break just before it, so the range is
+                ' narrowed to that break and Delete removes just it.
+                rng.SetRange(rng.Start - 1, rng.Start) '分节符
 
                 rng.Delete()
             End With

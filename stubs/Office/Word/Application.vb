@@ -38,7 +38,7 @@ Namespace Microsoft.Office.Interop.Word
         Public ReadOnly Property LanguageSettings As New LanguageSettings
         Public ReadOnly Property RecentFiles As New RecentFiles
         Public ReadOnly Property UndoRecord As New UndoRecord
-        Public ReadOnly Property Dialogs As New Dialogs
+        Public ReadOnly Property Dialogs As New Dialogs(Me)
         Public ReadOnly Property TaskPanes As New TaskPanes
         Public ReadOnly Property ActiveProtectedViewWindow As Object = Nothing
 
@@ -502,6 +502,7 @@ Namespace Microsoft.Office.Interop.Word
         Default Public ReadOnly Property Item(ByVal Index As WdWordDialog) As Dialog
             Get
                 If Not all.ContainsKey(Index) Then all(Index) = New Dialog(Me, Index)
+                all(Index).Update()
                 Return all(Index)
             End Get
         End Property

@@ -49,6 +49,11 @@ Namespace Microsoft.Office.Interop.Word
                 If s.Length = 0 OrElse s.Text(s.Length - 1) <> vbCr Then r.Append(vbCr, Props.Empty)
                 Dim last As W.SectionProperties = pkg.MainDocumentPart.Document.Body.Elements(Of W.SectionProperties)().LastOrDefault()
                 If last IsNot Nothing Then ReadSetup(last, doc.LastSetup.PageSetup)
+                ' As in Word, a break starts a new page unless the section after it starts continuously.
+                Dim secs As IList(Of Section) = doc.Sections.Items()
+                For i As Integer = 0 To secs.Count - 2
+                    s.SetProp(secs(i).Range.End - 1, secs(i).Range.End, "X.Break", If(secs(i + 1).PageSetup.SectionStart = WdSectionStart.wdSectionContinuous, WdBreakType.wdSectionBreakContinuous, WdBreakType.wdSectionBreakNextPage))
+                Next
                 If pkg.CustomFilePropertiesPart IsNot Nothing Then
                     For Each p As DocumentFormat.OpenXml.CustomProperties.CustomDocumentProperty In pkg.CustomFilePropertiesPart.Properties.Elements(Of DocumentFormat.OpenXml.CustomProperties.CustomDocumentProperty)()
                         Dim v As String = p.InnerText

@@ -305,9 +305,9 @@ Namespace Microsoft.Office.Interop.Word
             Story.Replace(a, en, s)
             If kind = WdBreakType.wdSectionBreakContinuous OrElse kind = WdBreakType.wdSectionBreakNextPage Then
                 Story.SetProp(a, a + 1, "X.Break", kind)
-                Dim setup As SectionSetup = Story.Doc.Sections.NewSetup(a)
-                If kind = WdBreakType.wdSectionBreakContinuous Then setup.PageSetup.SectionStart = WdSectionStart.wdSectionContinuous
-                Story.SetProp(a, a + 1, "X.Section", setup)
+                Story.SetProp(a, a + 1, "X.Section", Story.Doc.Sections.NewSetup(a))
+                ' As in Word, the break's kind is how the section after it starts.
+                Story.Doc.Sections(Story.Doc.Sections.IndexOf(a + 1)).PageSetup.SectionStart = If(kind = WdBreakType.wdSectionBreakContinuous, WdSectionStart.wdSectionContinuous, WdSectionStart.wdSectionNewPage)
             End If
             SetRaw(a + 1, a + 1)
         End Sub
