@@ -1,10 +1,6 @@
 Imports System.Windows.Forms
 Imports Word = Microsoft.Office.Interop.Word
 
-' The add-in keeps its ribbon and some states in shared fields, and every session clears the same
-' registry key: test classes run one after another.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>P1-P21: formatting and view jobs, run from the ribbon on documents made for them.</summary>
 Public Class FormatTests
 
