@@ -208,7 +208,7 @@ Partial Public Class pridetoRibbon
 #End Region
 #Region "文件"
     Public Sub btnFileNewDefault_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
-        If StringTable.IsEnabled(212) Then Return
+        If Not StringTable.IsEnabled(212) Then Return
         Try
             Dim ndfpath As String
             ' CodeBase is a URI string, so after its directory is taken a fixed piece of text is
@@ -227,7 +227,7 @@ Partial Public Class pridetoRibbon
                 Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, 0)
             Else
                 Dim dft As String = CStr(My.Computer.Registry.GetValue(StringTable.GetString(39374), StringTable.GetString(39440), ""))
-                ndfpath = Path.Combine(ndfpath, StringTable.GetString(39460))
+                ndfpath = Path.Combine(dft, StringTable.GetString(39460))
                 If My.Computer.FileSystem.FileExists(ndfpath) Then
                     Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, 0)
                 Else

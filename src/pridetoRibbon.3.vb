@@ -58,7 +58,7 @@ Partial Public Class pridetoRibbon
                     ' SendToRecycleBin leaves the file recoverable, and OnlyErrorDialogs
                     ' suppresses progress dialogs. A failure only shows the exception message and
                     ' does not stop the call that follows.
-                    My.Computer.FileSystem.DeleteFile(RecentPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                    Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(RecentPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
                 Catch ex As Exception
                     O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 End Try

@@ -1,0 +1,379 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Core = Microsoft.Office.Core
+Imports Word = Microsoft.Office.Interop.Word
+
+' The add-in and the Word stand-in keep shared state (the add-in's registry key, Globals.ThisAddIn, the ribbon): one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>F1-F18: files and windows, run from the ribbon on documents saved in a fresh folder.</summary>
+Public Class FileTests
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
+        Return Answers.All(f).OfType(Of T)().First(Function(c) c.Name = name)
+    End Function
+
+    ''' <summary>Clicks a button of a form once the answering timer is free, so the dialogs it opens are answered too.</summary>
+    Private Shared Sub Press(ByVal f As Form, ByVal name As String)
+        f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, name).PerformClick()))
+    End Sub
+
+    ''' <summary>F1: with no template Word's new-document command runs; the template in the stored template folder gives the new document, shown with its map.</summary>
+    <Fact>
+    Public Sub NewDocumentComesFromTheStoredTemplateFolder()
+        Using s As New Session("body")
+            s.Host.Click("btnFileNewDefault")
+            Assert.Equal({"_39512", "ApplyStyles"}, s.App.CommandBars.Executed.ToArray())
+            File.WriteAllText(s.Path("_39460"), "template text")
+            Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\melvavan\_39374", "_39440", s.Folder)
+            s.Host.Click("btnFileNewDefault")
+            Assert.Equal("template text", s.Text)
+            Assert.Equal("", s.Doc.Path)
+            Assert.True(s.App.ActiveWindow.DocumentMap)
+        End Using
+    End Sub
+
+    ''' <summary>F2: Save writes the edits to the file; a document never saved goes to Word's Save As.</summary>
+    <Fact>
+    Public Sub SaveWritesTheFileOrAsksWordToSaveAs()
+        Using s As New Session("old")
+            s.Doc.Content.Text = "new"
+            s.Host.Click("btnFileSave")
+            Assert.Equal("new", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
+            s.App.Documents.Add()
+            s.Host.Click("btnFileSave")
+            s.Host.Click("btnSaveAs")
+            s.Host.Click("btnFileNewFromTemplate")
+            Assert.Equal({"_39544", "FileSaveAsDefaultXmlWordDocument", "_39568"}, s.App.CommandBars.Executed.ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>F3: save and close writes and closes the document, then quits Word when the user agrees.</summary>
+    <Fact>
+    Public Sub SaveAndCloseWritesTheFileAndOffersToQuit()
+        Using s As New Session("old"), a As New Answers("OK")
+            s.Doc.Content.Text = "kept"
+            s.Host.Click("_39612")
+            Assert.Equal(0, s.App.Windows.Count)
+            Assert.True(s.App.HasQuit)
+            Assert.Equal("kept", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
+        End Using
+    End Sub
+
+    ''' <summary>F3: close all without saving leaves the files as they were on disk.</summary>
+    <Fact>
+    Public Sub CloseAllWithoutSavingClosesEveryWindow()
+        Using s As New Session("one")
+            s.Doc.Content.Text = "changed"
+            s.App.Documents.Add()
+            s.Host.Click("_39794")
+            Assert.Equal(0, s.App.Windows.Count)
+            Assert.False(s.App.HasQuit)
+            Assert.Equal("one", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
+        End Using
+    End Sub
+
+    ''' <summary>F4: copy puts a copy beside the file; move takes the file away and reopens it there.</summary>
+    <Fact>
+    Public Sub CopyAndMoveTheFile()
+        Using s As New Session("text")
+            Core.FileDialog.Answers.Enqueue(s.Path("copy.docx"))
+            s.Host.Click("_39924")
+            Assert.True(File.Exists(s.Path("copy.docx")))
+            Core.FileDialog.Answers.Enqueue(s.Path("moved.docx"))
+            s.Host.Click("_39834")
+            Assert.False(File.Exists(s.Path("doc.docx")))
+            Assert.Equal(s.Path("moved.docx"), s.Doc.FullName)
+            Assert.Equal("text", s.Text)
+        End Using
+    End Sub
+
+    ''' <summary>F5: after the confirmation the document is closed, its file deleted and dropped from the recent files.</summary>
+    <Fact>
+    Public Sub CloseAndDeleteRemovesTheFileAndItsRecentEntry()
+        Using s As New Session("text"), a As New Answers("OK")
+            Assert.Equal(1, s.App.RecentFiles.Count)
+            s.Host.Click("btnCloseAndDelete")
+            Assert.False(File.Exists(s.Path("doc.docx")))
+            Assert.Equal(0, s.App.Windows.Count)
+            Assert.Equal(0, s.App.RecentFiles.Count)
+        End Using
+    End Sub
+
+    ''' <summary>F6: each file chosen in the open dialog is opened.</summary>
+    <Fact>
+    Public Sub OpenUnsavedFilesOpensEachChosenFile()
+        Using s As New Session("text")
+            File.WriteAllText(s.Path("a.txt"), "aaa")
+            File.WriteAllText(s.Path("b.txt"), "bbb")
+            s.App.Documents.Close()
+            Core.FileDialog.Answers.Enqueue(s.Path("a.txt") & "|" & s.Path("b.txt"))
+            s.Host.Click("btnOpenNotSaveFile")
+            Assert.Equal({"a.txt", "b.txt"}, s.App.Documents.Cast(Of Word.Document)().Select(Function(d) d.Name).ToArray())
+            Assert.Equal("bbb", s.Text)
+        End Using
+    End Sub
+
+    ''' <summary>F7: the full file name goes to the clipboard.</summary>
+    <Fact>
+    Public Sub CopyFilePathPutsTheFullNameOnTheClipboard()
+        Using s As New Session("text"), a As New Answers("OK")
+            s.Host.Click("btnCopyFilePath")
+            Assert.Equal(s.Path("doc.docx"), s.App.ClipboardText)
+        End Using
+    End Sub
+
+    ''' <summary>F8: the page with the caret, and the selection, are printed.</summary>
+    <Fact>
+    Public Sub PrintCurrentPageAndSelection()
+        Using s As New Session("one" & ChrW(12) & "two words")
+            s.App.Selection.SetRange(s.Doc.Content.Text.IndexOf("two"), s.Doc.Content.Text.IndexOf("two") + 3)
+            s.Host.Click("btnPrintCurrentPage")
+            s.Host.Click("btnPrintSelection")
+            Assert.EndsWith("= two words", s.App.Printed(0))
+            Assert.EndsWith("= two", s.App.Printed(1))
+        End Using
+    End Sub
+
+    ''' <summary>F9: the rename dialog and the garbled-name dialog save the document under the new name and delete the old file.</summary>
+    <Fact>
+    Public Sub RenameSavesUnderTheNewNameAndDeletesTheOldFile()
+        Using s As New Session("text")
+            s.Doc.SaveAs2(s.Path("%E4%B8%AD.docx"))
+            File.Delete(s.Path("doc.docx"))
+            Using a As New Answers(New Action(Of Form)(Sub(f) Ctl(Of Button)(f, "btnOK").PerformClick()))
+                s.Host.Click("_45400")
+            End Using
+            ' The folder separator and the extension are hidden strings: the new name lies beside the folder.
+            Dim renamed As String = s.Folder & "_45506中_45466"
+            Assert.Equal(renamed, s.Doc.FullName)
+            Assert.False(File.Exists(s.Path("%E4%B8%AD.docx")))
+            s.Doc.SaveAs2(s.Path("doc.docx"))
+            Using a As New Answers(New Action(Of Form)(Sub(f)
+                                                           Ctl(Of TextBox)(f, "txtFileName").Text = "report"
+                                                           Ctl(Of Button)(f, "btnOK").PerformClick()
+                                                       End Sub))
+                s.Host.Click("_45370")
+            End Using
+            Assert.False(File.Exists(s.Path("doc.docx")))
+            Assert.Equal(s.Folder & "_45506report_45466", s.Doc.FullName)
+            Assert.Equal("text", New Word.Application().Documents.Open(s.Doc.FullName).Content.Text.TrimEnd(ChrW(13)))
+            File.Delete(renamed)
+            File.Delete(s.Doc.FullName)
+        End Using
+    End Sub
+
+    ''' <summary>F10, F11: unregistered, conversion to the new format and the snapshot stop at their licence checks.</summary>
+    <Fact>
+    Public Sub SaveAsNewAndSnapshotStopAtTheLicenceCheck()
+        Using s As New Session("text")
+            s.Doc.SaveAs2(s.Path("old.doc"))
+            s.Host.Click("btnSaveAsNew")
+            s.Host.Click("btnCreateSnapShot")
+            Assert.Equal({"doc.docx", "old.doc"}, Directory.GetFileSystemEntries(s.Folder).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
+            Assert.Equal(s.Path("old.doc"), s.Doc.FullName)
+            Assert.Equal(0, s.Doc.CustomDocumentProperties.Count)
+        End Using
+    End Sub
+
+    ''' <summary>F12: the document is split into files of N pages each.</summary>
+    <Fact>
+    Public Sub SplitEveryNPagesWritesOneFilePerChunk()
+        Using s As New Session("p1" & ChrW(12) & "p2" & ChrW(12) & "p3"), a As New Answers(New Action(Of Form)(Sub(f)
+                                                                                                                   Ctl(Of TextBox)(f, "txtPath").Text = s.Folder
+                                                                                                                   Ctl(Of NumericUpDown)(f, "nudPageCount").Value = 2
+                                                                                                                   Press(f, "btnOK")
+                                                                                                               End Sub), "No")
+            s.Host.Click("btnSplitPageSave")
+            ' The chunks' text cannot be right here: GetPageRange extends each page by a hidden bookmark name.
+            Assert.Equal({"doc.docx", "doc第 1 页.docx", "doc第 2 页.docx"}, Directory.GetFiles(s.Folder).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>F13: the pages typed in the box are copied into new documents.</summary>
+    <Fact>
+    Public Sub CopyChosenPagesIntoNewDocuments()
+        Using s As New Session("p1" & ChrW(12) & "p2" & ChrW(12) & "p3")
+            s.Host.Click("btnSplitAnyPage")
+            Dim f As Form = Application.OpenForms.OfType(Of melvavan.frmSplitPage)().Single()
+            Ctl(Of RadioButton)(f, "rbtnSplitPageNum").Checked = True
+            Ctl(Of TextBox)(f, "txtPageNum").Text = "2,1-2"
+            Ctl(Of Button)(f, "btnOK").PerformClick()
+            Assert.Equal(3, s.App.Documents.Count)
+            Assert.Equal("p2", s.App.Documents(2).Content.Text.TrimEnd(ChrW(13)))
+            Assert.Equal("p1" & ChrW(12) & "p2", s.Text)
+            f.Close()
+        End Using
+    End Sub
+
+    ''' <summary>F14: the chosen files are merged, one after another on new pages, into a new document.</summary>
+    <Fact>
+    Public Sub MergeJoinsTheChosenFilesInANewDocument()
+        Using s As New Session("text")
+            Dim w As New Word.Application()
+            w.Documents.Add().Content.Text = "aaa"
+            w.ActiveDocument.SaveAs2(s.Path("a.docx"))
+            w.Documents.Add().Content.Text = "bbb"
+            w.ActiveDocument.SaveAs2(s.Path("b.docx"))
+            Core.FileDialog.Answers.Enqueue(s.Path("a.docx") & "|" & s.Path("b.docx"))
+            Dim merge As Form = Nothing
+            Using a As New Answers(New Action(Of Form)(Sub(f)
+                                                           merge = f
+                                                           Ctl(Of Button)(f, "btnMemberFilePath").PerformClick()
+                                                           Press(f, "btnOK")
+                                                       End Sub), New Action(Of Form)(Sub(f)
+                                                                                        f.Close()
+                                                                                        Press(merge, "btnCancel")
+                                                                                    End Sub))
+                s.Host.Click("btnMergeDocument")
+            End Using
+            Assert.Equal("aaa" & ChrW(12) & "bbb", s.Text)
+            Assert.Equal("", s.Doc.Path)
+        End Using
+    End Sub
+
+    Private Shared ReadOnly SlotStore As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/Microsoft/Word2010/QuickStart.xml"
+
+    Private Shared Function Slot(ByVal n As Integer) As XElement
+        Return XDocument.Load(SlotStore).Root.Element("MySaveFilesPath").Element("MyFilePath" & n)
+    End Function
+
+    ''' <summary>F15: the file and its folder take the first free slots, open from their button and are renamed in the settings form; the slot buttons stay hidden behind the trial check.</summary>
+    <Fact>
+    Public Sub SlotsAreAddedOpenedAndEdited()
+        File.Delete(SlotStore)
+        Using s As New Session("text")
+            s.Host.Click("_62762")
+            s.Host.Click("btnSetCurrentFolder")
+            Assert.Equal(s.Path("doc.docx"), Slot(1).Value)
+            Assert.Equal("doc", CStr(Slot(1).Attribute("DisplayName")))
+            Assert.Equal(s.Folder, Slot(2).Value)
+            Assert.Contains("btnCustomFile2", s.Host.UI.Invalidated)
+            Assert.False(s.Host.Visible(s.Host.Find("MySaveFilesPath")))
+            s.Doc.Close()
+            s.Host.Click("btnCustomFile1")
+            Assert.Equal(s.Path("doc.docx"), s.Doc.FullName)
+            Dim settings As Form = Nothing
+            Using a As New Answers(New Action(Of Form)(Sub(f)
+                                                           settings = f
+                                                           Dim tree As TreeView = Ctl(Of TreeView)(f, "trvFiles")
+                                                           tree.SelectedNode = tree.Nodes(0).Nodes("MyFilePath1")
+                                                           Ctl(Of TextBox)(f, "txtTitle1").Text = "Report"
+                                                           Press(f, "sbtnOptimization")
+                                                       End Sub), New Action(Of Form)(Sub(f)
+                                                                                        f.Close()
+                                                                                        Press(settings, "btnCancel")
+                                                                                    End Sub))
+                s.Host.Click("btnSetFilePath")
+            End Using
+            Assert.Equal("Report", CStr(Slot(1).Attribute("DisplayName")))
+            Assert.Equal(s.Folder, Slot(2).Value)
+            Assert.Contains("btnCustomFile8", s.Host.UI.Invalidated)
+            s.Host.Click("chbAutoPath", True)
+            Assert.True(s.Host.Pressed(s.Host.Find("chbAutoPath")))
+        End Using
+        File.Delete(SlotStore)
+    End Sub
+
+    ''' <summary>F16: after the confirmation, the recent-file entries of Word's list are deleted from the registry.</summary>
+    <Fact>
+    Public Sub ClearRecentDeletesTheRecentFileEntries()
+        ' The key, the value marker and the version are hidden strings joined with Word's version.
+        Dim key As String = "_1180816.0_11864btnClearRecent_11870"
+        Using s As New Session("text"), a As New Answers("Yes", "OK")
+            Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(key)
+                k.SetValue("Item 1", "[F00000000]_11892" & s.Path("doc.docx"))
+                k.SetValue("Max Display", "25")
+            End Using
+            s.Host.Click("btnClearRecent")
+            Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(key)
+                Assert.Equal({"Max Display"}, k.GetValueNames())
+            End Using
+        End Using
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(key, False)
+    End Sub
+
+    ''' <summary>F17: the personal template folder chosen is stored as Word's user templates path.</summary>
+    <Fact>
+    Public Sub TemplateFolderIsStoredForWord()
+        Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\16.0\Word\Options\Paths"
+        Using s As New Session("text"), a As New Answers(New Action(Of Form)(Sub(f)
+                                                                                  Core.FileDialog.Answers.Enqueue(s.Folder)
+                                                                                  Ctl(Of Button)(f, "btnPath1").PerformClick()
+                                                                                  Press(f, "btnOK")
+                                                                              End Sub))
+            s.Host.Click("btnSetTemplatePath")
+            Assert.Equal(s.Folder, Microsoft.Win32.Registry.GetValue(key, "User Templates", ""))
+        End Using
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Office\16.0\Word\Options\Paths", False)
+    End Sub
+
+    ''' <summary>F18: resetting the quick access toolbar writes Word's first toolbar back and marks it reset; the default reset clears the mark.</summary>
+    <Fact>
+    Public Sub ResetQuickAccessToolbarWritesTheDefaultToolbar()
+        ' The folder and file names are hidden strings.
+        Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "_7358"
+        Directory.CreateDirectory(folder)
+        Using s As New Session("text"), a As New Answers("OK", "OK", "OK")
+            s.Host.Click("btnResetQAT")
+            Assert.Contains("<mso:qat />", File.ReadAllText(folder & "_7716"))
+            Assert.Equal(1, Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\melvavan\_777416.0_7866", "_7912", 0))
+            ' Back to the default toolbar once a customised one is marked (under its own hidden name).
+            Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\melvavan\_8724", "_8834", "_8848")
+            s.Host.Click("btnResetDefaultQAT")
+            Assert.Equal(0, Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\melvavan\_901416.0_9106", "_9152", 1))
+        End Using
+        Directory.Delete(folder, True)
+    End Sub
+
+    ''' <summary>A document never saved: rename, copying its path and adding it to a slot are refused; save and close asks where to save it.</summary>
+    <Fact>
+    Public Sub NeverSavedDocumentsAreRefusedOrSavedFirst()
+        File.Delete(SlotStore)
+        Using s As New Session("draft", save:=False), a As New Answers("OK", "OK", "OK", "Cancel")
+            s.Host.Click("_45370")
+            s.Host.Click("btnCopyFilePath")
+            s.Host.Click("_62762")
+            Assert.False(File.Exists(SlotStore))
+            Assert.Equal(3, a.Shown.Count)
+            Core.FileDialog.Answers.Enqueue(s.Path("saved.docx"))
+            s.Host.Click("_39612")
+            Assert.Equal(0, s.App.Windows.Count)
+            Assert.Equal("draft", New Word.Application().Documents.Open(s.Path("saved.docx")).Content.Text.TrimEnd(ChrW(13)))
+        End Using
+    End Sub
+
+    ''' <summary>Cancelling a confirmation or a dialog leaves the file where it was.</summary>
+    <Fact>
+    Public Sub CancelledChoicesLeaveTheFile()
+        Using s As New Session("text"), a As New Answers("Cancel", "取消")
+            Core.FileDialog.Answers.Enqueue("")
+            s.Host.Click("_39834")
+            s.Host.Click("btnCloseAndDelete")
+            s.Host.Click("_45370")
+            Assert.Equal({s.Path("doc.docx")}, Directory.GetFiles(s.Folder))
+            Assert.Equal(s.Path("doc.docx"), s.Doc.FullName)
+        End Using
+    End Sub
+
+    ''' <summary>A path already in a slot is not added again, and nothing is added once the eight slots are taken.</summary>
+    <Fact>
+    Public Sub SlotsRefuseADuplicateAndAFullList()
+        File.Delete(SlotStore)
+        Using s As New Session("text"), a As New Answers("OK", "OK")
+            s.Host.Click("_62762")
+            s.Host.Click("_62762")
+            Assert.Null(Slot(2))
+            Dim store As XDocument = XDocument.Load(SlotStore)
+            For n As Integer = 2 To 8
+                store.Root.Element("MySaveFilesPath").Add(New XElement("MyFilePath" & n, New XAttribute("DisplayName", "f" & n), "/f" & n))
+            Next
+            store.Save(SlotStore)
+            s.Host.Click("btnSetCurrentFolder")
+            Assert.Equal(2, a.Shown.Count)
+            Assert.Equal("/f8", Slot(8).Value)
+        End Using
+        File.Delete(SlotStore)
+    End Sub
+
+End Class
