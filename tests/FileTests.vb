@@ -3,9 +3,6 @@ Imports System.Windows.Forms
 Imports Core = Microsoft.Office.Core
 Imports Word = Microsoft.Office.Interop.Word
 
-' The add-in and the Word stand-in keep shared state (the add-in's registry key, Globals.ThisAddIn, the ribbon): one test at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>F1-F18: files and windows, run from the ribbon on documents saved in a fresh folder.</summary>
 Public Class FileTests
 
