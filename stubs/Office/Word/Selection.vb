@@ -44,7 +44,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Private Function Moved(ByVal unit As Object, ByVal count As Object, ByVal extend As Object, ByVal sign As Integer) As Integer
             Dim n As Integer = If(count Is Nothing, 1, CInt(count))
-            Dim ext As Boolean = extend IsNot Nothing AndAlso CInt(extend) = WdMovementType.wdExtend
+            Dim ext As Boolean = extend IsNot Nothing AndAlso CInt(extend) <> WdMovementType.wdMove
             Dim from As Integer
             If ext Then
                 from = If(StartIsActive, Start, [End])

@@ -158,7 +158,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Private Function Added(ByVal kind As MsoShapeType, ByVal left As Single, ByVal top As Single, ByVal width As Single, ByVal height As Single, ByVal anchor As Object) As Shape
             Dim at As Range = If(TryCast(anchor, Range), doc.ActiveWindow.Selection.Range)
-            Dim shape As New Shape(doc, kind, New Range(at.Story, at.Start, at.Start)) With {.Left = left, .Top = top, .Width = width, .Height = height}
+            Dim shape As New Shape(doc, kind, New Range(at.Story, at.Start, at.Start) With {.Anchored = True}) With {.Left = left, .Top = top, .Width = width, .Height = height}
             doc.ShapeList.Add(shape)
             doc.Saved = False
             Return shape

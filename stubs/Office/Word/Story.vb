@@ -125,7 +125,7 @@ Namespace Microsoft.Office.Interop.Word
                     Dim r As Range = TryCast(w.Target, Range)
                     If r Is Nothing Then Continue For
                     Dim st As Integer = r.RawStart, en As Integer = r.RawEnd
-                    If st >= b AndAlso st > a Then
+                    If st >= b AndAlso (st > a OrElse r.Anchored) Then
                         st += delta
                     ElseIf st > a Then
                         st = a
