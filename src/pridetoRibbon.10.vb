@@ -375,8 +375,10 @@ Partial Public Class pridetoRibbon
     Public Sub btnUnicodeToANSI_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         ' Round-trips the selection through the system's default ANSI code page. Characters that
         ' code page cannot represent come back substituted when the text is written back.
-        Dim temp As Byte() = System.Text.Encoding.Default.GetBytes(Globals.ThisAddIn.Application.Selection.Text)
-        Globals.ThisAddIn.Application.Selection.Text = System.Text.Encoding.Default().GetString(temp)
+        ' The ANSI code page is the user's locale's (Encoding.Default is UTF-8 outside Windows).
+        Dim ansi As System.Text.Encoding = System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
+        Dim temp As Byte() = ansi.GetBytes(Globals.ThisAddIn.Application.Selection.Text)
+        Globals.ThisAddIn.Application.Selection.Text = ansi.GetString(temp)
     End Sub
 
     Public Sub btnClearRecent_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)

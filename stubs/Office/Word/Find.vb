@@ -35,6 +35,7 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
         Private wasFound As Boolean
+        Private lastHit As Range
 
         Public ReadOnly Property Replacement As New Replacement
 
@@ -89,15 +90,17 @@ Namespace Microsoft.Office.Interop.Word
             Dim rx As Regex = If(formatOnly, New Regex("[^\r]*\r"), Pattern(Me.Text, Me.MatchWildcards, Me.MatchCase, Me.MatchWholeWord))
 
             Dim isSelection As Boolean = TypeOf owner Is Selection
+            ' Still on the last match, Word goes on past it (the Do While .Execute loops).
+            Dim again As Boolean = mode <> WdReplace.wdReplaceAll AndAlso lastHit IsNot Nothing AndAlso lastHit.Start = owner.Start AndAlso lastHit.End = owner.End
             Dim areas As New List(Of Integer())
-            If owner.End > owner.Start Then
+            If owner.End > owner.Start AndAlso Not again Then
                 areas.Add(New Integer() {owner.Start, owner.End})
             ElseIf Me.Forward Then
-                areas.Add(New Integer() {owner.Start, story.Length})
+                areas.Add(New Integer() {owner.End, story.Length})
                 If Me.Wrap <> WdFindWrap.wdFindStop OrElse (Not isSelection AndAlso mode = WdReplace.wdReplaceAll) Then areas.Add(New Integer() {0, owner.Start})
             Else
                 areas.Add(New Integer() {0, owner.Start})
-                If Me.Wrap <> WdFindWrap.wdFindStop Then areas.Add(New Integer() {owner.Start, story.Length})
+                If Me.Wrap <> WdFindWrap.wdFindStop Then areas.Add(New Integer() {owner.End, story.Length})
             End If
             If mode = WdReplace.wdReplaceAll AndAlso areas.Count = 2 Then areas = New List(Of Integer()) From {New Integer() {0, story.Length}}
 
@@ -126,6 +129,7 @@ Namespace Microsoft.Office.Interop.Word
             Else
                 owner.SetRaw(first.Index, first.Index + first.Length)
             End If
+            lastHit = New Range(story, owner.Start, owner.End)
             Return True
         End Function
 

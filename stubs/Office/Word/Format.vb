@@ -183,7 +183,8 @@ Namespace Microsoft.Office.Interop.Word
                 Return If(v Is Nothing, Name, CStr(v))
             End Get
             Set(ByVal value As String)
-                SetV("NameAscii", value)
+                ' An empty name sets no font (Find.Replacement clears it so).
+                SetV("NameAscii", If(value = "", Nothing, value))
             End Set
         End Property
 

@@ -375,6 +375,11 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
 
         Public Sub PasteSpecial(Optional ByVal IconIndex As Object = Nothing, Optional ByVal Link As Object = Nothing, Optional ByVal Placement As Object = Nothing, Optional ByVal DisplayAsIcon As Object = Nothing, Optional ByVal DataType As Object = Nothing, Optional ByVal IconFileName As Object = Nothing, Optional ByVal IconLabel As Object = Nothing)
+            ' As a metafile, what the clipboard holds comes in as one picture.
+            If DataType IsNot Nothing AndAlso CInt(DataType) = WdPasteDataType.wdPasteEnhancedMetafile Then
+                InlineShapes.Insert(Me, New InlineShape(Story, WdInlineShapeType.wdInlineShapePicture, 100, 100))
+                Return
+            End If
             Text = Story.Doc.Application.ClipboardText.Replace(vbCrLf, vbCr)
         End Sub
 
