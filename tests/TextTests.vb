@@ -1,9 +1,6 @@
 Imports System.Windows.Forms
 Imports Word = Microsoft.Office.Interop.Word
 
-' The add-in keeps one Globals.ThisAddIn: sessions of different test classes must not run at once.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>T1-T21: text clean-up and conversion, run from the ribbon on documents holding the text.</summary>
 Public Class TextTests
 
