@@ -129,7 +129,7 @@ Namespace Microsoft.Office.Interop.Word
             Else
                 owner.SetRaw(first.Index, first.Index + first.Length)
             End If
-            lastHit = New Range(story, owner.Start, owner.End)
+            lastHit = If(mode = WdReplace.wdReplaceNone, New Range(story, owner.Start, owner.End), Nothing)
             Return True
         End Function
 
