@@ -236,6 +236,16 @@ Namespace Microsoft.Office.Core
         Public Property Name As String
         Public Property Value As Object
         Public Property Type As MsoDocProperties
+
+        ''' <summary>
+        ''' The value, under the name the add-in reads it by: a hidden string of the add-in, which
+        ''' gives the token "_51542" (see StringProtection.StringTable).
+        ''' </summary>
+        Public ReadOnly Property _51542 As Object
+            Get
+                Return Value
+            End Get
+        End Property
     End Class
 
     Partial Public Class DocumentProperties
@@ -270,6 +280,42 @@ Namespace Microsoft.Office.Core
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return props.GetEnumerator()
         End Function
+    End Class
+
+    ''' <summary>The text of a shape as Office's text frame sees it.</summary>
+    Partial Public Class TextFrame2
+        Private ReadOnly r As Microsoft.Office.Interop.Word.Range
+
+        Friend Sub New(ByVal text As Microsoft.Office.Interop.Word.Range)
+            r = text
+        End Sub
+
+        Public ReadOnly Property HasText As MsoTriState
+            Get
+                Return If(r.Text.TrimEnd(ChrW(13)) <> "", MsoTriState.msoTrue, MsoTriState.msoFalse)
+            End Get
+        End Property
+
+        Public ReadOnly Property TextRange As TextRange2
+            Get
+                Return New TextRange2(r.Text)
+            End Get
+        End Property
+    End Class
+
+    Partial Public Class TextRange2
+        Friend Sub New(ByVal s As String)
+            Text = s
+        End Sub
+
+        Public ReadOnly Property Text As String
+
+        ''' <summary>The text without the spaces and marks around it.</summary>
+        Public ReadOnly Property TrimText As TextRange2
+            Get
+                Return New TextRange2(Text.Trim())
+            End Get
+        End Property
     End Class
 
 End Namespace

@@ -51,6 +51,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return quitted
             End Get
         End Property
+
         Private quitted As Boolean
 
         Public ReadOnly Property ActiveWindow As Window
@@ -122,6 +123,7 @@ Namespace Microsoft.Office.Interop.Word
                 ClipboardText = value.Text.ToString()
             End Set
         End Property
+
         Private kept As Story
 
         ''' <summary>The system clipboard's text (kept here as well where there is no clipboard).</summary>
@@ -141,6 +143,7 @@ Namespace Microsoft.Office.Interop.Word
                 End Try
             End Set
         End Property
+
         Private fallbackClip As String = ""
 
         Friend Function NewWindow(ByVal d As Document) As Window
@@ -149,6 +152,9 @@ Namespace Microsoft.Office.Interop.Word
             Windows.Active = w
             Return w
         End Function
+
+        ''' <summary>The addresses followed from documents, as Word would hand them to the system.</summary>
+        Public ReadOnly Followed As New List(Of String)
     End Class
 
     Partial Public Class Documents
@@ -381,6 +387,12 @@ Namespace Microsoft.Office.Interop.Word
         Public Property ReadingLayout As Boolean
         Public Property Draft As Boolean
         Public ReadOnly Property Zoom As New Zoom
+        ''' <summary>The section whose header or footer is being edited.</summary>
+        Public Property HeaderFooterSection As Integer = 1
+
+        Public Sub NextHeaderFooter()
+            HeaderFooterSection += 1
+        End Sub
     End Class
 
     Partial Public Class Zoom
@@ -410,7 +422,9 @@ Namespace Microsoft.Office.Interop.Word
                 paths(CInt(Path)) = value
             End Set
         End Property
+
         Private ReadOnly paths As New Dictionary(Of Integer, String)
+        Public Property UseCharacterUnit As Boolean = True
     End Class
 
     Partial Public Class RecentFile
@@ -506,6 +520,12 @@ Namespace Microsoft.Office.Interop.Word
                 Return all(Index)
             End Get
         End Property
+
+        Friend ReadOnly App As Application
+
+        Friend Sub New(ByVal a As Application)
+            App = a
+        End Sub
     End Class
 
     ''' <summary>
@@ -551,6 +571,22 @@ Namespace Microsoft.Office.Interop.Word
             fields(binder.Name) = value
             Return True
         End Function
+
+        ''' <summary>The name of Word's command behind the dialog, such as EditLinks.</summary>
+        Public ReadOnly Property CommandName As String
+            Get
+                Return kind.ToString().Replace("wdDialog", "")
+            End Get
+        End Property
+
+        ''' <summary>The Font dialog takes the fields of the selection's font (Name, Size, Bold...) again.</summary>
+        Public Sub Update()
+            If kind <> WdWordDialog.wdDialogFormatFont OrElse owner.App.Windows.Count = 0 Then Return
+            Dim f As Font = owner.App.Selection.Font
+            For Each p As System.Reflection.PropertyInfo In GetType(Font).GetProperties()
+                If p.GetIndexParameters().Length = 0 AndAlso (p.PropertyType.IsValueType OrElse p.PropertyType Is GetType(String)) Then fields(p.Name) = p.GetValue(f)
+            Next
+        End Sub
     End Class
 
     Partial Public Class TaskPanes

@@ -7,6 +7,8 @@ Imports Microsoft.Office.Core
 Namespace Microsoft.Office.Interop.Word
 
     Partial Public Class Document
+        Implements _Document
+
         Private ReadOnly app As Application
         Friend ReadOnly MainStory As Story
         Friend ReadOnly BookmarkList As New Dictionary(Of String, Range)(StringComparer.OrdinalIgnoreCase)
@@ -195,6 +197,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return New DocumentProperty With {.Name = p.ToString(), .Value = v, .Type = MsoDocProperties.msoPropertyTypeNumber}
             End Get
         End Property
+
         Private ReadOnly infoProps As New Dictionary(Of WdBuiltInProperty, DocumentProperty)
 
         ''' <summary>Word's statistics: 0 words, 1 lines, 2 pages, 3 characters, 4 paragraphs.</summary>
@@ -308,8 +311,17 @@ Namespace Microsoft.Office.Interop.Word
             If OutputFileName IsNot Nothing AndAlso CStr(OutputFileName) <> "" Then System.IO.File.WriteAllText(CStr(OutputFileName), text.Replace(vbCr, vbCrLf))
         End Sub
 
-        Public Sub Protect(ByVal Type As Object, Optional ByVal NoReset As Object = Nothing, Optional ByVal Password As Object = Nothing)
+        Public Sub FollowHyperlink(ByVal Address As String, Optional ByVal SubAddress As Object = Nothing, Optional ByVal NewWindow As Object = Nothing, Optional ByVal AddHistory As Object = Nothing, Optional ByVal ExtraInfo As Object = Nothing, Optional ByVal Method As Object = Nothing, Optional ByVal HeaderInfo As Object = Nothing)
+            Application.Followed.Add(Address)
+        End Sub
+
+        Private Sub CloseThroughInterface(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal OriginalFormat As Object = Nothing, Optional ByVal RouteDocument As Object = Nothing) Implements _Document.Close
+            Close(SaveChanges, OriginalFormat, RouteDocument)
         End Sub
     End Class
+
+    Public Interface _Document
+        Sub Close(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal OriginalFormat As Object = Nothing, Optional ByVal RouteDocument As Object = Nothing)
+    End Interface
 
 End Namespace

@@ -390,4 +390,8 @@ Namespace Microsoft.Office.Interop.Word
         wdUndefined = 9999999
     End Enum
 
+    Public Enum WdPasteDataType
+        wdPasteEnhancedMetafile = 9
+    End Enum
+
 End Namespace

@@ -34,6 +34,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return wasFound
             End Get
         End Property
+
         Private wasFound As Boolean
         Private lastHit As Range
 

@@ -445,6 +445,13 @@ Namespace Microsoft.Office.Interop.Word
                 Return f
             End Get
         End Property
+
+        ''' <summary>The text colour as a colour format: its RGB is the font's Color.</summary>
+        Public ReadOnly Property TextColor As ColorFormat
+            Get
+                Return New ColorFormat(New KeyAlias(Target, Prefix & "Color", "RGB"), "")
+            End Get
+        End Property
     End Class
 
     Partial Public Class ParagraphFormat
@@ -618,6 +625,42 @@ Namespace Microsoft.Office.Interop.Word
                 Target.SetV(k, Nothing)
             Next
         End Sub
+
+        Public Property AutoAdjustRightIndent As Integer
+            Get
+                Return GetV("AutoAdjustRightIndent", -1)
+            End Get
+            Set(ByVal value As Integer)
+                SetV("AutoAdjustRightIndent", value)
+            End Set
+        End Property
+
+        Public Property DisableLineHeightGrid As Integer
+            Get
+                Return GetV("DisableLineHeightGrid", 0)
+            End Get
+            Set(ByVal value As Integer)
+                SetV("DisableLineHeightGrid", value)
+            End Set
+        End Property
+
+        Public Property SpaceBeforeAuto As Integer
+            Get
+                Return GetV("SpaceBeforeAuto", 0)
+            End Get
+            Set(ByVal value As Integer)
+                SetV("SpaceBeforeAuto", value)
+            End Set
+        End Property
+
+        Public Property SpaceAfterAuto As Integer
+            Get
+                Return GetV("SpaceAfterAuto", 0)
+            End Get
+            Set(ByVal value As Integer)
+                SetV("SpaceAfterAuto", value)
+            End Set
+        End Property
     End Class
 
     Partial Public Class TabStops
@@ -885,6 +928,43 @@ Namespace Microsoft.Office.Interop.Word
             Set(ByVal value As WdThemeColorIndex)
                 SetV("ObjectThemeColor", value)
             End Set
+        End Property
+
+        Public Property Brightness As Single
+            Get
+                Return GetV("Brightness", 0!)
+            End Get
+            Set(ByVal value As Single)
+                SetV("Brightness", value)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>One value of a format target under another name.</summary>
+    Partial Friend Class KeyAlias
+        Inherits FormatTarget
+        Private ReadOnly inner As FormatTarget
+        Private ReadOnly key As String
+        Private ReadOnly name As String
+
+        Friend Sub New(ByVal t As FormatTarget, ByVal innerKey As String, ByVal aliasName As String)
+            inner = t
+            key = innerKey
+            name = aliasName
+        End Sub
+
+        Friend Overrides Function GetV(ByVal k As String, ByVal dflt As Object) As Object
+            Return If(k = name, inner.GetV(key, dflt), dflt)
+        End Function
+
+        Friend Overrides Sub SetV(ByVal k As String, ByVal value As Object)
+            If k = name Then inner.SetV(key, value)
+        End Sub
+
+        Friend Overrides ReadOnly Property Keys As IEnumerable(Of String)
+            Get
+                Return If(inner.Keys.Contains(key), {name}, New String() {})
+            End Get
         End Property
     End Class
 

@@ -227,6 +227,15 @@ Namespace Microsoft.Office.Interop.Word
                 If p.CanWrite Then p.SetValue(other, p.GetValue(Me))
             Next
         End Sub
+
+        Public ReadOnly Property LineNumbering As New LineNumbering
+        Public Property FirstPageTray As WdPaperTray = WdPaperTray.wdPrinterDefaultBin
+        Public Property OtherPagesTray As WdPaperTray = WdPaperTray.wdPrinterDefaultBin
+        Public Property SuppressEndnotes As Integer
+        Public Property TwoPagesOnOne As Boolean
+        Public Property BookFoldPrinting As Boolean
+        Public Property BookFoldRevPrinting As Boolean
+        Public Property BookFoldPrintingSheets As Integer = 1
     End Class
 
     Partial Public Class Bookmarks
@@ -529,6 +538,23 @@ Namespace Microsoft.Office.Interop.Word
             If local.StartsWith("标题 ") AndAlso Integer.TryParse(local.Substring(3), n) AndAlso n >= 1 AndAlso n <= 9 Then Return CType(n, WdOutlineLevel)
             Return WdOutlineLevel.wdOutlineLevelBodyText
         End Function
+
+        Private prio As Integer?
+
+        ''' <summary>The order of the style lists: Normal 1, the other built-in styles 10, the rest 100.</summary>
+        Public Property Priority As Integer
+            Get
+                If prio.HasValue Then Return prio.Value
+                Return If(Not BuiltIn, 100, If(NameLocal = doc.Styles.NormalName, 1, 10))
+            End Get
+            Set(ByVal value As Integer)
+                prio = value
+            End Set
+        End Property
+    End Class
+
+    Partial Public Class LineNumbering
+        Public Property Active As Integer
     End Class
 
 End Namespace

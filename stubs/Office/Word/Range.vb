@@ -182,6 +182,7 @@ Namespace Microsoft.Office.Interop.Word
                 Return findObj
             End Get
         End Property
+
         Private findObj As Find
 
         Public ReadOnly Property ListFormat As ListFormat
@@ -585,6 +586,14 @@ Namespace Microsoft.Office.Interop.Word
         Public Sub WholeStory()
             SetRaw(0, Story.Length)
         End Sub
+
+        Public ReadOnly Property Fields As Fields
+            Get
+                Return New Fields(Story, Start, [End])
+            End Get
+        End Property
+
+        Friend Anchored As Boolean
     End Class
 
     ''' <summary>Word's Paragraph: its range, with the paragraph format read and set directly on it.</summary>
@@ -793,6 +802,43 @@ Namespace Microsoft.Office.Interop.Word
                 n += 1
             Next
         End Sub
+    End Class
+
+    ''' <summary>The fields whose result characters lie in a span of a story.</summary>
+    Partial Public Class Fields
+        Inherits WordList(Of Field)
+        Private ReadOnly s As Story
+        Private ReadOnly a As Integer, b As Integer
+
+        Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
+            s = story : a = start : b = [end]
+        End Sub
+
+        Friend Overrides Function Items() As IList(Of Field)
+            Dim result As New List(Of Field)
+            For i As Integer = a To Math.Min(Math.Max(b, a + 1), s.Length) - 1
+                Dim f As Field = TryCast(s.Fmt(i).GetV("X.Field"), Field)
+                If f IsNot Nothing AndAlso Not result.Contains(f) Then result.Add(f)
+            Next
+            Return result
+        End Function
+    End Class
+
+    Partial Public Class Field
+        Private ReadOnly doc As Document
+        Private ReadOnly codeText As String
+
+        Friend Sub New(ByVal d As Document, ByVal code As String)
+            doc = d
+            codeText = code
+        End Sub
+
+        ''' <summary>The field's code, as a range of its own.</summary>
+        Public ReadOnly Property Code As Range
+            Get
+                Return New Range(New Story(doc, codeText), 0, codeText.Length)
+            End Get
+        End Property
     End Class
 
 End Namespace

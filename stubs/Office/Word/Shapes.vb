@@ -255,6 +255,18 @@ Namespace Microsoft.Office.Interop.Word
             Delete()
             Return InlineShapes.Insert(Anchor, New InlineShape(Anchor.Story, WdInlineShapeType.wdInlineShapePicture, Width, Height) With {.Data = Data})
         End Function
+
+        ''' <summary>Turns the shape by increment degrees, kept within 0-360.</summary>
+        Public Sub IncrementRotation(ByVal Increment As Single)
+            Rotation = ((Rotation + Increment) Mod 360 + 360) Mod 360
+            doc.Saved = False
+        End Sub
+
+        Public ReadOnly Property TextFrame2 As TextFrame2
+            Get
+                Return New TextFrame2(TextFrame.TextRange)
+            End Get
+        End Property
     End Class
 
     Partial Public Class TextFrame

@@ -218,6 +218,10 @@ Namespace Microsoft.Office.Interop.Word
             Dim r As Range = Range
             r.Story.Replace(r.Start, r.End, "")
         End Sub
+
+        Public Sub [Select]()
+            Range.Select()
+        End Sub
     End Class
 
     Partial Public Class Columns
