@@ -127,7 +127,7 @@ Public Class FileTests
             s.App.Selection.SetRange(s.Doc.Content.Text.IndexOf("two"), s.Doc.Content.Text.IndexOf("two") + 3)
             s.Host.Click("btnPrintCurrentPage")
             s.Host.Click("btnPrintSelection")
-            Assert.EndsWith("= two words", s.App.Printed(0))
+            Assert.EndsWith("= two words" & vbCr, s.App.Printed(0))
             Assert.EndsWith("= two", s.App.Printed(1))
         End Using
     End Sub

@@ -79,6 +79,8 @@ Namespace Microsoft.Office.Interop.Word
             Set(ByVal value As String)
                 Dim b As Integer = en
                 If b - st >= 2 AndAlso Story.Part(b - 2, b) = vbCr & ChrW(7) Then b -= 2
+                ' The story's final paragraph mark stays, as in Word.
+                If b = Story.Length AndAlso b > st AndAlso Story.Text(b - 1) = vbCr Then b -= 1
                 Dim a As Integer = st
                 Story.Replace(a, b, value)
                 SetRaw(a, a + If(value, "").Length)
@@ -274,10 +276,12 @@ Namespace Microsoft.Office.Interop.Word
             Return n
         End Function
 
+        ''' <summary>Adds text after the range; after the story's final paragraph mark is before it, as in Word.</summary>
         Public Sub InsertAfter(ByVal Text As String)
-            Dim a As Integer = st, b As Integer = en
+            Dim a As Integer = st, e As Integer = en, b As Integer = en
+            If b = Story.Length AndAlso b > a AndAlso Story.Text(b - 1) = vbCr Then b -= 1
             Story.Replace(b, b, Text)
-            SetRaw(a, b + Text.Length)
+            SetRaw(a, e + Text.Length)
         End Sub
 
         Public Sub InsertBefore(ByVal Text As String)
