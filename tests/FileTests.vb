@@ -39,9 +39,11 @@ Public Class FileTests
             Assert.Equal("new", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
             s.App.Documents.Add()
             s.Host.Click("btnFileSave")
+            Core.FileDialog.Answers.Enqueue(s.Path("saved as.docx"))
             s.Host.Click("btnSaveAs")
             s.Host.Click("btnFileNewFromTemplate")
             Assert.Equal({"_39544", "FileSaveAsDefaultXmlWordDocument", "_39568"}, s.App.CommandBars.Executed.ToArray())
+            Assert.True(File.Exists(s.Path("saved as.docx")))
         End Using
     End Sub
 

@@ -90,16 +90,20 @@ Namespace Microsoft.Office.Core
 
     ''' <summary>
     ''' Word's built-in commands by idMso. There is no real Word here, so each command is recorded
-    ''' in Executed (the host shows it); the pressed and visible states are kept per idMso.
+    ''' in Executed (the host shows it) and announced; the pressed and visible states are kept per idMso.
     ''' </summary>
     Partial Public Class CommandBars
         Public ReadOnly Executed As New List(Of String)
         Private ReadOnly pressed As New Dictionary(Of String, Boolean)
         Private ReadOnly bars As New Dictionary(Of String, CommandBar)
 
+        ''' <summary>Announces each command run, for the application to carry out those it can.</summary>
+        Public Event CommandRun(ByVal idMso As String)
+
         Public Sub ExecuteMso(ByVal idMso As String)
             Executed.Add(idMso)
             pressed(idMso) = Not GetPressedMso(idMso)
+            RaiseEvent CommandRun(idMso)
         End Sub
 
         Public Function GetPressedMso(ByVal idMso As String) As Boolean

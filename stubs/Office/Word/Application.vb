@@ -8,6 +8,15 @@ Namespace Microsoft.Office.Interop.Word
     Partial Public Class Application
         Public Sub New()
             Documents = New Documents(Me)
+            AddHandler CommandBars.CommandRun, AddressOf RunCommand
+        End Sub
+
+        ''' <summary>Word's own commands that need a file chosen: Save As asks for a path and saves there.</summary>
+        Private Sub RunCommand(ByVal idMso As String)
+            If Not idMso.StartsWith("FileSaveAs") OrElse Windows.Active Is Nothing Then Return
+            Dim dlg As FileDialog = FileDialog(MsoFileDialogType.msoFileDialogSaveAs)
+            dlg.InitialFileName = ActiveDocument.FullName
+            If dlg.Show() = -1 Then ActiveDocument.SaveAs2(dlg.SelectedItems(1))
         End Sub
 
         Public ReadOnly Property Application As Application
