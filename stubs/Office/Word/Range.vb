@@ -695,13 +695,21 @@ Namespace Microsoft.Office.Interop.Word
         End Function
     End Class
 
-    Partial Public Class Paragraphs
-        Inherits WordList(Of Paragraph)
-        Private ReadOnly s As Story
-        Private ReadOnly a As Integer, b As Integer
+    ''' <summary>A collection over the span [a, b) of a story.</summary>
+    Public MustInherit Class SpanList(Of T)
+        Inherits WordList(Of T)
+        Friend ReadOnly s As Story
+        Friend ReadOnly a As Integer, b As Integer
 
         Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
             s = story : a = start : b = [end]
+        End Sub
+    End Class
+
+    Partial Public Class Paragraphs
+        Inherits SpanList(Of Paragraph)
+        Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
+            MyBase.New(story, start, [end])
         End Sub
 
         Friend Overrides Function Items() As IList(Of Paragraph)
@@ -716,12 +724,9 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Partial Public Class Characters
-        Inherits WordList(Of Range)
-        Private ReadOnly s As Story
-        Private ReadOnly a As Integer, b As Integer
-
+        Inherits SpanList(Of Range)
         Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
-            s = story : a = start : b = [end]
+            MyBase.New(story, start, [end])
         End Sub
 
         Friend Overrides Function Items() As IList(Of Range)
@@ -732,12 +737,9 @@ Namespace Microsoft.Office.Interop.Word
 
     ''' <summary>Words: runs of letters or digits, each with the spaces after it; other characters alone.</summary>
     Partial Public Class Words
-        Inherits WordList(Of Range)
-        Private ReadOnly s As Story
-        Private ReadOnly a As Integer, b As Integer
-
+        Inherits SpanList(Of Range)
         Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
-            s = story : a = start : b = [end]
+            MyBase.New(story, start, [end])
         End Sub
 
         Friend Shared Function Boundaries(ByVal s As Story) As List(Of Integer)
@@ -810,12 +812,9 @@ Namespace Microsoft.Office.Interop.Word
 
     ''' <summary>The fields whose result characters lie in a span of a story.</summary>
     Partial Public Class Fields
-        Inherits WordList(Of Field)
-        Private ReadOnly s As Story
-        Private ReadOnly a As Integer, b As Integer
-
+        Inherits SpanList(Of Field)
         Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
-            s = story : a = start : b = [end]
+            MyBase.New(story, start, [end])
         End Sub
 
         Friend Overrides Function Items() As IList(Of Field)

@@ -6,12 +6,9 @@ Imports Microsoft.Office.Core
 Namespace Microsoft.Office.Interop.Word
 
     Partial Public Class InlineShapes
-        Inherits WordList(Of InlineShape)
-        Private ReadOnly s As Story
-        Private ReadOnly a As Integer, b As Integer
-
+        Inherits SpanList(Of InlineShape)
         Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)
-            s = story : a = start : b = [end]
+            MyBase.New(story, start, [end])
         End Sub
 
         Friend Overrides Function Items() As IList(Of InlineShape)
