@@ -248,7 +248,7 @@ Public Class frmMergeDocument
 
     ' 点击合并文档
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        ' OK stays disabled until bwk1_RunWorkerCompleted re-enables it, which keeps
+        ' OK stays disabled until bwk1_RunWorkerCompleted re-enables it (at once when no file is listed), which keeps
         ' RunWorkerAsync from being called while the worker is still busy; a second call would
         ' throw InvalidOperationException.
         Me.btnOK.Enabled = False
@@ -303,6 +303,8 @@ Public Class frmMergeDocument
             ' 启动线程操作
             Me.bwk1.RunWorkerAsync(Me.mdocMerged)
 
+        Else
+            Me.btnOK.Enabled = True
         End If
     End Sub
 

@@ -154,7 +154,7 @@ Partial Public Class pridetoRibbon
     ''' record named by the control's tag, so a single Undo reverses it.
     ''' </summary>
     Public Sub btnRemoveBlankNav_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If (CommonFunctions.GetUserAuthLevel() > 0) Then Exit Sub
+        If (CommonFunctions.GetUserAuthLevel() > 0) = False Then Exit Sub
         Globals.ThisAddIn.Application.ScreenUpdating = False
         With Globals.ThisAddIn.Application.UndoRecord
             .StartCustomRecord(control.Tag)

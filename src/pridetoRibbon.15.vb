@@ -13,6 +13,9 @@ Partial Public Class pridetoRibbon
     Friend Const strXmlRoot As String = "QuickStart"
     Friend Const customFileGroup As String = "MySaveFilesPath"
     Friend Const customFileSecondary As String = "MyFilePath"
+    ' The path types the form writes (MySaveFilesPathType/MyFilePathTypeN with their entries); the
+    ' 常用文件 menus list them.
+    Friend Const customFileTypeGroup As String = "MySaveFilesPathType"
     Friend Const customFileBtnTagStr As String = "btnCustomFile"
     Friend Const sysGroup As String = customFileGroup
     Friend Const sysBtnTagStr As String = customFileBtnTagStr

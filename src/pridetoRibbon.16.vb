@@ -28,8 +28,8 @@ Partial Public Class pridetoRibbon
 
 
     ''' <summary>
-    ''' Builds the menu as a RibbonX string: each element child of the node stored under control.Tag
-    ''' that has content becomes one button, using the element name as its id and its DisplayName
+    ''' Builds the menu as a RibbonX string: each element child of the path type stored under
+    ''' control.Tag (none yet gives an empty menu) that has content becomes one button, using the element name as its id and its DisplayName
     ''' attribute as its label, so that attribute must be present on every listed element.
     ''' </summary>
     Public Function dmCustomFile1_getContent(ByVal control As Office.IRibbonControl) As String 'getContent="dmCustomFile1_getContent"
@@ -38,7 +38,8 @@ Partial Public Class pridetoRibbon
         ' The parent is the same group that the click handler invalidates after a delete, and the
         ' long run of W characters sets a fixed menu width.
         strTmp = "<menu   parent =""grpoiioUserTool""  sizeString=""WWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWW"">"
-        xnP = ReadCustomFileNode(customFileGroup, control.Tag, "")
+        xnP = ReadCustomFileNode(customFileTypeGroup, control.Tag, "")
+        If xnP Is Nothing Then Return strTmp & "</menu>"
         For Each node As XmlNode In xnP.ChildNodes
             If node.NodeType = XmlNodeType.Element Then
                 Dim xEle As System.Xml.XmlElement = node
@@ -63,7 +64,9 @@ Partial Public Class pridetoRibbon
         Dim blCheckSub As Boolean = False
         Dim blNeedRefreshSet As Boolean = False
         Dim xn As XmlNode = Nothing
-        xn = ReadCustomFileNode(customFileGroup, control.Tag, "")
+        ' A menu entry's tag names its path type and entry (type/entry); a slot button's tag names its slot.
+        Dim strGroup As String = If(control.Tag.Contains("/"), customFileTypeGroup, customFileGroup)
+        xn = ReadCustomFileNode(strGroup, control.Tag, "")
         If xn Is Nothing = False Then
             Try
                 If Not xn.FirstChild Is Nothing Then
@@ -80,7 +83,7 @@ Partial Public Class pridetoRibbon
                     ' through CheckFileVersion, and strFile then holds whatever that call
                     ' returns.
                     If My.Computer.FileSystem.FileExists(strFile) = False Then
-                        strFile = CheckFileVersion(customFileGroup, control.Tag, strFile, xn.Attributes(strLabelAttribute).Value, "", "")
+                        strFile = CheckFileVersion(strGroup, control.Tag, strFile, xn.Attributes(strLabelAttribute).Value, "", "")
                         Me.ribbon.InvalidateControl(control.Id)
                     End If
                 Else
@@ -103,7 +106,7 @@ Partial Public Class pridetoRibbon
                             ' The node is read again only when the dialog returns OK. Otherwise
                             ' strFile keeps its earlier value and the second phase still runs with
                             ' it.
-                            xn = ReadCustomFileNode(customFileGroup, control.Tag, "")
+                            xn = ReadCustomFileNode(strGroup, control.Tag, "")
                             If xn Is Nothing = False Then
                                 If Not xn.FirstChild Is Nothing Then
                                     strFile = CType(xn, XmlElement).FirstChild.Value
@@ -124,7 +127,7 @@ Partial Public Class pridetoRibbon
                             End If
                         End If
                     Case MsgBoxResult.No
-                        DeleteCustomFileNode(customFileGroup, control.Tag, "")
+                        DeleteCustomFileNode(strGroup, control.Tag, "")
                         Me.ribbon.InvalidateControl(control.Id)       '刷新"設置"
                         ' The group is invalidated as well as the menu so that the removed entry
                         ' disappears from the whole group.
@@ -156,7 +159,7 @@ Partial Public Class pridetoRibbon
                             ' after this If block.
                             blNeedRefreshSet = True
                         Case MsgBoxResult.No
-                            DeleteCustomFileNode(customFileGroup, control.Tag, "")
+                            DeleteCustomFileNode(strGroup, control.Tag, "")
                             Me.ribbon.InvalidateControl(control.Id)       '刷新"設置"
                             Me.ribbon.InvalidateControl("grpoiioUserTool") '刷新表單
                             Exit Sub
@@ -274,7 +277,7 @@ Partial Public Class pridetoRibbon
                     Next
                     ' The node is read again after the edit, and the path is cleared under the
                     ' same rule as in the Catch path.
-                    xn = ReadCustomFileNode(customFileGroup, control.Tag, "")
+                    xn = ReadCustomFileNode(strGroup, control.Tag, "")
                     If xn Is Nothing = False Then
                         If Not xn.FirstChild Is Nothing Then
                             strFile = CType(xn, XmlElement).FirstChild.Value

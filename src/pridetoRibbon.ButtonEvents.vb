@@ -333,8 +333,9 @@ Partial Public Class pridetoRibbon
                             lngStart = .Selection.GoTo(What:=Word.WdGoToItem.wdGoToPage, Which:=Word.WdGoToDirection.wdGoToFirst, Count:=intStartPage).Start
                             ' The end position is the start of the page after the chosen last
                             ' page. For pages 2 to 3, the range runs from the start of page 2 to
-                            ' the start of page 4.
+                            ' the start of page 4; a range ending at the last page runs to the end of the document.
                             lngEnd = .Selection.GoTo(What:=Word.WdGoToItem.wdGoToPage, Which:=Word.WdGoToDirection.wdGoToFirst, Count:=intEndPage + 1).Start
+                            If intEndPage >= .ActiveDocument.ActiveWindow.Panes(1).Pages.Count Then lngEnd = .ActiveDocument.Content.End
                             .ActiveDocument.Range(Start:=lngStart, End:=lngEnd).Select()
                             oImgShapes = .Selection.InlineShapes
                     End Select

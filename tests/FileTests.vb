@@ -205,7 +205,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F14: the chosen files are merged, one after another on new pages, into a new document.</summary>
+    ''' <summary>F14: the chosen files are merged, one after another on new pages, into a new document; OK on an empty list leaves OK usable.</summary>
     <Fact>
     Public Sub MergeJoinsTheChosenFilesInANewDocument()
         Using s As New Session("text")
@@ -218,8 +218,9 @@ Public Class FileTests
             Dim merge As Form = Nothing
             Using a As New Answers(New Action(Of Form)(Sub(f)
                                                            merge = f
+                                                           Ctl(Of Button)(f, "btnOK").PerformClick()
                                                            Ctl(Of Button)(f, "btnMemberFilePath").PerformClick()
-                                                           Press(f, "btnOK")
+                                                           If Ctl(Of Button)(f, "btnOK").Enabled Then Press(f, "btnOK") Else f.Close()
                                                        End Sub), New Action(Of Form)(Sub(f)
                                                                                         f.Close()
                                                                                         Press(merge, "btnCancel")
@@ -270,6 +271,23 @@ Public Class FileTests
             Assert.Contains("btnCustomFile8", s.Host.UI.Invalidated)
             s.Host.Click("chbAutoPath", True)
             Assert.True(s.Host.Pressed(s.Host.Find("chbAutoPath")))
+        End Using
+        File.Delete(SlotStore)
+    End Sub
+
+    ''' <summary>F15: a menu with no path type yet opens empty; a type's entries, as the settings form writes them, fill its menu and open their file.</summary>
+    <Fact>
+    Public Sub PathTypeMenuListsAndOpensItsEntries()
+        File.Delete(SlotStore)
+        Using s As New Session("text")
+            Assert.Empty(s.Host.Content("menuCustomFile1").Elements())
+            Dim entry As New XElement("MyFilePathType11", New XAttribute("DisplayName", "Report"), New XAttribute("PerOpenAll", False), New XAttribute("Attribute", 0), s.Path("doc.docx"))
+            Call New XDocument(New XElement("QuickStart", New XElement("MySaveFilesPathType", New XElement("MyFilePathType1", New XAttribute("TagName", "路径类别1"), entry)))).Save(SlotStore)
+            Dim menu As XElement = s.Host.Content("menuCustomFile1")
+            Assert.Equal({"Report"}, menu.Elements().Select(Function(x) CStr(x.Attribute("label"))))
+            s.Doc.Close()
+            s.Host.ClickIn(menu, "MyFilePathType11")
+            Assert.Equal(s.Path("doc.docx"), s.Doc.FullName)
         End Using
         File.Delete(SlotStore)
     End Sub

@@ -110,11 +110,12 @@ Public Class FormatTests
     Public Sub AlignGalleryAlignsParagraphAndCell()
         Using s As New Session("x")
             Dim t As Word.Table = s.Doc.Tables.Add(s.Doc.Range(0, 0), 2, 2)
-            t.Cell(1, 2).Range.Select()
+            t.Cell(1, 1).Range.Select()
             s.Host.Choose("glyAlign", "word_alignment_RightBottom")
-            Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphRight, t.Cell(1, 2).Range.ParagraphFormat.Alignment)
-            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalBottom, t.Cell(1, 2).VerticalAlignment)
-            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalTop, t.Cell(1, 1).VerticalAlignment)
+            Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphRight, t.Cell(1, 1).Range.ParagraphFormat.Alignment)
+            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalBottom, t.Cell(1, 1).VerticalAlignment)
+            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalTop, t.Cell(1, 2).VerticalAlignment)
+            Assert.NotEqual(Word.WdParagraphAlignment.wdAlignParagraphRight, t.Cell(1, 2).Range.Paragraphs(1).Alignment)
             Assert.Equal("image_background|RightBottom", s.Host.Ask(s.Host.Find("glyAlign"), "getImage", Nothing))
         End Using
     End Sub
@@ -123,13 +124,14 @@ Public Class FormatTests
     <Fact>
     Public Sub CentringButtonsCentreCellAndParagraph()
         Using s As New Session("x")
-            Dim t As Word.Table = s.Doc.Tables.Add(s.Doc.Range(0, 0), 1, 2)
-            t.Cell(1, 1).Range.Select()
+            Dim t As Word.Table = s.Doc.Tables.Add(s.Doc.Range(0, 0), 2, 2)
+            t.Rows(1).Range.Select()
             s.Host.Click("btnAlignMiddle")
             s.Host.Click("btnAlignCenter")
-            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalCenter, t.Cell(1, 1).VerticalAlignment)
-            Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphCenter, t.Cell(1, 1).Range.ParagraphFormat.Alignment)
-            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalTop, t.Cell(1, 2).VerticalAlignment)
+            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalCenter, t.Cell(1, 2).VerticalAlignment)
+            Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphCenter, t.Cell(1, 2).Range.ParagraphFormat.Alignment)
+            Assert.Equal(Word.WdCellVerticalAlignment.wdCellAlignVerticalTop, t.Cell(2, 1).VerticalAlignment)
+            Assert.NotEqual(Word.WdParagraphAlignment.wdAlignParagraphCenter, t.Cell(2, 1).Range.Paragraphs(1).Alignment)
         End Using
     End Sub
 
@@ -206,6 +208,24 @@ Public Class FormatTests
             End Using
             Assert.Equal({150.0!, 75.0!}, {one.Width, one.Height})
             Assert.Equal({300.0!, 37.5!}, {two.Width, two.Height})
+        End Using
+    End Sub
+
+    ''' <summary>P9: chosen pages through the last one take the last page's pictures too, and none before them.</summary>
+    <Fact>
+    Public Sub ZoomPhotoOnChosenPagesTakesTheLastPage()
+        Using s As New Session("a" & ChrW(12) & "b" & ChrW(12) & "c")
+            Dim one As Word.InlineShape = Picture(s, 0)
+            Dim two As Word.InlineShape = Picture(s, 3)
+            Dim three As Word.InlineShape = Picture(s, 6)
+            Using New Answers(New Action(Of Form)(Sub(f)
+                                                      Ctl(Of RadioButton)(f, "rbtnSetPage").Checked = True
+                                                      Ctl(Of NumericUpDown)(f, "nudStart").Value = 2
+                                                      ZoomAnswer("rbtnSetPage", 50, 50, True)(f)
+                                                  End Sub))
+                s.Host.Click("btnZoomPhoto")
+            End Using
+            Assert.Equal({150.0!, 75.0!, 75.0!}, {one.Width, two.Width, three.Width})
         End Using
     End Sub
 

@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Windows.Forms
 Imports WordHost
 
 ''' <summary>S1-S4: the add-in starts in Word, gives its ribbon and keeps its tab choices.</summary>
@@ -72,6 +73,22 @@ Public Class StartTests
             Assert.Contains(CStr(box.Attribute("tag")), s.Host.UI.Invalidated)
             Dim stored As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\melvavan", "", ""))
             Assert.Matches("^[01]{10}$", stored)
+        End Using
+    End Sub
+
+    ''' <summary>The host window shows each control of a group inside that group, however many columns it takes.</summary>
+    <Fact>
+    Public Sub HostWindowShowsEveryControlOfEachGroup()
+        Using s As New Session(), f As New HostForm(s.Host)
+            Dim boxes As List(Of GroupBox) = Answers.All(f).OfType(Of GroupBox)().ToList()
+            Assert.Contains(boxes, Function(b) b.Controls(0).Controls.Count > 20)
+            For Each box As GroupBox In boxes
+                Dim flow As Control = box.Controls(0)
+                Assert.True(flow.Right <= box.Width AndAlso flow.Bottom <= box.Height, box.Text)
+                For Each c As Control In flow.Controls
+                    Assert.True(c.Right <= flow.Width AndAlso c.Bottom <= flow.Height, box.Text & ": " & c.Text)
+                Next
+            Next
         End Using
     End Sub
 

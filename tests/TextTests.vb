@@ -251,26 +251,16 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T18: unregistered, the outline sort stops at its licence check.</summary>
+    ''' <summary>T18, T19: unregistered, the outline sort and the removal of empty headings stop at their licence checks.</summary>
     <Fact>
-    Public Sub OutlineSortStopsAtTheLicenceCheck()
-        Using s As New Session("A" & vbCr & "B")
+    Public Sub OutlineSortAndEmptyHeadingsStopAtTheLicenceCheck()
+        Using s As New Session("A" & vbCr & "B" & vbCr & "body")
             s.Doc.Paragraphs(1).Style = "Heading 1"
+            s.Doc.Paragraphs(2).Style = "Heading 1"
             s.Host.Click("btnOutlineSort")
-            Assert.Equal(1, s.App.Documents.Count)
-            Assert.Equal("A" & vbCr & "B", s.Text)
-        End Using
-    End Sub
-
-    ''' <summary>T19: level-1 headings with no body are deleted (its check lets an unregistered user through).</summary>
-    <Fact>
-    Public Sub EmptyHeadingsAreRemoved()
-        Using s As New Session("A" & vbCr & "B" & vbCr & "body" & vbCr & "C" & vbCr)
-            For Each i As Integer In {1, 2, 4}
-                s.Doc.Paragraphs(i).Style = "Heading 1"
-            Next
             s.Host.Click("btnRemoveBlankNav")
-            Assert.Equal("B" & vbCr & "body", s.Text)
+            Assert.Equal(1, s.App.Documents.Count)
+            Assert.Equal("A" & vbCr & "B" & vbCr & "body", s.Text)
         End Using
     End Sub
 

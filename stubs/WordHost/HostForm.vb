@@ -10,7 +10,7 @@ Public Class HostForm
 
     Private ReadOnly host As RibbonHost
     Private ReadOnly app As Word.Application
-    Private ReadOnly tabs As New TabControl With {.Dock = DockStyle.Top, .Height = 190}
+    Private ReadOnly tabs As New TabControl With {.Dock = DockStyle.Top, .Height = 400}
     Private ReadOnly docText As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Font = New Font(FontFamily.GenericMonospace, 10)}
     Private ReadOnly log As New ListBox With {.Dock = DockStyle.Bottom, .Height = 110}
     Private ReadOnly docs As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 300}
@@ -20,7 +20,7 @@ Public Class HostForm
         host = h
         app = h.App
         Text = "Word (stand-in)"
-        Size = New Size(1000, 700)
+        Size = New Size(1200, 850)
         Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 30}
         Dim openBtn As New Button With {.Text = "Open...", .AutoSize = True}
         Dim newBtn As New Button With {.Text = "New", .AutoSize = True}
@@ -109,10 +109,14 @@ Public Class HostForm
     End Function
 
     Private Function GroupBox(ByVal g As XElement) As Control
-        Dim box As New GroupBox With {.Text = Safe(Function() host.Label(g), "?"), .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
-        Dim flow As New FlowLayoutPanel With {.AutoSize = True, .Dock = DockStyle.Fill, .MaximumSize = New Size(420, 150), .FlowDirection = FlowDirection.TopDown, .WrapContents = True}
+        Dim box As New GroupBox With {.Text = Safe(Function() host.Label(g), "?")}
+        ' Columns of controls, as wide as they need: the group grows to hold them all.
+        Dim flow As New FlowLayoutPanel With {.Location = New Point(3, 16), .Size = New Size(4000, 150), .FlowDirection = FlowDirection.TopDown, .WrapContents = True}
         AddControls(flow, g)
+        flow.PerformLayout()
+        flow.Width = flow.Controls.Cast(Of Control)().Select(Function(c) c.Right + c.Margin.Right).DefaultIfEmpty(0).Max()
         box.Controls.Add(flow)
+        box.Size = New Size(flow.Right + 3, flow.Bottom + 3)
         Return box
     End Function
 

@@ -93,7 +93,7 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
 
         Private Function Marks() As List(Of Integer)
-            Return r.Story.Paras(r.Start, r.End).Select(Function(p) p(1) - 1).Where(Function(i) i >= 0).ToList()
+            Return r.Story.Paras(r.Start, r.End).Select(Function(p) r.Story.MarkBefore(p(1))).Where(Function(i) i >= 0).ToList()
         End Function
 
         Friend Overrides Function GetV(ByVal key As String, ByVal dflt As Object) As Object

@@ -93,7 +93,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Public Function EndKey(Optional ByVal Unit As Object = Nothing, Optional ByVal Extend As Object = Nothing) As Integer
             Dim u As WdUnits = If(Unit Is Nothing, WdUnits.wdLine, CType(Unit, WdUnits))
-            Dim p As Integer = If(u = WdUnits.wdStory, Story.Length - 1, Story.ParaEnd([End]) - 1)
+            Dim p As Integer = If(u = WdUnits.wdStory, Story.Length - 1, Story.MarkBefore(Story.ParaEnd([End])))
             p = Math.Max(0, p)
             If Extend IsNot Nothing AndAlso CInt(Extend) = WdMovementType.wdExtend Then SetRaw(Start, p) Else SetRaw(p, p)
             Return 1

@@ -148,22 +148,34 @@ Namespace Microsoft.Office.Interop.Word
             Doc.Saved = False
         End Sub
 
+        ''' <summary>Length of the paragraph mark at i: 2 for a cell's or row's end mark (Chr(13) & Chr(7)).</summary>
+        Friend Function MarkLength(ByVal i As Integer) As Integer
+            Return If(i + 1 < Text.Length AndAlso Text(i + 1) = ChrW(7), 2, 1)
+        End Function
+
         ''' <summary>Start of the paragraph holding position p.</summary>
         Friend Function ParaStart(ByVal p As Integer) As Integer
             Dim i As Integer = Math.Min(p, Text.Length) - 1
+            If i >= 0 AndAlso Text(i) = vbCr AndAlso MarkLength(i) = 2 Then i -= 1
             While i >= 0 AndAlso Text(i) <> vbCr
                 i -= 1
             End While
-            Return i + 1
+            Return If(i < 0, 0, i + MarkLength(i))
         End Function
 
-        ''' <summary>Position just after the paragraph mark ending the paragraph holding p.</summary>
+        ''' <summary>Position just after the paragraph mark (a cell's whole end mark) ending the paragraph holding p.</summary>
         Friend Function ParaEnd(ByVal p As Integer) As Integer
             Dim i As Integer = Math.Max(0, p)
+            If i > 0 AndAlso i < Text.Length AndAlso Text(i) = ChrW(7) AndAlso Text(i - 1) = vbCr Then i -= 1
             While i < Text.Length AndAlso Text(i) <> vbCr
                 i += 1
             End While
-            Return Math.Min(i + 1, Text.Length)
+            Return Math.Min(i + MarkLength(i), Text.Length)
+        End Function
+
+        ''' <summary>Position of the paragraph mark ending just before e (the Chr(13) of a cell's end mark).</summary>
+        Friend Function MarkBefore(ByVal e As Integer) As Integer
+            Return e - If(e > 1 AndAlso e <= Text.Length AndAlso Text(e - 1) = ChrW(7), 2, 1)
         End Function
 
         ''' <summary>The paragraphs [start, end) touched by [a, b).</summary>
