@@ -1557,10 +1557,13 @@ Public Class CommonFunctions
                 Else
                     If newPath.Length = 0 Or Not My.Computer.FileSystem.DirectoryExists(newPath) Then
                         Dim aa As String = Path.GetDirectoryName(filePath)
+                        If Microsoft.VisualBasic.Right(aa, 1) <> StringProtection.StringTable.GetString(13548) Then
+                            aa = aa + StringProtection.StringTable.GetString(13554)
+                        End If
                         If encrypt_filename Then
-                            fileFullName = Path.Combine(aa, StringProtection.StringTable.GetString(13560) + Path.GetExtension(filePath))
+                            fileFullName = aa + StringProtection.StringTable.GetString(13560) + Path.GetExtension(filePath)
                         Else
-                            fileFullName = Path.Combine(aa, StringProtection.StringTable.GetString(13590) + Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13612), "") + Path.GetExtension(filePath))
+                            fileFullName = aa + StringProtection.StringTable.GetString(13590) + Path.GetFileNameWithoutExtension(filePath).Replace(StringProtection.StringTable.GetString(13612), "") + Path.GetExtension(filePath)
                         End If
                     Else
                         If encrypt_filename Then

@@ -1,7 +1,8 @@
-' The names the ribbon shares with the code: each constant holds its own name, and the ribbon XML
-' carries it as the control's id or tag (or, for the commands, as the command's id).
+' The names the ribbon shares with the code: each control constant holds its own name, and the ribbon
+' XML carries it as the control's id or tag; the built-in tabs and Word's commands hold Word's own
+' ids (idMso). Word has no page-height command: its one-page zoom fits the page's height.
 
-''' <summary>Ids and tags of the ribbon's controls, and the names of the built-in tabs.</summary>
+''' <summary>Ids and tags of the ribbon's controls, and Word's ids of the built-in tabs.</summary>
 Public NotInheritable Class rsConstControlNames
     Public Const mnuDisplayRuler As String = "mnuDisplayRuler"
     Public Const mnuDisplayGridlines As String = "mnuDisplayGridlines"
@@ -13,25 +14,25 @@ Public NotInheritable Class rsConstControlNames
     Public Const mnuDisplayBalanceSBCS As String = "mnuDisplayBalanceSBCS"
     Public Const cbrStandard As String = "cbrStandard"
     Public Const mnuBuildInTabPrefix As String = "mnuBuildInTabPrefix"
-    Public Const tabInsert As String = "tabInsert"
-    Public Const tabDraw As String = "tabDraw"
-    Public Const tabDesign As String = "tabDesign"
-    Public Const tabWeb As String = "tabWeb"
-    Public Const tabMailings As String = "tabMailings"
-    Public Const tabReview As String = "tabReview"
-    Public Const tabView As String = "tabView"
-    Public Const tabDeveloper As String = "tabDeveloper"
-    Public Const tabAddIns As String = "tabAddIns"
+    Public Const tabInsert As String = "TabInsert"
+    Public Const tabDraw As String = "TabDrawInk"
+    Public Const tabDesign As String = "TabWordDesign"
+    Public Const tabWeb As String = "TabBlogPost"
+    Public Const tabMailings As String = "TabMailings"
+    Public Const tabReview As String = "TabReviewWord"
+    Public Const tabView As String = "TabView"
+    Public Const tabDeveloper As String = "TabDeveloper"
+    Public Const tabAddIns As String = "TabAddIns"
     Public Const btnZoomFitPageHeight As String = "btnZoomFitPageHeight"
     Public Const btnZoomPageWidthAndTextWidth As String = "btnZoomPageWidthAndTextWidth"
 End Class
 
 ''' <summary>Word's own commands that the zoom buttons run.</summary>
 Public NotInheritable Class rsWordBuildInCommand
-    Public Const mnuPageWidth As String = "mnuPageWidth"
-    Public Const mnuOnePage As String = "mnuOnePage"
-    Public Const mnuTwoPages As String = "mnuTwoPages"
-    Public Const mnuPageHeight As String = "mnuPageHeight"
+    Public Const mnuPageWidth As String = "ZoomPageWidth"
+    Public Const mnuOnePage As String = "ZoomOnePage"
+    Public Const mnuTwoPages As String = "ZoomTwoPages"
+    Public Const mnuPageHeight As String = "ZoomOnePage"
 End Class
 
 ''' <summary>Names of the custom undo records (resource keys of their texts).</summary>

@@ -283,7 +283,7 @@ Public Class FormatTests
             s.Host.Click("btnZoomOnePage")
             s.Host.Click("btnZoomTwoPages")
             s.Host.Click("btnZoomOptimalHeight")
-            Assert.Equal({"mnuPageWidth", "mnuOnePage", "mnuPageWidth", "mnuTwoPages", "mnuPageWidth", "mnuPageHeight"}, s.App.CommandBars.Executed)
+            Assert.Equal({"ZoomPageWidth", "ZoomOnePage", "ZoomPageWidth", "ZoomTwoPages", "ZoomPageWidth", "ZoomOnePage"}, s.App.CommandBars.Executed)
             s.Host.Click("btnZoomOptimalText")
             Assert.Equal(Word.WdPageFit.wdPageFitTextFit, s.App.ActiveWindow.View.Zoom.PageFit)
         End Using

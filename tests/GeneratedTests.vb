@@ -255,7 +255,10 @@ Public Class GeneratedTests
                 Assert.Empty(a.Shown)
             End Using
             Assert.Empty(Application.OpenForms.OfType(Of frmFileEncrypt)())
-            Dim original As Byte() = IO.File.ReadAllBytes(s.Path("doc.docx"))
+            ' The new name is the folder's path with hidden strings after it, so the file lies beside its folder.
+            IO.Directory.CreateDirectory(s.Path("in"))
+            s.Doc.SaveAs2(s.Path("in/doc.docx"))
+            Dim original As Byte() = IO.File.ReadAllBytes(s.Path("in/doc.docx"))
             Dim enc As New frmFileEncrypt With {.CloseCurrent = True, .ShowType = 2, .FileName = New List(Of String) From {s.Doc.FullName}}
             enc.Show()
             Ctl(Of TextBox)(enc, "txtPwd").Text = "pw"
@@ -264,16 +267,15 @@ Public Class GeneratedTests
                 Ctl(Of Button)(enc, "btnOK").PerformClick()
             End Using
             Assert.Equal(0, s.App.Documents.Count)
-            Dim encrypted As String = IO.Directory.GetFiles(s.Folder).Single(Function(x) x <> s.Path("doc.docx"))
+            Dim encrypted As String = s.Path("in" & StringProtection.StringTable.GetString(13554) & StringProtection.StringTable.GetString(13590) & "doc.docx")
             Assert.Equal(1, CommonFunctions.GetBreakFileFormat(encrypted, ""))
-            IO.File.Delete(s.Path("doc.docx"))
             Dim dec As New frmFileEncrypt With {.ShowType = 3, .FileName = New List(Of String) From {encrypted}}
             dec.Show()
             Ctl(Of TextBox)(dec, "txtPwd").Text = "pw"
             Using New Answers("No")
                 Ctl(Of Button)(dec, "btnOK").PerformClick()
             End Using
-            Assert.Equal(original, IO.File.ReadAllBytes(s.Path("doc.docx")))
+            Assert.Equal(original, IO.File.ReadAllBytes(s.Path("in" & StringProtection.StringTable.GetString(13554) & "doc.docx")))
         End Using
     End Sub
 
@@ -285,19 +287,22 @@ Public Class GeneratedTests
     <Fact>
     Public Sub FileEncryptionHiddenNameWrongPasswordAndTakenName()
         Using s As New Session()
-            Dim f As String = s.Path("note.txt"), enc As String = "", dec As String = ""
+            IO.Directory.CreateDirectory(s.Path("in"))
+            Dim f As String = s.Path("in/note.txt"), enc As String = "", dec As String = ""
             IO.File.WriteAllText(f, "hello")
             Assert.Equal(0, CommonFunctions.GetBreakFileFormat(f, ""))
             Assert.True(CommonFunctions.FileConverToBreakFormat(f, "pw", True, False, enc))
             Assert.Equal(2, CommonFunctions.GetBreakFileFormat(enc, ""))
             Assert.DoesNotContain("note", enc)
+            Assert.Equal(s.Folder, IO.Path.GetDirectoryName(enc))
             Assert.ThrowsAny(Of Exception)(Sub() CommonFunctions.BreakFileConverToNewFormat(enc, "wrong", False, ""))
-            Assert.Equal(3, IO.Directory.GetFiles(s.Folder).Length)
+            Assert.Equal(2, IO.Directory.GetFiles(s.Folder).Length)
+            IO.File.WriteAllText(s.Path("note.txt"), "old")
             Using New Answers("No")
                 Assert.True(CommonFunctions.BreakFileConverToNewFormat(enc, "pw", False, dec))
             End Using
             Assert.StartsWith("note", IO.Path.GetFileName(dec))
-            Assert.NotEqual(f, dec)
+            Assert.NotEqual(s.Path("note.txt"), dec)
             Assert.Equal("hello", IO.File.ReadAllText(dec))
         End Using
     End Sub

@@ -63,12 +63,15 @@ Public Class StartTests
         End Using
     End Sub
 
-    ''' <summary>S4: a built-in tab's box in the Word-tabs menu stores the tab settings and refreshes that tab.</summary>
+    ''' <summary>S4: the built-in tabs go by Word's ids; a tab's box in the Word-tabs menu stores the tab settings and refreshes that tab.</summary>
     <Fact>
     Public Sub BuiltInTabChoiceIsStoredAndItsTabRefreshed()
         Using s As New Session()
             Dim menu As XElement = s.Host.Content("dmnuDisplay")
             Dim box As XElement = menu.Elements().First()
+            ' Word's own ids: its built-in tabs in the ribbon XML and in the menu.
+            Assert.Equal({"TabInsert", "TabReviewWord"}, s.Host.Xml.Descendants().Select(Function(e) CStr(e.Attribute("idMso"))).Where(Function(x) x IsNot Nothing))
+            Assert.Equal("TabInsert", CStr(box.Attribute("tag")))
             s.Host.ClickIn(menu, CStr(box.Attribute("id")), False)
             Assert.Contains(CStr(box.Attribute("tag")), s.Host.UI.Invalidated)
             Dim stored As String = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\melvavan", "", ""))
