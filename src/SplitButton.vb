@@ -13,9 +13,11 @@ Namespace Global.SplitButton
         Private Const SplitWidth As Integer = 18
 
         Public Event ButtonClick As EventHandler
+        Private splitDown As Boolean
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
-            If ContextMenuStrip IsNot Nothing AndAlso e.Button = MouseButtons.Left AndAlso e.X >= Width - SplitWidth Then
+            splitDown = ContextMenuStrip IsNot Nothing AndAlso e.Button = MouseButtons.Left AndAlso e.X >= Width - SplitWidth
+            If splitDown Then
                 ContextMenuStrip.Show(Me, New Point(0, Height))
             Else
                 MyBase.OnMouseDown(e)
@@ -24,7 +26,9 @@ Namespace Global.SplitButton
 
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
             MyBase.OnClick(e)
-            RaiseEvent ButtonClick(Me, e)
+            ' The click that ends on the split part only dropped the menu down.
+            If Not splitDown Then RaiseEvent ButtonClick(Me, e)
+            splitDown = False
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)

@@ -69,6 +69,8 @@ Public Class HostForm
 
     Private Sub Refresh2()
         Dim selected As Integer = tabs.SelectedIndex
+        ' The ribbon stays scrolled where the user left it.
+        Dim scrolled As Point = If(tabs.SelectedTab Is Nothing, Point.Empty, CType(tabs.SelectedTab.Controls(0), ScrollableControl).AutoScrollPosition)
         tabs.TabPages.Clear()
         For Each tab As XElement In host.Xml.Descendants(RibbonHost.CustomUI + "tab")
             Dim e As XElement = tab
@@ -84,6 +86,7 @@ Public Class HostForm
             tabs.TabPages.Add(page)
         Next
         If selected >= 0 AndAlso selected < tabs.TabPages.Count Then tabs.SelectedIndex = selected
+        If tabs.SelectedTab IsNot Nothing Then CType(tabs.SelectedTab.Controls(0), ScrollableControl).AutoScrollPosition = New Point(-scrolled.X, -scrolled.Y)
         docs.Items.Clear()
         For Each d As Word.Document In app.Documents
             docs.Items.Add(d.FullName)
