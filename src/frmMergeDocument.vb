@@ -248,9 +248,9 @@ Public Class frmMergeDocument
 
     ' 点击合并文档
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        ' OK stays disabled until bwk1_RunWorkerCompleted re-enables it (at once when no file is listed), which keeps
-        ' RunWorkerAsync from being called while the worker is still busy; a second call would
-        ' throw InvalidOperationException.
+        ' OK stays disabled until bwk1_RunWorkerCompleted re-enables it (or at once when no file is
+        ' listed), which keeps RunWorkerAsync from being called while the worker is still busy; a
+        ' second call would throw InvalidOperationException.
         Me.btnOK.Enabled = False
         Me.mMemberCollection.Clear()
         For Each cltItem As ListViewItem In Me.lvFiles.Items

@@ -29,8 +29,9 @@ Partial Public Class pridetoRibbon
 
     ''' <summary>
     ''' Builds the menu as a RibbonX string: each element child of the path type stored under
-    ''' control.Tag (none yet gives an empty menu) that has content becomes one button, using the element name as its id and its DisplayName
-    ''' attribute as its label, so that attribute must be present on every listed element.
+    ''' control.Tag (none yet gives an empty menu) that has content becomes one button, using the
+    ''' element name as its id and its DisplayName attribute as its label, so that attribute must be
+    ''' present on every listed element.
     ''' </summary>
     Public Function dmCustomFile1_getContent(ByVal control As Office.IRibbonControl) As String 'getContent="dmCustomFile1_getContent"
         Dim strTmp As String
