@@ -281,6 +281,7 @@ Public Class FileTests
         File.Delete(SlotStore)
         Using s As New Session("text")
             Assert.Empty(s.Host.Content("menuCustomFile1").Elements())
+            Directory.CreateDirectory(Path.GetDirectoryName(SlotStore))
             Dim entry As New XElement("MyFilePathType11", New XAttribute("DisplayName", "Report"), New XAttribute("PerOpenAll", False), New XAttribute("Attribute", 0), s.Path("doc.docx"))
             Call New XDocument(New XElement("QuickStart", New XElement("MySaveFilesPathType", New XElement("MyFilePathType1", New XAttribute("TagName", "路径类别1"), entry)))).Save(SlotStore)
             Dim menu As XElement = s.Host.Content("menuCustomFile1")
