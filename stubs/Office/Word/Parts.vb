@@ -21,13 +21,9 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Partial Public Class Sections
-        Inherits WordList(Of Section)
-        Private ReadOnly doc As Document
-        Private ReadOnly within As Range
-
+        Inherits DocumentList(Of Section)
         Friend Sub New(ByVal d As Document, ByVal r As Range)
-            doc = d
-            within = r
+            MyBase.New(d, r)
         End Sub
 
         ''' <summary>Sections end at section breaks (Chr(12) marked as one) and at the end of the text.</summary>
@@ -239,13 +235,9 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Partial Public Class Bookmarks
-        Inherits WordList(Of Bookmark)
-        Private ReadOnly doc As Document
-        Private ReadOnly within As Range
-
+        Inherits DocumentList(Of Bookmark)
         Friend Sub New(ByVal d As Document, ByVal r As Range)
-            doc = d
-            within = r
+            MyBase.New(d, r)
         End Sub
 
         Public Property DefaultSorting As Integer
@@ -331,19 +323,13 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Partial Public Class Hyperlinks
-        Inherits WordList(Of Hyperlink)
-        Private ReadOnly doc As Document
-        Private ReadOnly within As Range
-
+        Inherits DocumentList(Of Hyperlink)
         Friend Sub New(ByVal d As Document, ByVal r As Range)
-            doc = d
-            within = r
+            MyBase.New(d, r)
         End Sub
 
         Friend Overrides Function Items() As IList(Of Hyperlink)
-            Dim all As IEnumerable(Of Hyperlink) = doc.HyperlinkList.OrderBy(Function(h) h.Range.Start)
-            If within Is Nothing Then Return all.ToList()
-            Return all.Where(Function(h) h.Range.End > within.Start AndAlso h.Range.Start < Math.Max(within.End, within.Start + 1)).ToList()
+            Return Overlapping(doc.HyperlinkList.OrderBy(Function(h) h.Range.Start), Function(h) h.Range)
         End Function
 
         Public Function Add(ByVal Anchor As Object, Optional ByVal Address As Object = Nothing, Optional ByVal SubAddress As Object = Nothing, Optional ByVal ScreenTip As Object = Nothing, Optional ByVal TextToDisplay As Object = Nothing, Optional ByVal Target As Object = Nothing) As Hyperlink

@@ -706,6 +706,24 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
     End Class
 
+    ''' <summary>A collection of a document's parts: all of them, or those of the range within.</summary>
+    Public MustInherit Class DocumentList(Of T)
+        Inherits WordList(Of T)
+        Friend ReadOnly doc As Document
+        Friend ReadOnly within As Range
+
+        Friend Sub New(ByVal d As Document, ByVal r As Range)
+            doc = d
+            within = r
+        End Sub
+
+        ''' <summary>The parts whose range overlaps within; a collapsed within takes the part it stands in.</summary>
+        Friend Function Overlapping(ByVal all As IEnumerable(Of T), ByVal span As Func(Of T, Range)) As IList(Of T)
+            If within Is Nothing Then Return all.ToList()
+            Return all.Where(Function(x) span(x).End > within.Start AndAlso span(x).Start < Math.Max(within.End, within.Start + 1)).ToList()
+        End Function
+    End Class
+
     Partial Public Class Paragraphs
         Inherits SpanList(Of Paragraph)
         Friend Sub New(ByVal story As Story, ByVal start As Integer, ByVal [end] As Integer)

@@ -4,20 +4,14 @@
 Namespace Microsoft.Office.Interop.Word
 
     Partial Public Class Tables
-        Inherits WordList(Of Table)
-        Private ReadOnly doc As Document
-        Private ReadOnly within As Range
-
+        Inherits DocumentList(Of Table)
         Friend Sub New(ByVal d As Document, ByVal r As Range)
-            doc = d
-            within = r
+            MyBase.New(d, r)
         End Sub
 
         Friend Overrides Function Items() As IList(Of Table)
             doc.TableList.RemoveAll(Function(t) t.Range.End <= t.Range.Start)
-            Dim all As IEnumerable(Of Table) = doc.TableList.OrderBy(Function(t) t.Range.Start)
-            If within Is Nothing Then Return all.ToList()
-            Return all.Where(Function(t) t.Range.End > within.Start AndAlso t.Range.Start < Math.Max(within.End, within.Start + 1)).ToList()
+            Return Overlapping(doc.TableList.OrderBy(Function(t) t.Range.Start), Function(t) t.Range)
         End Function
 
         Friend Function TableAt(ByVal p As Integer) As Table
