@@ -6,8 +6,9 @@ Imports Word = Microsoft.Office.Interop.Word
 ''' <summary>F1-F18: files and windows, run from the ribbon on documents saved in a fresh folder.</summary>
 Public Class FileTests
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
-        Return Answers.All(f).OfType(Of T)().First(Function(c) c.Name = name)
+    ''' <summary>The text of a file as Word opens it afresh, without the final paragraph mark.</summary>
+    Private Shared Function OnDisk(ByVal file As String) As String
+        Return New Word.Application().Documents.Open(file).Content.Text.TrimEnd(ChrW(13))
     End Function
 
     ''' <summary>Clicks a button of a form once the answering timer is free, so the dialogs it opens are answered too.</summary>
@@ -36,7 +37,7 @@ Public Class FileTests
         Using s As New Session("old")
             s.Doc.Content.Text = "new"
             s.Host.Click("btnFileSave")
-            Assert.Equal("new", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
+            Assert.Equal("new", OnDisk(s.Path("doc.docx")))
             s.App.Documents.Add()
             s.Host.Click("btnFileSave")
             Core.FileDialog.Answers.Enqueue(s.Path("saved as.docx"))
@@ -55,7 +56,7 @@ Public Class FileTests
             s.Host.Click("_39612")
             Assert.Equal(0, s.App.Windows.Count)
             Assert.True(s.App.HasQuit)
-            Assert.Equal("kept", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
+            Assert.Equal("kept", OnDisk(s.Path("doc.docx")))
         End Using
     End Sub
 
@@ -68,7 +69,7 @@ Public Class FileTests
             s.Host.Click("_39794")
             Assert.Equal(0, s.App.Windows.Count)
             Assert.False(s.App.HasQuit)
-            Assert.Equal("one", New Word.Application().Documents.Open(s.Path("doc.docx")).Content.Text.TrimEnd(ChrW(13)))
+            Assert.Equal("one", OnDisk(s.Path("doc.docx")))
         End Using
     End Sub
 
@@ -156,7 +157,7 @@ Public Class FileTests
             End Using
             Assert.False(File.Exists(s.Path("doc.docx")))
             Assert.Equal(s.Folder & "_45506report_45466", s.Doc.FullName)
-            Assert.Equal("text", New Word.Application().Documents.Open(s.Doc.FullName).Content.Text.TrimEnd(ChrW(13)))
+            Assert.Equal("text", OnDisk(s.Doc.FullName))
             File.Delete(renamed)
             File.Delete(s.Doc.FullName)
         End Using
@@ -357,7 +358,7 @@ Public Class FileTests
             Core.FileDialog.Answers.Enqueue(s.Path("saved.docx"))
             s.Host.Click("_39612")
             Assert.Equal(0, s.App.Windows.Count)
-            Assert.Equal("draft", New Word.Application().Documents.Open(s.Path("saved.docx")).Content.Text.TrimEnd(ChrW(13)))
+            Assert.Equal("draft", OnDisk(s.Path("saved.docx")))
         End Using
     End Sub
 

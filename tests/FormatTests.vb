@@ -14,10 +14,6 @@ Public Class FormatTests
         Return s.Doc.InlineShapes.AddPicture(file, Range:=s.Doc.Range(at, at))
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
-        Return CType(Answers.All(f).First(Function(c) c.Name = name), T)
-    End Function
-
     ''' <summary>Fills frmSelectionOption: page scope radio, height and width percent, lock; then OK.</summary>
     Private Shared Function ZoomAnswer(ByVal scope As String, ByVal height As Integer, ByVal width As Integer, ByVal lock As Boolean) As Action(Of Form)
         Return Sub(f)

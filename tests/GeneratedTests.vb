@@ -7,10 +7,6 @@ Public Class GeneratedTests
 
     Private Shared ReadOnly LocalData As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
-        Return CType(f.Controls.Find(name, True).Single(), T)
-    End Function
-
     ''' <summary>The newest open form of that type, after its Shown event has run.</summary>
     Private Shared Function Open(Of T As Form)() As T
         Application.DoEvents()

@@ -106,3 +106,11 @@ Public Class Answers
         timer.Dispose()
     End Sub
 End Class
+
+''' <summary>Finds the controls of the add-in's forms by name, for every test class.</summary>
+Public Module FormControls
+    ''' <summary>The control of that name anywhere within f.</summary>
+    Public Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
+        Return CType(Answers.All(f).First(Function(c) c.Name = name), T)
+    End Function
+End Module

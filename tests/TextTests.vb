@@ -9,10 +9,6 @@ Public Class TextTests
         Return Application.OpenForms.OfType(Of T)().Last(Function(f) f.Visible)
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal name As String) As T
-        Return CType(f.Controls.Find(name, True).First(), T)
-    End Function
-
     Private Shared Sub Press(ByVal f As Form, ByVal name As String)
         Ctl(Of Button)(f, name).PerformClick()
     End Sub
@@ -190,21 +186,26 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T14: link addresses holding the find text get the new text; a display text that is the address too.</summary>
-    <Fact>
-    Public Sub HyperlinkAddressesAreReplaced()
+    ''' <summary>
+    ''' T14: link addresses holding the find text get the new text, a display text that is the address
+    ''' too; with no selection in every link, with text selected only in the links in it.
+    ''' </summary>
+    <Theory>
+    <InlineData(0, 0, "C:\new\a.doc")>
+    <InlineData(13, 19, "C:\old\a.doc")>
+    Public Sub HyperlinkAddressesAreReplaced(ByVal start As Integer, ByVal [end] As Integer, ByVal first As String)
         Using s As New Session("C:\old\a.doc Report")
             s.Doc.Hyperlinks.Add(s.Doc.Range(0, 12), "C:\old\a.doc")
             s.Doc.Hyperlinks.Add(s.Doc.Range(13, 19), "C:\old\b.doc")
-            SelectText(s, 0, 0)
+            SelectText(s, start, [end])
             Using New Answers(Fill(Sub(f)
                                        Ctl(Of TextBox)(f, "txtFind").Text = "old"
                                        Ctl(Of TextBox)(f, "txtReplace").Text = "new"
                                    End Sub, "btnOK"), "OK")
                 s.Host.Click("btnRepHyperlink")
             End Using
-            Assert.Equal("C:\new\a.doc Report", s.Text)
-            Assert.Equal({"C:\new\a.doc", "C:\new\b.doc"}, s.Doc.Hyperlinks.Cast(Of Word.Hyperlink)().Select(Function(h) h.Address))
+            Assert.Equal(first & " Report", s.Text)
+            Assert.Equal({first, "C:\new\b.doc"}, s.Doc.Hyperlinks.Cast(Of Word.Hyperlink)().Select(Function(h) h.Address))
         End Using
     End Sub
 
@@ -309,24 +310,6 @@ Public Class TextTests
             SelectText(s, 0, 3)
             s.Host.Click("btnFixedReturn")
             Assert.Equal("a" & vbCr & "b" & ChrW(11) & "c", s.Text)
-        End Using
-    End Sub
-
-    ''' <summary>With text selected, only the links in it are replaced.</summary>
-    <Fact>
-    Public Sub HyperlinkReplaceKeepsToTheSelectedLinks()
-        Using s As New Session("C:\old\a.doc Report")
-            s.Doc.Hyperlinks.Add(s.Doc.Range(0, 12), "C:\old\a.doc")
-            s.Doc.Hyperlinks.Add(s.Doc.Range(13, 19), "C:\old\b.doc")
-            SelectText(s, 13, 19)
-            Using New Answers(Fill(Sub(f)
-                                       Ctl(Of TextBox)(f, "txtFind").Text = "old"
-                                       Ctl(Of TextBox)(f, "txtReplace").Text = "new"
-                                   End Sub, "btnOK"), "OK")
-                s.Host.Click("btnRepHyperlink")
-            End Using
-            Assert.Equal({"C:\old\a.doc", "C:\new\b.doc"}, s.Doc.Hyperlinks.Cast(Of Word.Hyperlink)().Select(Function(h) h.Address))
-            Assert.Equal("C:\old\a.doc Report", s.Text)
         End Using
     End Sub
 
