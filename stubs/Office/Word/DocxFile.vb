@@ -515,6 +515,7 @@ Namespace Microsoft.Office.Interop.Word
 
             Private Shared Function ParaProps(ByVal p As Props) As W.ParagraphProperties
                 Dim ppr As New W.ParagraphProperties()
+                Dim twips As Func(Of String, String) = Function(key) CStr(CInt(CSng(p.GetV(key)) * 20))
                 Dim styleName As String = CStr(p.GetV("P.Style"))
                 If styleName IsNot Nothing Then ppr.ParagraphStyleId = New W.ParagraphStyleId With {.Val = StyleId(styleName)}
                 Dim align As Object = p.GetV("P.Alignment")
@@ -530,15 +531,15 @@ Namespace Microsoft.Office.Interop.Word
                 End If
                 If p.Has("P.SpaceBefore") OrElse p.Has("P.SpaceAfter") OrElse p.Has("P.LineSpacing") Then
                     Dim sp As New W.SpacingBetweenLines()
-                    If p.Has("P.SpaceBefore") Then sp.Before = CStr(CInt(CSng(p.GetV("P.SpaceBefore")) * 20))
-                    If p.Has("P.SpaceAfter") Then sp.After = CStr(CInt(CSng(p.GetV("P.SpaceAfter")) * 20))
+                    If p.Has("P.SpaceBefore") Then sp.Before = twips("P.SpaceBefore")
+                    If p.Has("P.SpaceAfter") Then sp.After = twips("P.SpaceAfter")
                     If p.Has("P.LineSpacing") Then
                         Dim rule As WdLineSpacing = If(p.Has("P.LineSpacingRule"), CType(p.GetV("P.LineSpacingRule"), WdLineSpacing), WdLineSpacing.wdLineSpaceExactly)
                         Select Case rule
                             Case WdLineSpacing.wdLineSpaceAtLeast
-                                sp.Line = CStr(CInt(CSng(p.GetV("P.LineSpacing")) * 20)) : sp.LineRule = W.LineSpacingRuleValues.AtLeast
+                                sp.Line = twips("P.LineSpacing") : sp.LineRule = W.LineSpacingRuleValues.AtLeast
                             Case WdLineSpacing.wdLineSpaceExactly
-                                sp.Line = CStr(CInt(CSng(p.GetV("P.LineSpacing")) * 20)) : sp.LineRule = W.LineSpacingRuleValues.Exact
+                                sp.Line = twips("P.LineSpacing") : sp.LineRule = W.LineSpacingRuleValues.Exact
                             Case Else
                                 sp.Line = CStr(CInt(CSng(p.GetV("P.LineSpacing")) / 12 * 240)) : sp.LineRule = W.LineSpacingRuleValues.Auto
                         End Select
@@ -547,8 +548,8 @@ Namespace Microsoft.Office.Interop.Word
                 End If
                 If p.Has("P.LeftIndent") OrElse p.Has("P.RightIndent") OrElse p.Has("P.FirstLineIndent") Then
                     Dim ind As New W.Indentation()
-                    If p.Has("P.LeftIndent") Then ind.Left = CStr(CInt(CSng(p.GetV("P.LeftIndent")) * 20))
-                    If p.Has("P.RightIndent") Then ind.Right = CStr(CInt(CSng(p.GetV("P.RightIndent")) * 20))
+                    If p.Has("P.LeftIndent") Then ind.Left = twips("P.LeftIndent")
+                    If p.Has("P.RightIndent") Then ind.Right = twips("P.RightIndent")
                     If p.Has("P.FirstLineIndent") Then
                         Dim fl As Single = CSng(p.GetV("P.FirstLineIndent"))
                         If fl >= 0 Then ind.FirstLine = CStr(CInt(fl * 20)) Else ind.Hanging = CStr(CInt(-fl * 20))
