@@ -1549,10 +1549,18 @@ Public Class CommonFunctions
                     End If
                 End Using
                 If deleteOld Then
+                    Dim oldFile As String = filePath
                     If encrypt_filename Then
+                        ' The hidden name gets a number when taken, so no earlier encrypted file is overwritten.
+                        Dim jj As Integer = 0
                         filePath = System.IO.Path.Combine(Path.GetDirectoryName(filePath), StringProtection.StringTable.GetString(13528) + Path.GetExtension(filePath))
+                        Do While My.Computer.FileSystem.FileExists(filePath)
+                            jj += 1
+                            filePath = System.IO.Path.Combine(Path.GetDirectoryName(oldFile), StringProtection.StringTable.GetString(13528) + StringProtection.StringTable.GetString(13796) + jj.ToString + Path.GetExtension(oldFile))
+                        Loop
                     End If
                     My.Computer.FileSystem.MoveFile(TempFilePath, filePath, True)
+                    If filePath <> oldFile Then My.Computer.FileSystem.DeleteFile(oldFile)
                     return_file = filePath
                 Else
                     If newPath.Length = 0 Or Not My.Computer.FileSystem.DirectoryExists(newPath) Then

@@ -12,6 +12,7 @@ Public Class GetFileIcon
            ByRef p2 As SHFILEINFO, ByVal p3 As Integer, _
            ByVal p4 As Integer) _
        As IntPtr
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     Const SHGFI_ICON As Integer = &H100
     Const SHGFI_SMALLICON As Integer = &H1
@@ -92,6 +93,7 @@ Public Class GetFileIcon
 
             SHGetFileInfo(strPath, _
                 SHGFI_ICON, udtFi, iTotal, uFlags)
+            DestroyIcon(udtFi.hIcon)
             Return udtFi.iIcon
         Catch ex As Exception
             ' Nothing becomes 0 for an Integer, so a caught failure looks the same as icon index

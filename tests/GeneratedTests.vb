@@ -278,7 +278,7 @@ Public Class GeneratedTests
     ''' <summary>
     ''' G7 rules: a plain file is format 0; an encrypted name is format 2 and comes back on
     ''' decryption; a wrong password writes nothing; a name already taken gets a numbered one when
-    ''' the user keeps the old file.
+    ''' the user keeps the old file; encrypting in place keeps each file and removes each original.
     ''' </summary>
     <Fact>
     Public Sub FileEncryptionHiddenNameWrongPasswordAndTakenName()
@@ -300,6 +300,16 @@ Public Class GeneratedTests
             Assert.StartsWith("note", IO.Path.GetFileName(dec))
             Assert.NotEqual(s.Path("note.txt"), dec)
             Assert.Equal("hello", IO.File.ReadAllText(dec))
+            ' Encrypting in place under hidden names keeps each file of a folder and removes each original.
+            IO.Directory.CreateDirectory(s.Path("two"))
+            IO.File.WriteAllText(s.Path("two/a.txt"), "a")
+            IO.File.WriteAllText(s.Path("two/b.txt"), "b")
+            Dim encA As String = "", encB As String = ""
+            Assert.True(CommonFunctions.FileConverToBreakFormat(s.Path("two/a.txt"), "pw", True, True, encA))
+            Assert.True(CommonFunctions.FileConverToBreakFormat(s.Path("two/b.txt"), "pw", True, True, encB))
+            Assert.Equal({encA, encB}.OrderBy(Function(n) n), IO.Directory.GetFiles(s.Path("two")).OrderBy(Function(n) n))
+            Assert.True(CommonFunctions.BreakFileConverToNewFormat(encA, "pw", False, dec))
+            Assert.Equal("a", IO.File.ReadAllText(dec))
         End Using
     End Sub
 

@@ -16,7 +16,7 @@ Module CommonModule
     Declare Unicode Sub KeybdEvent Lib "user32.dll" Alias "keybd_event" _
       (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
     Public Declare Function GetWindowRect Lib "user32" Alias "GetWindowRect" _
-      (ByVal hWnd As Long, ByRef lpRect As RECT) As Integer
+      (ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Integer
     ''' <summary>
     ''' Windows virtual-key code for the Control key, passed as bVk to KeybdEvent.
     ''' </summary>
