@@ -65,12 +65,12 @@ Public Class CommonFunctions
 
     '激活窗口 
     Private Declare Function ShowWindowAsync Lib "user32" _
-    (ByVal hwnd As IntPtr, ByVal nCmdShow As Long) As Long
+    (ByVal hwnd As IntPtr, ByVal nCmdShow As Integer) As Integer
     '设置激活于程序前 
     Private Declare Function SetForegroundWindow Lib "user32" _
     (ByVal hwnd As IntPtr) As Long
     '获取窗口文本 
-    Public Declare Function GetWindowText Lib "user32.dll" Alias "GetWindowTextA" (ByVal hWnd As IntPtr, ByVal prmstrString As String, ByVal nMaxCount As Integer) As Long
+    Public Declare Function GetWindowText Lib "user32.dll" Alias "GetWindowTextA" (ByVal hWnd As IntPtr, ByVal prmstrString As String, ByVal nMaxCount As Integer) As Integer
 
     Private Shared WithEvents currentTaskPane As Microsoft.Office.Tools.CustomTaskPane
     '关闭文件

@@ -71,7 +71,10 @@ Public Class GetFileIcon
             ' from the constructor.
             SHGetFileInfo(strPath, _
                 SHGFI_ICON, udtFi, iTotal, uFlags)
-            Return Icon.FromHandle(udtFi.hIcon)
+            ' The icon is copied so that the shell's handle can be destroyed here.
+            Dim ico As Icon = CType(Icon.FromHandle(udtFi.hIcon).Clone(), Icon)
+            DestroyIcon(udtFi.hIcon)
+            Return ico
 
         Catch ex As Exception
             Return Nothing
