@@ -73,8 +73,9 @@ Namespace Global.O7LPJMRZREsGpn6F5f
             Dim dialogRect As AddinCommon.CommonModule.RECT
             Dim newLeft As Integer
             Dim newTop As Integer
+            Dim ownerFound As Boolean
 
-            ' When IsSet(164) is True, newLeft and newTop stay 0. The move is skipped, but
+            ' When IsSet(164) is True, ownerFound stays False. The move is skipped, but
             ' the hook is still removed below.
             If StringProtection.StringTable.IsSet(164) = False Then
                 If nCode <> HCBT_ACTIVATE Then
@@ -83,7 +84,7 @@ Namespace Global.O7LPJMRZREsGpn6F5f
                     Exit Function
                 End If
 
-                Call GetWindowRect(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), ownerRect)
+                ownerFound = GetWindowRect(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), ownerRect) <> 0
 
                 Call GetWindowRect(wParam, dialogRect)
 
@@ -94,9 +95,9 @@ Namespace Global.O7LPJMRZREsGpn6F5f
                 newTop = CInt(ownerRect.Top + (ownerRect.Bottom - ownerRect.Top) / 2 - (dialogRect.Bottom - dialogRect.Top) / 2)
             End If
 
-            ' A zero or negative result leaves the dialog where the system put it. This covers the
-            ' case where the Word window was not found.
-            If newLeft > 0 And newTop > 0 Then
+            ' When the Word window was not found, the dialog stays where the system put it. A
+            ' negative position is kept, for a Word window on a monitor left of or above the primary.
+            If ownerFound Then
                 Call SetWindowPos(wParam, 0, newLeft, newTop, 0, 0, &H15)
             End If
             ' Unhooking after the first activation means only the dialog opened by the caller is
