@@ -95,7 +95,7 @@ Public Class frmRemove
                 If Me.ckbTextEffect.Checked = True Then blnRnS = True
             Case Microsoft.Office.Core.MsoShapeType.msoPicture
                 If Me.ckbImage.Checked = True Then blnRnS = True
-            Case Microsoft.Office.Core.MsoShapeType.msoFormControl
+            Case Microsoft.Office.Core.MsoShapeType.msoFormControl, Microsoft.Office.Core.MsoShapeType.msoOLEControlObject
                 If Me.ckbControl.Checked = True Then blnRnS = True
             Case Microsoft.Office.Core.MsoShapeType.msoSmartArt
                 If Me.ckbSmartArt.Checked = True Then blnRnS = True

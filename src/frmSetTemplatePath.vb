@@ -45,8 +45,8 @@ Public Class frmSetTemplatePath
 
         End If
         If My.Computer.FileSystem.DirectoryExists(txtGroupPath.Text.Trim) = True Then
-            ' Written under the machine hive with the same value name used for the personal path.
-            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Office\" & wdTemp.Version & "\Word\Options\Paths", "User Templates", txtGroupPath.Text.Trim)
+            ' Written beside the personal path, as Word's workgroup templates path.
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\" & wdTemp.Version & "\Word\Options\Paths", "Workgroup Templates", txtGroupPath.Text.Trim)
         Else
             If txtGroupPath.Text.Trim <> "" Then
                 blhasErr = True

@@ -24,9 +24,9 @@ Public Class frmSplitDoc
     ''' the last chunk ends at page 23.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' Any failing Word call is skipped and execution carries on with the next statement, so a
-        ' bad chunk does not stop the loop.
-        On Error Resume Next
+        ' A failing Word call stops the split at Failed, which reports it; files already written
+        ' stay.
+        On Error GoTo Failed
         Dim strOldDocName As String = "拆分文档"
         Dim rngNext As Range
         Dim intx As Integer = 0
@@ -146,6 +146,11 @@ Public Class frmSplitDoc
             doc.FollowHyperlink(strPath)
         End If
         Me.Close()
+        Exit Sub
+Failed:
+        App.DisplayAlerts = WdAlertLevel.wdAlertsAll
+        App.ScreenUpdating = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
     End Sub
 
 End Class

@@ -102,7 +102,11 @@ Public Class frmSplitPage
                                 ' which ends the loop in the outer Catch; documents already made
                                 ' for earlier segments stay open.
                                 wdrng = doc.ActiveWindow.Selection.GoTo(What:=Microsoft.Office.Interop.Word.WdGoToItem.wdGoToPage, Which:=Microsoft.Office.Interop.Word.WdGoToDirection.wdGoToNext, Name:=(Integer.Parse(substrs(1)) + 1).ToString())
-                                If (wdrng_start.Start < wdrng.Start) Then
+                                If Integer.Parse(substrs(1)) >= pagenum Then
+                                    ' There is no page after the last one, so the jump lands on the
+                                    ' last page's start; the copy runs to the end of the story.
+                                    wdrng_copy = doc.Range(wdrng_start.Start, doc.Content.End - 1)
+                                ElseIf (wdrng_start.Start < wdrng.Start) Then
                                     wdrng_copy = doc.Range(wdrng_start.Start, wdrng.Start - 1)
                                 Else
                                     ' Used when the second jump did not land past the first. The

@@ -176,32 +176,48 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F12: the document is split into files of N pages each.</summary>
+    ''' <summary>F12: the document is split into files of N pages each; a folder that cannot be written to is reported, not answered with success.</summary>
     <Fact>
     Public Sub SplitEveryNPagesWritesOneFilePerChunk()
-        Using s As New Session("p1" & ChrW(12) & "p2" & ChrW(12) & "p3"), a As New Answers(New Action(Of Form)(Sub(f)
-                                                                                                                   Ctl(Of TextBox)(f, "txtPath").Text = s.Folder
-                                                                                                                   Ctl(Of NumericUpDown)(f, "nudPageCount").Value = 2
-                                                                                                                   Press(f, "btnOK")
-                                                                                                               End Sub), "No")
-            s.Host.Click("btnSplitPageSave")
-            ' The chunks' text cannot be right here: GetPageRange extends each page by a hidden bookmark name.
+        Dim folder As String = Nothing
+        Dim split As Form = Nothing
+        Dim fill As New Action(Of Form)(Sub(f)
+                                            split = f
+                                            Ctl(Of TextBox)(f, "txtPath").Text = folder
+                                            Ctl(Of NumericUpDown)(f, "nudPageCount").Value = 2
+                                            Press(f, "btnOK")
+                                        End Sub)
+        Using s As New Session("p1" & ChrW(12) & "p2" & ChrW(12) & "p3")
+            ' The chunks' text cannot be right here: GetPageRange extends each page by a hidden bookmark name, given here to the whole text.
+            s.Doc.Bookmarks.Add("_274", s.Doc.Content)
+            folder = s.Folder
+            Using a As New Answers(fill, "No")
+                s.Host.Click("btnSplitPageSave")
+            End Using
             Assert.Equal({"doc.docx", "doc第 1 页.docx", "doc第 2 页.docx"}, Directory.GetFiles(s.Folder).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x).ToArray())
+            folder = s.Path("missing")
+            Using a As New Answers(fill, New Action(Of Form)(Sub(f)
+                                                                 f.Close()
+                                                                 split.BeginInvoke(New Action(AddressOf split.Close))
+                                                             End Sub))
+                s.Host.Click("btnSplitPageSave")
+                ' A message with its OK button, not the Yes/No question that follows a split done.
+                Assert.EndsWith(": OK", a.Shown(1))
+            End Using
         End Using
     End Sub
 
-    ''' <summary>F13: the pages typed in the box are copied into new documents.</summary>
+    ''' <summary>F13: the pages typed in the box, the last page too, are copied into new documents.</summary>
     <Fact>
     Public Sub CopyChosenPagesIntoNewDocuments()
         Using s As New Session("p1" & ChrW(12) & "p2" & ChrW(12) & "p3")
             s.Host.Click("btnSplitAnyPage")
             Dim f As Form = Application.OpenForms.OfType(Of melvavan.frmSplitPage)().Single()
             Ctl(Of RadioButton)(f, "rbtnSplitPageNum").Checked = True
-            Ctl(Of TextBox)(f, "txtPageNum").Text = "2,1-2"
+            Ctl(Of TextBox)(f, "txtPageNum").Text = "2,1-2,3,2-3"
             Ctl(Of Button)(f, "btnOK").PerformClick()
-            Assert.Equal(3, s.App.Documents.Count)
-            Assert.Equal("p2", s.App.Documents(2).Content.Text.TrimEnd(ChrW(13)))
-            Assert.Equal("p1" & ChrW(12) & "p2", s.Text)
+            Assert.Equal({"p2", "p1" & ChrW(12) & "p2", "p3", "p2" & ChrW(12) & "p3"}, s.App.Documents.Cast(Of Word.Document)().Skip(1).Select(Function(d) d.Content.Text.TrimEnd(ChrW(13))))
+            Assert.Equal("p2" & ChrW(12) & "p3", s.Text)
             f.Close()
         End Using
     End Sub
@@ -312,17 +328,20 @@ Public Class FileTests
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(key, False)
     End Sub
 
-    ''' <summary>F17: the personal template folder chosen is stored as Word's user templates path.</summary>
+    ''' <summary>F17: the personal and shared template folders chosen are stored as Word's user and workgroup templates paths.</summary>
     <Fact>
     Public Sub TemplateFolderIsStoredForWord()
         Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\16.0\Word\Options\Paths"
         Using s As New Session("text"), a As New Answers(New Action(Of Form)(Sub(f)
                                                                                   Core.FileDialog.Answers.Enqueue(s.Folder)
                                                                                   Ctl(Of Button)(f, "btnPath1").PerformClick()
+                                                                                  Core.FileDialog.Answers.Enqueue(s.Folder)
+                                                                                  Ctl(Of Button)(f, "btnPath2").PerformClick()
                                                                                   Press(f, "btnOK")
                                                                               End Sub))
             s.Host.Click("btnSetTemplatePath")
             Assert.Equal(s.Folder, Microsoft.Win32.Registry.GetValue(key, "User Templates", ""))
+            Assert.Equal(s.Folder, Microsoft.Win32.Registry.GetValue(key, "Workgroup Templates", ""))
         End Using
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Office\16.0\Word\Options\Paths", False)
     End Sub

@@ -215,10 +215,12 @@ Public Class TextTests
         Using s As New Session("ab")
             s.Doc.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, 0, 0, 50, 50, s.Doc.Range(0, 0))
             s.Doc.Shapes.AddShape(1, 0, 0, 50, 50, s.Doc.Range(0, 0))
+            s.Doc.Shapes.AddOLEControl("Forms.CommandButton.1", 0, 0, 50, 50, s.Doc.Range(0, 0))
             s.Doc.Hyperlinks.Add(s.Doc.Range(0, 1), "http://a")
             s.Host.Click("btnRemoveObjectDialog")
             Dim f As frmRemove = Open(Of frmRemove)()
             Ctl(Of CheckBox)(f, "ckbHyperLink").Checked = True
+            Ctl(Of CheckBox)(f, "ckbControl").Checked = True
             Press(f, "btnOK")
             Assert.Equal(Microsoft.Office.Core.MsoShapeType.msoAutoShape, s.Doc.Shapes.Cast(Of Word.Shape)().Single().Type)
             Assert.Equal(0, s.Doc.Hyperlinks.Count)

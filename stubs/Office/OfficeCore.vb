@@ -64,6 +64,7 @@ Namespace Microsoft.Office.Core
         msoAutoShape = 1
         msoEmbeddedOLEObject = 7
         msoFormControl = 8
+        msoOLEControlObject = 12
         msoLinkedOLEObject = 10
         msoPicture = 13
         msoTextEffect = 15

@@ -169,6 +169,10 @@ Namespace Microsoft.Office.Interop.Word
             Return Added(MsoShapeType.msoAutoShape, Left, Top, Width, Height, Anchor)
         End Function
 
+        Public Function AddOLEControl(Optional ByVal ClassType As Object = Nothing, Optional ByVal Left As Object = Nothing, Optional ByVal Top As Object = Nothing, Optional ByVal Width As Object = Nothing, Optional ByVal Height As Object = Nothing, Optional ByVal Anchor As Object = Nothing) As Shape
+            Return Added(MsoShapeType.msoOLEControlObject, CSng(If(Left, 0)), CSng(If(Top, 0)), CSng(If(Width, 100)), CSng(If(Height, 100)), Anchor)
+        End Function
+
         Public Function AddLine(ByVal BeginX As Single, ByVal BeginY As Single, ByVal EndX As Single, ByVal EndY As Single, Optional ByVal Anchor As Object = Nothing) As Shape
             Return Added(MsoShapeType.msoAutoShape, BeginX, BeginY, EndX - BeginX, EndY - BeginY, Anchor)
         End Function
