@@ -305,7 +305,7 @@ Public Class frmAutoPageNums
 
         Dim result As Integer = fontDlg.ShowDialog
 
-        If result <> 0 Then
+        If result = System.Windows.Forms.DialogResult.OK Then
             With fontDlg.Font
 
                 ' The same face name goes into the general, East Asian and ASCII name slots, so

@@ -11,7 +11,7 @@ Public Class frmSplitDoc
     Private Sub btnSavePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSavePath.Click
         Me.fbdDialog.ShowDialog()
         Me.txtPath.Text = Me.fbdDialog.SelectedPath
-        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\ImagePRIDETOWord", "SplitSavePath", Me.txtPath.Text)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Microsoft\ImagePRIDETOWord", "SplitSavePath", Me.txtPath.Text)
     End Sub
 
     Private Sub ckbAuto_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ckbAuto.CheckedChanged

@@ -220,10 +220,12 @@ Public Class frmSplitPage
                             ' Integer.Parse throws for an empty or non-numeric segment, e.g. from
                             ' "1,,2". The outer Catch then shows the message and stops the loop.
                             wdrng = doc.ActiveWindow.Selection.GoTo(What:=Microsoft.Office.Interop.Word.WdGoToItem.wdGoToPage, Which:=Microsoft.Office.Interop.Word.WdGoToDirection.wdGoToNext, Name:=(Integer.Parse(s) + 1).ToString())
-                            ' Same end rule as the range case: stop one character short of the
-                            ' next page when it lies further on, else use the end of the range
-                            ' returned for it.
-                            If (wdrng_start.Start < wdrng.Start) Then
+                            ' Same end rule as the range case: the last page runs to the end of
+                            ' the story; else stop one character short of the next page when it
+                            ' lies further on, else use the end of the range returned for it.
+                            If Integer.Parse(s) >= pagenum Then
+                                wdrng_copy = doc.Range(wdrng_start.Start, doc.Content.End - 1)
+                            ElseIf (wdrng_start.Start < wdrng.Start) Then
                                 wdrng_copy = doc.Range(wdrng_start.Start, wdrng.Start - 1)
                             Else
                                 wdrng_copy = doc.Range(wdrng_start.Start, wdrng.End)

@@ -240,13 +240,18 @@ Public Class FormatTests
 
     ''' <summary>
     ''' P11: six pages, first page unnumbered, sections ending at pages 2 and 4: four sections, the last
-    ''' three numbered from 1 in their chosen styles; clearing removes the breaks again.
+    ''' three numbered from 1 in their chosen styles, in the footer font kept when the font dialog is cancelled;
+    ''' clearing removes the breaks again.
     ''' </summary>
     <Fact>
     Public Sub PageNumbersBySectionAndClearing()
         Using s As New Session(String.Join(ChrW(12), {"p1", "p2", "p3", "p4", "p5", "p6"}))
+            s.Doc.Sections(1).Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Range.Font.Name = "Courier New"
             s.Host.Click("btnPageNums")
             Dim f As Form = Application.OpenForms.OfType(Of frmAutoPageNums)().Single()
+            Using New Answers("Cancel")
+                Ctl(Of Button)(f, "btnFont").PerformClick()
+            End Using
             Ctl(Of CheckBox)(f, "chbNotNumsFirst").Checked = True
             Ctl(Of NumericUpDown)(f, "nudEnd1").Value = 2
             Ctl(Of NumericUpDown)(f, "nudEnd2").Value = 4
@@ -261,6 +266,7 @@ Public Class FormatTests
             Assert.Equal({"wdPageNumberStyleArabic", "wdPageNumberStyleUppercaseRoman", "wdPageNumberStyleArabic"}, numbers.Skip(1).Select(Function(n) n.NumberStyle.ToString()))
             Assert.All(numbers.Skip(1), Sub(n) Assert.True(n.RestartNumberingAtSection AndAlso n.StartingNumber = 1))
             Assert.Equal(Word.WdSectionStart.wdSectionContinuous, s.Doc.Sections(2).PageSetup.SectionStart)
+            Assert.Equal("Courier New", s.Doc.Sections(2).Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Range.Font.Name)
 
             s.Host.Click("btnPageNums")
             f = Application.OpenForms.OfType(Of frmAutoPageNums)().Single()
