@@ -219,6 +219,7 @@ Public Class frmMeetingLabel
                 Next
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         Finally
             appSettings.Options.UseCharacterUnit = True
             aDoc.ActiveWindow.Activate()

@@ -112,6 +112,7 @@ Public Class frmMergeDocument
         ' stores that text as the page count and shows it in the tooltip.
         Dim nPageCount As Integer
         Dim file As DotMaysWind.Office.IOfficeFile = Nothing
+        Dim doc As Word.Document = Nothing
         Try
 
             file = DotMaysWind.Office.OfficeFileFactory.CreateOfficeFile(filePath)
@@ -129,9 +130,9 @@ Public Class frmMergeDocument
             ' In the fallback, the file is opened read-only and hidden in the shared Word
             ' instance, its built-in page property is parsed, and the document is closed without
             ' saving.
-            Dim doc As Word.Document = mApp.Documents.Open(filePath, ReadOnly:=True, Visible:=False)
-            ' Integer.Parse throws if the property value isn't numeric; that lands in the Catch
-            ' and yields "errormsg".
+            doc = mApp.Documents.Open(filePath, ReadOnly:=True, Visible:=False)
+            ' Integer.Parse throws if the property value isn't numeric; that lands in the Catch,
+            ' which closes the document, turns updating back on and yields "errormsg".
             Dim nPages As Integer = Integer.Parse(doc.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages).Value)
             doc.Close(False)
 
@@ -139,6 +140,8 @@ Public Class frmMergeDocument
             Return nPages.ToString
 
         Catch ex As Exception
+            If doc IsNot Nothing Then doc.Close(False)
+            mApp.ScreenUpdating = True
             Return "errormsg"
         End Try
     End Function
