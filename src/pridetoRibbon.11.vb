@@ -137,8 +137,8 @@ Partial Public Class pridetoRibbon
 
             With Globals.ThisAddIn.Application.UndoRecord
 
-                ' count is the page total read once from the built-in Pages property, before any
-                ' deletion; every bound check below uses this original total.
+                ' count is the page total read from the built-in Pages property; the typed-page
+                ' loop reads it again before each item, since every deletion changes it.
                 Dim count As Integer = Integer.Parse(CallByName(Globals.ThisAddIn.Application.ActiveDocument.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages), StringProtection.StringTable.GetString(51542), CallType.Get))
 
                 '获取页码
@@ -160,6 +160,7 @@ Partial Public Class pridetoRibbon
                         ' ascending order.
                         For a = strs.Length - 1 To 0 Step -1
                             delpos = strs(a) '使用循环将集合中的每一项赋值给全局每页
+                            count = Integer.Parse(CallByName(Globals.ThisAddIn.Application.ActiveDocument.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages), StringProtection.StringTable.GetString(51542), CallType.Get))
                             If delpos.IndexOf(StringProtection.StringTable.GetString(51624)) >= 0 Then '包含 “-”（链接符）的情况下
                                 Dim str2 As String() = delpos.Split("-") '按“-”分割前后数字
                                 Dim str_start As String = str2(0) '第一个值
