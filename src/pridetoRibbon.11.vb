@@ -153,11 +153,11 @@ Partial Public Class pridetoRibbon
                         delpos = StrConv(delpos, VbStrConv.Narrow)
 
                         Dim strs As String() = delpos.Split(",") '将输入字符串，按逗号分割成集合
+                        Array.Sort(strs, Function(x, y) Val(x).CompareTo(Val(y)))
 
-                        ' Items are handled from last to first, so removing a later page first
-                        ' leaves earlier page numbers unchanged: for "2,5", page 5 goes first and
-                        ' page 2 is still page 2. This holds only when the items are typed in
-                        ' ascending order.
+                        ' The items are sorted by their first page and handled from last to first,
+                        ' so removing a later page first leaves earlier page numbers unchanged:
+                        ' for "5,2", page 5 goes first and page 2 is still page 2.
                         For a = strs.Length - 1 To 0 Step -1
                             delpos = strs(a) '使用循环将集合中的每一项赋值给全局每页
                             count = Integer.Parse(CallByName(Globals.ThisAddIn.Application.ActiveDocument.BuiltInDocumentProperties(Word.WdBuiltInProperty.wdPropertyPages), StringProtection.StringTable.GetString(51542), CallType.Get))
@@ -214,9 +214,9 @@ Partial Public Class pridetoRibbon
                                 End If
                             Else '如果是一次只删除一页的情况
 
-                                ' Integer.Parse is applied to this item below; a non-numeric item,
-                                ' such as the empty one from "3,,5", throws, and that exception is
-                                ' not caught in this method.
+                                ' A non-numeric item, such as the empty one from "3,,5", is
+                                ' skipped, since Integer.Parse below would throw on it.
+                                If Not Integer.TryParse(delpos, 0) Then Continue For
                                 rg = Globals.ThisAddIn.Application.Selection.GoTo(Word.WdGoToItem.wdGoToPage, Word.WdGoToDirection.wdGoToNext, Name:=delpos)
                                 '定位删除行
                                 If Integer.Parse(delpos) < count Then '如果要删除的页码小于最大页码的情况

@@ -127,45 +127,52 @@ Partial Public Class pridetoRibbon
             End Select
 
             ' Screen updating stays off through save, close and reopen, and is turned back on at
-            ' the end of this branch.
+            ' the end of this branch, even when a step throws.
             Globals.ThisAddIn.Application.ScreenUpdating = False
+            Try
+                If NATName <> "" Then
+                    ' ReadOnly is captured before Close, because the same value is reused both as
+                    ' the read-only recommendation for SaveAs2 and as the ReadOnly flag when
+                    ' reopening.
+                    Dim MyReadOnlyValue As Boolean = curDoc.ReadOnly
+                    Dim myNewFileName As String = System.IO.Path.Combine(curDoc.Path, NATName)
 
-            If NATName <> "" Then
-                ' ReadOnly is captured before Close, because the same value is reused both as the
-                ' read-only recommendation for SaveAs2 and as the ReadOnly flag when reopening.
-                Dim MyReadOnlyValue As Boolean = curDoc.ReadOnly
-                Dim myNewFileName As String = System.IO.Path.Combine(curDoc.Path, NATName)
+                    ' Alerts are suppressed only around SaveAs2 and Close so no prompt interrupts
+                    ' the conversion; they are restored immediately after, even when either step
+                    ' throws.
+                    Globals.ThisAddIn.Application.DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
+                    Try
+                        curDoc.SaveAs2(myNewFileName, FileFormat:=mySaveFormat, ReadOnlyRecommended:=MyReadOnlyValue, CompatibilityMode:=14)
+                        curDoc.Close()
+                    Finally
+                        Globals.ThisAddIn.Application.DisplayAlerts = Word.WdAlertLevel.wdAlertsAll
+                    End Try
 
-                ' Alerts are suppressed only around SaveAs2 and Close so no prompt interrupts the
-                ' conversion; they are restored immediately after.
-                Globals.ThisAddIn.Application.DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
-                curDoc.SaveAs2(myNewFileName, FileFormat:=mySaveFormat, ReadOnlyRecommended:=MyReadOnlyValue, CompatibilityMode:=14)
-                curDoc.Close()
-                Globals.ThisAddIn.Application.DisplayAlerts = Word.WdAlertLevel.wdAlertsAll
+                    Globals.ThisAddIn.Application.Documents.Open(myNewFileName, ReadOnly:=MyReadOnlyValue) '開啟新儲存的檔案
+                    ' The name is read back from the reopened active document so the comparison
+                    ' below uses the path as Word reports it.
+                    myNewFileName = Globals.ThisAddIn.Application.ActiveDocument.FullName
 
-                Globals.ThisAddIn.Application.Documents.Open(myNewFileName, ReadOnly:=MyReadOnlyValue) '開啟新儲存的檔案
-                ' The name is read back from the reopened active document so the comparison below
-                ' uses the path as Word reports it.
-                myNewFileName = Globals.ThisAddIn.Application.ActiveDocument.FullName
+                    ' The original is deleted only if it had been saved and its path differs from
+                    ' the new file. It goes to the Recycle Bin, and both paths are then passed to
+                    ' Files_Folder_chk.
+                    If FullPath <> "" And FullPath <> myNewFileName Then
+                        My.Computer.FileSystem.DeleteFile(FullPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
 
-                ' The original is deleted only if it had been saved and its path differs from the
-                ' new file. It goes to the Recycle Bin, and both paths are then passed to
-                ' Files_Folder_chk.
-                If FullPath <> "" And FullPath <> myNewFileName Then
-                    My.Computer.FileSystem.DeleteFile(FullPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
+                        UpdateCustomFile(FullPath, myNewFileName, False)
+                    End If
 
-                    UpdateCustomFile(FullPath, myNewFileName, False)
-                End If
-
-            Else
-                If ErrorCount Then
-                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43478), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Else
-                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43506), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                    If ErrorCount Then
+                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43478), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                    Else
+                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43506), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                    End If
                 End If
-            End If
 
-            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Finally
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+            End Try
             curDoc = Nothing
         Else
             O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43534), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())

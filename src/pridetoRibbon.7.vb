@@ -107,11 +107,14 @@ Partial Public Class pridetoRibbon
                     filePath = filePath & StringProtection.StringTable.GetString(45506) & strFileName
 
                     ' Alerts are switched off only around the save and close, so that neither step
-                    ' raises a prompt.
+                    ' raises a prompt; they come back on even when either step throws.
                     Globals.ThisAddIn.Application.DisplayAlerts = WdAlertLevel.wdAlertsNone
-                    Globals.ThisAddIn.Application.ActiveDocument.SaveAs2(filePath, oWrdFormat, , , , , bReadOnly)
-                    Globals.ThisAddIn.Application.ActiveDocument.Close()
-                    Globals.ThisAddIn.Application.DisplayAlerts = WdAlertLevel.wdAlertsAll
+                    Try
+                        Globals.ThisAddIn.Application.ActiveDocument.SaveAs2(filePath, oWrdFormat, , , , , bReadOnly)
+                        Globals.ThisAddIn.Application.ActiveDocument.Close()
+                    Finally
+                        Globals.ThisAddIn.Application.DisplayAlerts = WdAlertLevel.wdAlertsAll
+                    End Try
                     ' Reopening makes the new file the active document; its FullName is read back
                     ' for the comparison below.
                     Globals.ThisAddIn.Application.Documents.Open(filePath, , bReadOnly)

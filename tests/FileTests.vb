@@ -163,6 +163,20 @@ Public Class FileTests
         End Using
     End Sub
 
+    ''' <summary>F9: a new name that cannot be saved is reported, the file stays and Word's alerts come back on.</summary>
+    <Fact>
+    Public Sub RenameThatCannotSaveTurnsAlertsBackOn()
+        Using s As New Session("text"), a As New Answers(New Action(Of Form)(Sub(f)
+                                                                                   Ctl(Of TextBox)(f, "txtFileName").Text = "a/b"
+                                                                                   Ctl(Of Button)(f, "btnOK").PerformClick()
+                                                                               End Sub), "OK")
+            s.Host.Click("_45370")
+            Assert.Equal(2, a.Shown.Count)
+            Assert.Equal(Word.WdAlertLevel.wdAlertsAll, s.App.DisplayAlerts)
+            Assert.Equal(s.Path("doc.docx"), s.Doc.FullName)
+        End Using
+    End Sub
+
     ''' <summary>F10, F11: unregistered, conversion to the new format and the snapshot stop at their licence checks.</summary>
     <Fact>
     Public Sub SaveAsNewAndSnapshotStopAtTheLicenceCheck()

@@ -254,6 +254,21 @@ Public Class TextTests
         End Using
     End Sub
 
+    ''' <summary>T17: typed pages go whatever their order, the last pages too, and an empty item is skipped.</summary>
+    <Fact>
+    Public Sub TypedPagesAreDeletedInAnyOrder()
+        Dim page As String = vbCr & ChrW(12)
+        Using s As New Session("p1" & page & "p2" & page & "p3" & page & "p4" & page & "p5" & page & "p6" & vbCr), a As New Answers("4,2", "3,4", ",2")
+            s.Host.Click("_51556")
+            Assert.Equal("p1" & page & "p3" & page & "p5" & page & "p6", s.Text)
+            s.Host.Click("_51556")
+            Assert.Equal("p1" & page & "p3", s.Text)
+            s.Host.Click("_51556")
+            Assert.Equal("p1", s.Text)
+            Assert.False(s.App.UndoRecord.IsRecordingCustomRecord)
+        End Using
+    End Sub
+
     ''' <summary>T18, T19: unregistered, the outline sort and the removal of empty headings stop at their licence checks.</summary>
     <Fact>
     Public Sub OutlineSortAndEmptyHeadingsStopAtTheLicenceCheck()
