@@ -259,10 +259,10 @@ Partial Public Class pridetoRibbon
 
 
     Public Sub btnRemoveNumsLine_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        ' Asks for a digit count. Empty input does nothing, and non-numeric input shows a cancel
-        ' message.
+        ' Asks for a digit count. Empty input does nothing, and anything but a whole number of
+        ' digits shows a cancel message.
         Dim txt As String = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredInputBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.BatchDelete), Globals.ThisAddIn.GetMsgTitle(), 3, -1, -1)
-        If IsNumeric(txt) Then
+        If Integer.TryParse(txt, Globalization.NumberStyles.None, Nothing, 0) Then
             Dim oldForward As Boolean
             Dim oldText As String
             Dim oldWildcards As Boolean

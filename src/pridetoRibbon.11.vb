@@ -65,7 +65,7 @@ Partial Public Class pridetoRibbon
                     ' The file is read back with the encoding SaveAs2 wrote it in (code page 936).
                     Dim newstr As String = My.Computer.FileSystem.ReadAllText(newfilepath, System.Text.Encoding.GetEncoding(936))
                     ' Clipboard.SetText throws on an empty string, so an empty document ends in
-                    ' the Catch block with no message shown.
+                    ' the Catch block, which shows the error.
                     Clipboard.SetText(newstr)
 
 
@@ -77,6 +77,7 @@ Partial Public Class pridetoRibbon
                 End With
 
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Finally
                 ' Runs after success or failure, so Word never stays with alerts or screen
                 ' updating switched off.

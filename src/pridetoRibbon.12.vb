@@ -335,7 +335,7 @@ Partial Public Class pridetoRibbon
             Else
                 Dim name As String = query.FirstOrDefault.Name
                 Try
-                    name = name.Substring(17)
+                    name = name.Substring(sNameHead.Length)
                     index = Integer.Parse(name) + 1
                 Catch ex As Exception
                     index = query.Count + 1

@@ -98,9 +98,10 @@ Partial Public Class pridetoRibbon
         Dim doc = Globals.ThisAddIn.Application.Selection
         If doc IsNot Nothing Then
             ' Only the length of the first paragraph of the selection is checked before the form
-            ' opens. The rest of the selection does not affect this test.
+            ' opens: it must hold more than its paragraph mark. The rest of the selection does not
+            ' affect this test.
             Dim count = Globals.ThisAddIn.Application.Selection.Paragraphs.Item(1).Range.Text.Length
-            If count > 0 Then
+            If count > 1 Then
                 Dim frm As frmContentEncrypt = New frmContentEncrypt
                 ' The form receives ShowType 0 here and 1 in the output command. The same property
                 ' tells the two entry points apart.

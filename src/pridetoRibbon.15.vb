@@ -201,6 +201,8 @@ Partial Public Class pridetoRibbon
                 End If
             Catch ex As Exception
                 Return Nothing
+            Finally
+                If varReader2 IsNot Nothing Then varReader2.Close()
             End Try
 
         Else

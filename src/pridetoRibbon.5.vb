@@ -186,8 +186,8 @@ lineEnd:
 #Region "複製上一段編號"
     ''' <summary>
     ''' The form (CommonModule.AutoPasteForm) is created on the first click and reused afterwards. The Finally block resets its
-    ''' progress bar to 0 and shows it modally after the creation attempt, whether or not that
-    ''' attempt threw.
+    ''' progress bar to 0 and shows it modally after the creation attempt, unless that attempt
+    ''' threw and left no form.
     ''' </summary>
     Sub btnSuperPaste_Click(ByVal control As IRibbonControl)
         System.Windows.Forms.Application.DoEvents()
@@ -198,9 +198,11 @@ lineEnd:
         Catch ex As Exception
             O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
         Finally
-            AddinCommon.CommonModule.AutoPasteForm.pgb1.Value = 0
+            If AddinCommon.CommonModule.AutoPasteForm IsNot Nothing Then
+                AddinCommon.CommonModule.AutoPasteForm.pgb1.Value = 0
 
-            AddinCommon.CommonModule.AutoPasteForm.ShowDialog()
+                AddinCommon.CommonModule.AutoPasteForm.ShowDialog()
+            End If
         End Try
     End Sub
 

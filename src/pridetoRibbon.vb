@@ -353,6 +353,7 @@ Partial Public Class pridetoRibbon
     Public Sub btnSetTemplatePath_Click(ByVal control As IRibbonControl)
         Dim frm As New frmSetTemplatePath()
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>
