@@ -36,9 +36,8 @@ Partial Public Class pridetoRibbon
     Public Function dmCustomFile1_getContent(ByVal control As Office.IRibbonControl) As String 'getContent="dmCustomFile1_getContent"
         Dim strTmp As String
         Dim xnP As XmlNode
-        ' The parent is the same group that the click handler invalidates after a delete, and the
-        ' long run of W characters sets a fixed menu width.
-        strTmp = "<menu   parent =""grpoiioUserTool""  sizeString=""WWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWWW"">"
+        ' Office takes a dynamic menu's content only as a menu element in the customUI namespace.
+        strTmp = "<menu xmlns=""http://schemas.microsoft.com/office/2009/07/customui"">"
         xnP = ReadCustomFileNode(customFileTypeGroup, control.Tag, "")
         If xnP Is Nothing Then Return strTmp & "</menu>"
         For Each node As XmlNode In xnP.ChildNodes
@@ -47,7 +46,7 @@ Partial Public Class pridetoRibbon
                 If Not xEle.FirstChild Is Nothing Then
                     ' Each button's tag is the path from the group to its entry, which
                     ' btnCustomFile_Click looks the shortcut up by.
-                    strTmp = strTmp & "<button id=""" & xEle.Name & """ " & "tag=""" & control.Tag & "/" & xEle.Name & """ label = """ & xEle.Attributes(strLabelAttribute).Value & """ onAction=""btnCustomFile_Click""/>"
+                    strTmp = strTmp & "<button id=""" & xEle.Name & """ " & "tag=""" & control.Tag & "/" & xEle.Name & """ label = """ & System.Security.SecurityElement.Escape(xEle.Attributes(strLabelAttribute).Value) & """ onAction=""btnCustomFile_Click""/>"
                 End If
             End If
         Next

@@ -77,9 +77,8 @@ Partial Public Class pridetoRibbon
                 ' 1st.
                 k = Weekday(CDate(CStr(yr) & "/" & Format(i, "") & "/1"))
                 tnum = 3
-                rs = "  "
-                ' With rs holding only spaces, Val returns 0 for every month, so j is 1 and each
-                ' month is written into Tables(1).
+                ' Two digits a month, the table number less one: month i goes into Tables(i).
+                rs = "000102030405060708091011"
                 j = Val(Mid(rs, 2 * (i - 1) + 1, 2)) + 1
                 With .Tables(j)
                     For r = 1 To 31

@@ -94,9 +94,8 @@ Public Class GeneratedTests
     End Sub
 
     ''' <summary>
-    ''' G2: the caption lands in the table's first cell and its first five characters are italic; the
-    ''' table-per-month string is blank, so every month is written into the one table and December's
-    ''' days end over what earlier months left in the cells December does not reach.
+    ''' G2: the caption lands in the first table's first cell and its first five characters are italic;
+    ''' each month's days go by weekday into its own table, December's leaving no earlier month's behind.
     ''' </summary>
     <Fact>
     Public Sub MonthCalendarCaptionInTheTableAndDaysByWeekday()
@@ -108,9 +107,11 @@ Public Class GeneratedTests
             Assert.Equal("2024年", d.Range(0, 5).Text)
             Assert.Equal(-1, d.Range(0, 5).Font.Italic)
             Assert.Equal("日", CellText(t, 3, 1))
-            Assert.Equal({"1", "2", "3", "4", "5", "6", "7"}, Enumerable.Range(1, 7).Select(Function(c) CellText(t, 4, c)))
-            Assert.Equal({"29", "30", "31", "27", "28", "29", "30"}, Enumerable.Range(1, 7).Select(Function(c) CellText(t, 8, c)))
-            Assert.Equal("30", CellText(t, 9, 1))
+            Assert.Equal({"", "1", "2", "3", "4", "5", "6"}, Enumerable.Range(1, 7).Select(Function(c) CellText(t, 4, c)))
+            Dim dec As Word.Table = d.Tables(12)
+            Assert.Equal({"1", "2", "3", "4", "5", "6", "7"}, Enumerable.Range(1, 7).Select(Function(c) CellText(dec, 4, c)))
+            Assert.Equal({"29", "30", "31", "", "", "", ""}, Enumerable.Range(1, 7).Select(Function(c) CellText(dec, 8, c)))
+            Assert.Equal("", CellText(dec, 9, 1))
             Assert.Equal(IO.Path.Combine(LocalData, "繁體行事曆", "行事曆標題行事曆2024.docx"), d.FullName)
             Assert.True(d.Saved)
             IO.File.Delete(d.FullName)

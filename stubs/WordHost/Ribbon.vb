@@ -149,7 +149,10 @@ Public Class RibbonHost
     ''' <summary>The menu a dynamicMenu's getContent gives, as XML.</summary>
     Public Function Content(ByVal id As String) As XElement
         Dim text As String = CStr(Ask(Find(id), "getContent", "<menu xmlns=""" & CustomUI.NamespaceName & """/>"))
-        Return XElement.Parse(text)
+        Dim menu As XElement = XElement.Parse(text)
+        ' Office takes only a menu element in the customUI namespace; anything else leaves the menu empty.
+        If menu.Name <> CustomUI + "menu" Then Throw New FormatException(id & ": getContent gave no customUI menu")
+        Return menu
     End Function
 
     ''' <summary>A click on a control of a dynamic menu (it names its own callbacks).</summary>
