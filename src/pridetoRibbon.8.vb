@@ -140,7 +140,7 @@ Partial Public Class pridetoRibbon
     End Sub
     ''' <summary>
     ''' Takes a year from the user, writes the embedded template to a file, fills the calendar and
-    ''' shows it; any exception is swallowed.
+    ''' shows it; any exception is shown to the user.
     ''' </summary>
     Public Sub btnMakeCalendar_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         Dim iyr As Integer
@@ -206,7 +206,7 @@ Partial Public Class pridetoRibbon
 
             If s1.Length > 0 Then Clipboard.SetText(s1)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>

@@ -149,17 +149,18 @@ Partial Public Class pridetoRibbon
                 Dim dlgBox1 As Object
                 dlgBox1 = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogFormatEncloseCharacters)
                 Globals.ThisAddIn.Application.Selection.Characters(1).Select()
-                ' Show applies the dialog to the first character only. Option and Option2 are then
-                ' read back so the same settings can be reused for the rest.
-                dlgBox1.Show()
+                ' Show applies the dialog to the first character only; when the user cancels it, the
+                ' loop below takes no step. Option and Option2 are then read back so the same
+                ' settings can be reused for the rest.
+                Dim iLast As Integer = If(dlgBox1.Show() = -1, rngSel.Characters.Count, 1)
                 Dim iOpt1 As Integer = dlgBox1.Option
                 Dim iOpt2 As Integer = dlgBox1.Option2
                 Dim iStart As Integer
                 Dim strName As String
                 Globals.ThisAddIn.Application.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
-                ' The upper bound is read once when the loop starts, so characters the loop
+                ' The upper bound is read once before the loop starts, so characters the loop
                 ' changes do not alter the number of steps.
-                For i As Integer = 2 To rngSel.Characters.Count
+                For i As Integer = 2 To iLast
                     If Globals.ThisAddIn.Application.Selection.Range.Characters(1).Fields.Count > 0 Then
                         ' When a character already carries a field, its field code text is cut
                         ' down to the part after the first double quote. With a code 10 characters
