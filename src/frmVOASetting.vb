@@ -31,11 +31,11 @@ Public Class frmVOASetting
         Dim _SType As Type = _Source.GetType()
         For Each _PropertyInfo As System.Reflection.PropertyInfo In _Type.GetProperties(System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public)
             Dim sPropertyInfo = _SType.GetProperty(_PropertyInfo.Name)
-            ' A property is copied only when its name is not EntityKey and its type's module
-            ' reports the scope name "<In Memory Module>". Properties whose types come from any
-            ' other module are left untouched. Both conditions are evaluated because the code uses
-            ' And rather than AndAlso.
-            If Not sPropertyInfo.Name = "EntityKey" And sPropertyInfo.PropertyType.Module.ScopeName = "<In Memory Module>" Then
+            ' A property is copied only when the source has it, its name is not EntityKey and its
+            ' type's module reports the scope name "<In Memory Module>". Properties whose types come
+            ' from any other module are left untouched. The last two conditions are both evaluated
+            ' because the code uses And rather than AndAlso.
+            If sPropertyInfo IsNot Nothing AndAlso (Not sPropertyInfo.Name = "EntityKey" And sPropertyInfo.PropertyType.Module.ScopeName = "<In Memory Module>") Then
                 Try
                     ' A source value of Nothing is never copied, so the destination keeps whatever
                     ' it already held for that property.
@@ -180,7 +180,7 @@ Public Class frmVOASetting
                     With fontvala
                         .AllCaps = dlg.AllCaps
                         .Bold = dlg.Bold
-                        .TextColor.RGB = dlg.Color
+                        .ColorIndex = dlg.Color
                         .DoubleStrikeThrough = dlg.DoubleStrikeThrough
                         .Emboss = dlg.Emboss
                         .Engrave = dlg.Engrave

@@ -75,9 +75,9 @@ Public Class frmYearNumChange
                 With Sel
                     If Not .Text Is Nothing Then
                         If (rbtnZh.Checked = True) Then
-                            .Text = CommonFunctions.FloatToChi(.Text)
-                        Else
                             .Text = CommonFunctions.ChiToFloat(.Text)
+                        Else
+                            .Text = CommonFunctions.FloatToChi(.Text)
                         End If
                     Else
                         Exit Do

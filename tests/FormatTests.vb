@@ -388,13 +388,13 @@ Public Class FormatTests
     ''' <summary>
     ''' P20: the title format is taken in Word's Font dialog (which shows the font at the document's
     ''' start); OK applies it with the indent to the selected paragraph; run again there, it takes the
-    ''' indent off.
+    ''' indent off. The dialog gives the colour as Word's colour index.
     ''' </summary>
     <Fact>
     Public Sub TitleParagraphTakesTheFormatSetInTheSettings()
         Using s As New Session("Title" & vbCr & "Body")
             With s.Doc.Paragraphs(1).Range.Font
-                .Name = "黑体" : .Size = 16 : .Bold = -1
+                .Name = "黑体" : .Size = 16 : .Bold = -1 : .Color = Word.WdColor.wdColorRed
             End With
             s.Doc.Range(7, 7).Select()
             Using New Answers(New Action(Of Form)(Sub(f)
@@ -406,6 +406,7 @@ Public Class FormatTests
             End Using
             Dim body As Word.Range = s.Doc.Paragraphs(2).Range
             Assert.Equal({"黑体", "16", "-1"}, {body.Font.Name, CStr(body.Font.Size), CStr(body.Font.Bold)})
+            Assert.Equal(Word.WdColor.wdColorRed, body.Font.Color)
             Assert.Equal(2.0!, body.ParagraphFormat.CharacterUnitLeftIndent)
             Assert.Equal(7, s.App.Selection.Start)
             s.Host.Click("btnVOA")

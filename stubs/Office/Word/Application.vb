@@ -588,13 +588,15 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        ''' <summary>The Font dialog takes the fields of the selection's font (Name, Size, Bold...) again.</summary>
+        ''' <summary>The Font dialog takes the fields of the selection's font (Name, Size, Bold, Color as an index...) again.</summary>
         Public Sub Update()
             If kind <> WdWordDialog.wdDialogFormatFont OrElse owner.App.Windows.Count = 0 Then Return
             Dim f As Font = owner.App.Selection.Font
             For Each p As System.Reflection.PropertyInfo In GetType(Font).GetProperties()
                 If p.GetIndexParameters().Length = 0 AndAlso (p.PropertyType.IsValueType OrElse p.PropertyType Is GetType(String)) Then fields(p.Name) = p.GetValue(f)
             Next
+            ' As in Word, the dialog's Color is the colour index.
+            fields("Color") = f.ColorIndex
         End Sub
     End Class
 

@@ -261,12 +261,15 @@ Namespace Microsoft.Office.Interop.Word
             End Set
         End Property
 
+        ''' <summary>The colours of Word's index (auto, black, blue, ... gray 25%): an index sets Color and is read back from it.</summary>
+        Private Shared ReadOnly IndexColors As Integer() = {WdColor.wdColorAutomatic, 0, &HFF0000, &HFFFF00, &HFF00, &HFF00FF, &HFF, &HFFFF, &HFFFFFF, &H800000, &H808000, &H8000, &H800080, &H80, &H8080, &H808080, &HC0C0C0}
+
         Public Property ColorIndex As WdColorIndex
             Get
-                Return GetV("ColorIndex", WdColorIndex.wdAuto)
+                Return CType(Math.Max(0, Array.IndexOf(IndexColors, CInt(Color))), WdColorIndex)
             End Get
             Set(ByVal value As WdColorIndex)
-                SetV("ColorIndex", value)
+                Color = CType(IndexColors(value), WdColor)
             End Set
         End Property
 
