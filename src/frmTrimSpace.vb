@@ -61,18 +61,22 @@ Public Class frmTrimSpace
                             '自己加入的 每行最前面有空格 不是缩进的情况
                             'Replace SPACE to NOTHING
                             With .Selection.Find
-                                ' Every half-width space in the selection is removed, not only
-                                ' leading ones: "a b" becomes "ab".
-                                .Text = " "
-                                .Replacement.Text = ""
+                                ' With wildcards on, the run of spaces after each paragraph mark
+                                ' goes and the mark stays, so "a b" keeps its space.
+                                .Text = "(^13) @"
+                                .Replacement.Text = "\1"
                                 .Forward = True
                                 ' With wdFindStop, ReplaceAll stays within the selection instead
                                 ' of wrapping through the document.
                                 .Wrap = Word.WdFindWrap.wdFindStop
                                 .MatchByte = False
-                                .MatchWildcards = False
+                                .MatchWildcards = True
                             End With
                             .Selection.Find.Execute(Replace:=Word.WdReplace.wdReplaceAll)
+                            ' The first line's spaces have no mark before them in the selection.
+                            Do While .Selection.Start = .Selection.Paragraphs(1).Range.Start AndAlso .Selection.Characters.First.Text = " "
+                                .Selection.Characters.First.Delete()
+                            Loop
                             '块状全部空白替换为加一个缩进
                             'Replace all TABs to ONE TAB
                             With .Selection.Find
@@ -115,17 +119,18 @@ Public Class frmTrimSpace
                             .Selection.Find.Execute(Replace:=Word.WdReplace.wdReplaceAll)
                             Dim reg As New Regex("")
                             ' Assigning to Selection.Text replaces the whole selected content with
-                            ' the returned string.
-                            .Selection.Text = reg.Replace(.Selection.Text, "")
+                            ' the returned string, dropping its formatting, so it is done only when
+                            ' the text changes.
+                            If reg.Replace(.Selection.Text, "") <> .Selection.Text Then .Selection.Text = reg.Replace(.Selection.Text, "")
                         End If
                     Else
                         ' 全角空格不在全行调整
                         ' 改用全选后全替
                         With .Selection.Find
-                            ' The search text is the full-width (ideographic) space, and the empty
-                            ' replacement deletes each one.
+                            ' The search text is the full-width (ideographic) space, and each one
+                            ' becomes a half-width space.
                             .Text = "　"
-                            .Replacement.Text = ""
+                            .Replacement.Text = " "
                             .Forward = True
                             .Wrap = Word.WdFindWrap.wdFindStop
                             .MatchByte = False

@@ -337,7 +337,7 @@ Public Class frmVOASetting
                     With fontvalb
                         .AllCaps = dlg.AllCaps
                         .Bold = dlg.Bold
-                        .TextColor.RGB = dlg.Color
+                        .ColorIndex = dlg.Color
                         .DoubleStrikeThrough = dlg.DoubleStrikeThrough
                         .Emboss = dlg.Emboss
                         .Engrave = dlg.Engrave

@@ -69,8 +69,9 @@ Public Class frmYearNumChange
 
         Do
 
-            ' Execute returns False once no further match exists, which ends the loop.
-            IsFind = Sel.Find.Execute()
+            ' Execute returns False once no further match exists, which ends the loop; so does a
+            ' match past the selection, which the search reaches once Sel has moved.
+            IsFind = Sel.Find.Execute() AndAlso Sel.InRange(m_App.Selection.Range)
             If IsFind Then
                 With Sel
                     If Not .Text Is Nothing Then

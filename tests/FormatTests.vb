@@ -388,7 +388,8 @@ Public Class FormatTests
     ''' <summary>
     ''' P20: the title format is taken in Word's Font dialog (which shows the font at the document's
     ''' start); OK applies it with the indent to the selected paragraph; run again there, it takes the
-    ''' indent off. The dialog gives the colour as Word's colour index.
+    ''' indent off and takes the restore format, set in the same dialog. The dialog gives the colour as
+    ''' Word's colour index.
     ''' </summary>
     <Fact>
     Public Sub TitleParagraphTakesTheFormatSetInTheSettings()
@@ -399,6 +400,7 @@ Public Class FormatTests
             s.Doc.Range(7, 7).Select()
             Using New Answers(New Action(Of Form)(Sub(f)
                                                       Ctl(Of Button)(f, "btnFindFont").PerformClick()
+                                                      Ctl(Of Button)(f, "btnRepFont").PerformClick()
                                                       Ctl(Of NumericUpDown)(f, "nudIndent").Value = 2
                                                       Ctl(Of Button)(f, "btnOK").PerformClick()
                                                   End Sub))
@@ -411,6 +413,7 @@ Public Class FormatTests
             Assert.Equal(7, s.App.Selection.Start)
             s.Host.Click("btnVOA")
             Assert.Equal(0.0!, body.ParagraphFormat.CharacterUnitLeftIndent)
+            Assert.Equal(Word.WdColor.wdColorRed, body.Font.Color)
         End Using
     End Sub
 

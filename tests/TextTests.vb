@@ -25,17 +25,34 @@ Public Class TextTests
         s.Doc.Range(start, [end]).Select()
     End Sub
 
-    ''' <summary>T1: the text button opens the trim form, which removes the spaces of each line and joins runs of tabs; it opens again after OK.</summary>
+    ''' <summary>T1: the text button opens the trim form, which removes the spaces at both ends of each line and joins runs of tabs; it opens again after OK.</summary>
     <Fact>
     Public Sub TrimSpaceRemovesSpacesAndJoinsTabs()
         Using s As New Session("  a b  " & vbCr & "   " & vbCr & "c" & vbTab & vbTab & vbTab & "d ")
             s.Host.Click("btnTrimSpace")
             Press(Open(Of frmTrimSpace)(), "btnOK")
-            Assert.Equal("ab" & vbCr & vbCr & "c" & vbTab & "d", s.Text)
-            s.Doc.Content.InsertAfter(" e")
+            Assert.Equal("a b" & vbCr & vbCr & "c" & vbTab & "d", s.Text)
+            s.Doc.Content.InsertAfter(vbCr & "  e")
             s.Host.Click("btnTrimSpace")
             Press(Open(Of frmTrimSpace)(), "btnOK")
-            Assert.EndsWith("de", s.Text)
+            Assert.EndsWith("d" & vbCr & "e", s.Text)
+        End Using
+    End Sub
+
+    ''' <summary>T1: trimming a selection keeps its formatting, and the other option makes full-width spaces half-width.</summary>
+    <Fact>
+    Public Sub TrimSpaceKeepsFormatsAndHalvesFullWidthSpaces()
+        Using s As New Session("a" & vbCr & "b" & ChrW(&H3000) & "c")
+            s.Doc.Paragraphs(2).Range.Font.Bold = -1
+            SelectText(s, 0, 5)
+            s.Host.Click("btnTrimSpace")
+            Press(Open(Of frmTrimSpace)(), "btnOK")
+            Assert.Equal(-1, CInt(s.Doc.Range(2, 3).Font.Bold))
+            s.Host.Click("btnTrimSpace")
+            Dim f As frmTrimSpace = Open(Of frmTrimSpace)()
+            Ctl(Of RadioButton)(f, "rbtnAll").Checked = True
+            Press(f, "btnOK")
+            Assert.Equal("a" & vbCr & "b c", s.Text)
         End Using
     End Sub
 
