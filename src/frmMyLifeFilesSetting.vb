@@ -8,8 +8,7 @@
 Public Class frmMyLifeFilesSetting
 
     ''' <summary>
-    ''' Node last selected at level 1 or deeper. AfterSelect sets it, and SaveTreeNodeFiles writes
-    ''' the saved title of a level-2 entry into its Text.
+    ''' Node last selected at level 1 or deeper; AfterSelect sets it.
     ''' </summary>
     Dim _currentNote As TreeNode
     ''' <summary>
@@ -33,9 +32,8 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private _stateUser As Boolean = True
     ''' <summary>
-    ''' Side data per entry, matched to tree nodes by FileTag = node Name. Saving renames entries by
-    ''' list position in parallel with the first root's children, so the order of the list matters
-    ''' as well as its contents.
+    ''' Side data per entry, matched to tree nodes by FileTag = node Name; saving renames each entry
+    ''' with its node.
     ''' </summary>
     Private TempFileStorage As List(Of MyCustomFile)
     ''' <summary>
@@ -741,7 +739,7 @@ Public Class frmMyLifeFilesSetting
                     SaveSetting = Windows.Forms.DialogResult.OK
                 Else
                     If SavePathToXML(_node.Parent.Parent.Name, _node.Parent.Name, _node.Parent.Text, _node.ToolTipText, _node.Name, _node.Tag) = True Then
-                        _currentNote.Text = _node.Tag
+                        _node.Text = _node.Tag
                         _path = _node.ToolTipText
                         SaveSetting = Windows.Forms.DialogResult.OK
                     End If
@@ -888,9 +886,8 @@ Public Class frmMyLifeFilesSetting
 
     ''' <summary>
     ''' Asks first, with No as the default button. Then, for each of slots 1 to 8, it deletes the
-    ''' slot from the file when its DisplayName is empty or its path is not an existing file.
-    ''' FileExists returns False for a directory, so folder entries are deleted here too. Afterwards
-    ''' the tree is reloaded.
+    ''' slot from the file when its DisplayName is empty or its path is neither an existing file nor
+    ''' an existing folder. Afterwards the tree is reloaded.
     ''' </summary>
     Private Sub btnResetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetFile.Click
         Dim i As MsgBoxResult
@@ -904,7 +901,7 @@ Public Class frmMyLifeFilesSetting
             tmpNote = ReadPathFromXml("MySaveFilesPath", MyFilePath & myStr.ToString)
             If Not tmpNote Is Nothing Then
                 If tmpNote.Attributes("DisplayName").Value <> "" Then
-                    If Not My.Computer.FileSystem.FileExists(tmpNote.InnerText) Then
+                    If Not My.Computer.FileSystem.FileExists(tmpNote.InnerText) AndAlso Not My.Computer.FileSystem.DirectoryExists(tmpNote.InnerText) Then
                         DelPathToXML("MySaveFilesPath", MyFilePath & myStr.ToString, "")
                     End If
                 Else
@@ -950,15 +947,15 @@ Public Class frmMyLifeFilesSetting
     Private Sub sbtnOptimization_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sbtnOptimization.ButtonClick
         Dim xNode As Xml.XmlNode = Nothing
         Dim tn As TreeNode = trvFiles.SelectedNode
-        Dim tnPath As String = tn.FullPath
+        Dim tnPath As String = If(tn Is Nothing, "", tn.FullPath)
         For xx As Integer = 1 To 8
             DelPathToXML("MySaveFilesPath", MyFilePath & xx.ToString, "")
         Next
+        ' Each node's TempFileStorage entry is found by its old name before any is renamed.
+        Dim files As List(Of MyCustomFile) = (From n As TreeNode In trvFiles.Nodes(0).Nodes Select TempFileStorage.FirstOrDefault(Function(i) i.FileTag = n.Name)).ToList()
         For xx2 As Integer = 1 To trvFiles.Nodes(0).Nodes.Count
             trvFiles.Nodes(0).Nodes(xx2 - 1).Name = MyFilePath & xx2.ToString
-            ' Renames the TempFileStorage entry at the same position as the node, so the list must
-            ' hold one entry per first-root child in the same order.
-            TempFileStorage(xx2 - 1).FileTag = MyFilePath & xx2.ToString
+            If files(xx2 - 1) IsNot Nothing Then files(xx2 - 1).FileTag = MyFilePath & xx2.ToString
         Next
         ' SaveTreeNodeFiles only visits direct children, so the children of MySaveFilesTextPath
         ' are passed in one by one to reach their level-2 entries.

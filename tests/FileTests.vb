@@ -269,7 +269,7 @@ Public Class FileTests
         Return XDocument.Load(SlotStore).Root.Element("MySaveFilesPath").Element("MyFilePath" & n)
     End Function
 
-    ''' <summary>F15: the file and its folder take the first free slots, open from their button and are renamed in the settings form; the slot buttons stay hidden behind the trial check.</summary>
+    ''' <summary>F15: the file and its folder take the first free slots, open from their button and are renamed in the settings form, whose reset keeps them; the slot buttons stay hidden behind the trial check.</summary>
     <Fact>
     Public Sub SlotsAreAddedOpenedAndEdited()
         File.Delete(SlotStore)
@@ -293,8 +293,14 @@ Public Class FileTests
                                                            Press(f, "sbtnOptimization")
                                                        End Sub), New Action(Of Form)(Sub(f)
                                                                                         f.Close()
-                                                                                        Press(settings, "btnCancel")
-                                                                                    End Sub))
+                                                                                        Press(settings, "btnResetFile")
+                                                                                    End Sub), "Yes", New Action(Of Form)(Sub(f)
+                                                                                                                            f.Close()
+                                                                                                                            Press(settings, "sbtnOptimization")
+                                                                                                                        End Sub), New Action(Of Form)(Sub(f)
+                                                                                                                                                         f.Close()
+                                                                                                                                                         Press(settings, "btnCancel")
+                                                                                                                                                     End Sub))
                 s.Host.Click("btnSetFilePath")
             End Using
             Assert.Equal("Report", CStr(Slot(1).Attribute("DisplayName")))
