@@ -3,8 +3,8 @@ Partial Public Class frmAutoPaste
     ''' <summary>
     ''' Lists the active Word document's paragraph and character styles in cobFindStyle, ordered by
     ''' priority, when the dialog is first displayed, and enables ckb7 only if a special style is
-    ''' among them. Check boxes and the graph option switch the related controls on and off. Closing
-    ''' or Cancel only hides the form, so the instance and its settings are kept.
+    ''' among them. Check boxes and the graph option switch the related controls on and off.
+    ''' Closing by the user or Cancel only hides the form, so the instance and its settings are kept.
     ''' </summary>
     Dim g_app As Microsoft.Office.Interop.Word.Application = Globals.ThisAddIn.Application
     Dim g_oRibbon As pridetoRibbon
@@ -72,7 +72,9 @@ Partial Public Class frmAutoPaste
     End Sub
 
     Private Sub btnCancel_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Cancelling the close keeps the form alive for the next showing.
+        ' Cancelling the user's close keeps the form alive for the next showing; Windows shutting
+        ' down or the application exiting still closes it.
+        If e.CloseReason <> System.Windows.Forms.CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

@@ -39,8 +39,8 @@ Public Class frmRenameEncoding
     End Sub
 
     ''' <summary>
-    ''' Validation runs on the trimmed text, but the stored name keeps the untrimmed text; on
-    ''' failure the dialog stays open, and setting DialogResult to OK closes a modal dialog.
+    ''' Validation runs on the trimmed text, which is the name stored; on failure the dialog stays
+    ''' open, and setting DialogResult to OK closes a modal dialog.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If txtNewFileName.Text.Trim = "" Then
@@ -53,7 +53,7 @@ Public Class frmRenameEncoding
             MsgBox(AddinCommon.CommonModule.GetLocalizedResource("InvalidFileName"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Return
         End If
-        _newFileName = txtNewFileName.Text
+        _newFileName = txtNewFileName.Text.Trim
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 

@@ -1,8 +1,8 @@
 ''' <summary>
-''' Holds the page and zoom choices for the dialog: the ShowType, StartPage and EndPage setters push
-''' values into the controls, while all six fields are refreshed from the controls only in
-''' btnOK_Click, so the caller should read them after an OK result. While the lock box is checked,
-''' the two zoom spinners mirror each other.
+''' Holds the page and zoom choices for the dialog: the setters push values into the controls,
+''' while all six fields are refreshed from the controls only in btnOK_Click, so the caller should
+''' read them after an OK result. While the lock box is checked, the two zoom spinners mirror each
+''' other.
 ''' </summary>
 Public Class frmSelectionOption
     Private miShowType As Integer '0 Page ,1 zoom
@@ -31,9 +31,11 @@ Public Class frmSelectionOption
             Return miPageType
         End Get
         Set(ByVal value As Integer)
-            ' Stores the value without checking a radio button, and btnOK_Click overwrites it from
-            ' the radio buttons.
+            ' Checks the matching radio button, from which btnOK_Click reads the value back.
             miPageType = value
+            Me.rbtnAllPage.Checked = (value = 0)
+            Me.rbtnCurPage.Checked = (value = 1)
+            Me.rbtnSetPage.Checked = (value = 2)
         End Set
     End Property
     Property StartPage() As Integer
@@ -64,6 +66,7 @@ Public Class frmSelectionOption
         End Get
         Set(ByVal value As Integer)
             miZoomHeight = value
+            Me.nudHeight.Value = value
         End Set
     End Property
     Property ZoomWidth() As Integer
@@ -72,6 +75,7 @@ Public Class frmSelectionOption
         End Get
         Set(ByVal value As Integer)
             miZoomWidth = value
+            Me.nudWidth.Value = value
         End Set
     End Property
 #End Region
@@ -89,8 +93,8 @@ Public Class frmSelectionOption
         End If
     End Sub
     Private Sub rbtnSetPage_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbtnSetPage.CheckedChanged
-        ' Runs on both checking and unchecking, and enables the range panel either way.
-        Me.palPage.Enabled = True
+        ' Runs on both checking and unchecking, so the range panel follows the option.
+        Me.palPage.Enabled = Me.rbtnSetPage.Checked
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
