@@ -73,8 +73,9 @@ Partial Public Class frmAutoPaste
 
     Private Sub btnCancel_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancelling the user's close keeps the form alive for the next showing; Windows shutting
-        ' down or the application exiting still closes it.
-        If e.CloseReason <> System.Windows.Forms.CloseReason.UserClosing Then Exit Sub
+        ' down or the application exiting still closes it. A modal showing ends without this, since
+        ' closing a modal form only hides it (under Mono, hiding it here left Word's window disabled).
+        If e.CloseReason <> System.Windows.Forms.CloseReason.UserClosing OrElse Me.Modal Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
