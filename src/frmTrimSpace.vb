@@ -121,7 +121,8 @@ Public Class frmTrimSpace
                             ' Assigning to Selection.Text replaces the whole selected content with
                             ' the returned string, dropping its formatting, so it is done only when
                             ' the text changes.
-                            If reg.Replace(.Selection.Text, "") <> .Selection.Text Then .Selection.Text = reg.Replace(.Selection.Text, "")
+                            Dim trimmed As String = reg.Replace(.Selection.Text, "")
+                            If trimmed <> .Selection.Text Then .Selection.Text = trimmed
                         End If
                     Else
                         ' 全角空格不在全行调整
