@@ -601,7 +601,7 @@ Public Class CommonFunctions
             End If
             If boo Then
                 Dim eatAll As MsgBoxResult
-                eatAll = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(6974)), MsgBoxStyle.YesNo + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
+                eatAll = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(6974)), MsgBoxStyle.YesNo + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                 If eatAll = MsgBoxResult.Yes Then '可以自动设置
                     boo = True
                 Else
@@ -625,7 +625,7 @@ Public Class CommonFunctions
                 My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7194), StringProtection.StringTable.GetString(7304), StringProtection.StringTable.GetString(7318))
             End If
         Catch ex As Exception
-            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7324)) + StringProtection.StringTable.GetString(7350) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
+            Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7324)) + StringProtection.StringTable.GetString(7350) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>
@@ -668,12 +668,12 @@ Public Class CommonFunctions
                 fs.Dispose()
                 If OldSb.ToString().CompareTo(NowSb.ToString()) <> 0 Then '现在的信息和默认的信息不匹配
                     Dim eatAll As MsgBoxResult
-                    eatAll = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7632)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                    eatAll = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7632)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                     If eatAll = MsgBoxResult.Ok Then
                         boo = True
                     End If
                 Else
-                    Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7658)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                    Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7658)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     Exit Sub
                 End If
             Else
@@ -692,12 +692,12 @@ Public Class CommonFunctions
                 sw.Dispose()
                 fs.Close()
                 fs.Dispose()
-                Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7748)), MsgBoxStyle.OkOnly + MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(7748)), MsgBoxStyle.OkOnly + MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7774) + Globals.ThisAddIn.Application.Version + StringProtection.StringTable.GetString(7866), StringProtection.StringTable.GetString(7912), 1)
                 My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(7962), StringProtection.StringTable.GetString(8072), StringProtection.StringTable.GetString(8086))
             End If
         Catch ex As Exception
-            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(8092)) + StringProtection.StringTable.GetString(8118) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
+            Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(8092)) + StringProtection.StringTable.GetString(8118) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>
@@ -776,7 +776,7 @@ Public Class CommonFunctions
         Try
             Dim s As String = My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(8724), StringProtection.StringTable.GetString(8834), "")
             If s = StringProtection.StringTable.GetString(8848) Then
-                Dim eatAll As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(8854)), MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
+                Dim eatAll As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(8854)), MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                 If eatAll = MsgBoxResult.Ok Then
                     Dim folderPath As String
                     folderPath = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
@@ -789,14 +789,14 @@ Public Class CommonFunctions
                         My.Computer.FileSystem.DeleteFile(folderPath & StringProtection.StringTable.GetString(8982))
                     End If
                     My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(9014) + Globals.ThisAddIn.Application.Version + StringProtection.StringTable.GetString(9106), StringProtection.StringTable.GetString(9152), 0)
-                    Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9202)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                    Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9202)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 End If
                 My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(9228), StringProtection.StringTable.GetString(9338), "")
             Else
-                Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9352)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9352)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
         Catch ex As Exception
-            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9378)) + StringProtection.StringTable.GetString(9404) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
+            Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9378)) + StringProtection.StringTable.GetString(9404) + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
 
@@ -843,7 +843,7 @@ Public Class CommonFunctions
                     UserRegNumber = PowerToolCenter.Register.GetMachineNumber()
                     Dim ta As melvavan.RegAuthV2.UpdateNoteItem = RegAuths.GetUpdateState(UserRegNumber, Val(GetUserAuthLevel()), CurVer)
                     If ta Is Nothing Then
-                        If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9554)) & StringProtection.StringTable.GetString(9580) & GetCurrentVersion() & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9600)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                        If ShowNotTip Then Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9554)) & StringProtection.StringTable.GetString(9580) & GetCurrentVersion() & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9600)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                         Return False
                     End If
                     UpdateUrl = AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9626))
@@ -925,16 +925,16 @@ Public Class CommonFunctions
                                 End If
                                 bRet = True
                             Else
-                                If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9892)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                                If ShowNotTip Then Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9892)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                             End If
                         End If
 
                     Else
-                        If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9918)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                        If ShowNotTip Then Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9918)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     End If
                 End If
             Else
-                If ShowNotTip Then Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9944)), MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
+                If ShowNotTip Then Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(9944)), MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
             End If
             Return bRet
         Catch ex As Exception
@@ -1126,14 +1126,14 @@ Public Class CommonFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
-            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(11728)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+            Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(11728)), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
     ''' <summary>
     ''' 清除本版本所用的所有最近使用的文件
     ''' </summary>
     Public Shared Sub DeleteRecentFileList(ByVal nFlag As String)
-        Dim t As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(11754)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
+        Dim t As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(11754)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
         If t = MsgBoxResult.No Then
             Exit Sub
         End If
@@ -1171,7 +1171,7 @@ Public Class CommonFunctions
                 Next
             End If
             If regKey IsNot Nothing Then regKey.Close()
-            Call O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12002)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+            Call Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12002)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
 
         Catch ex As Exception
         End Try
@@ -1398,7 +1398,7 @@ Public Class CommonFunctions
                         End If
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
-                        Dim eatAll As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12794)) & StringProtection.StringTable.GetString(12830) & fileFullName & StringProtection.StringTable.GetString(12838) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12846)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
+                        Dim eatAll As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12794)) & StringProtection.StringTable.GetString(12830) & fileFullName & StringProtection.StringTable.GetString(12838) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12846)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                         If eatAll = MsgBoxResult.No Then '可以自动设置
                             Dim jj As Integer = 1
                             Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(12882) + jj.ToString + Path.GetExtension(fileFullName))
@@ -1581,7 +1581,7 @@ Public Class CommonFunctions
                         End If
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
-                        Dim eatAll As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13708)) & StringProtection.StringTable.GetString(13744) & fileFullName & StringProtection.StringTable.GetString(13752) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13760)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
+                        Dim eatAll As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13708)) & StringProtection.StringTable.GetString(13744) & fileFullName & StringProtection.StringTable.GetString(13752) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13760)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
                         If eatAll = MsgBoxResult.No Then '可以自动设置
                             Dim jj As Integer = 1
                             Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(13796) + jj.ToString + Path.GetExtension(fileFullName))

@@ -70,7 +70,7 @@ Public Class frmContentEncrypt
         If (ShowType = 0 Or ShowType = 2) And sCurrentKey <> "" And Not chbActKey.Checked Then
             Dim sPassword As String = txtConfirm.Text.Trim
             If sPassword.CompareTo(txtPwd.Text.Trim) <> 0 Then
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrConfirmPasswordFialed"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrConfirmPasswordFialed"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -144,7 +144,7 @@ Public Class frmContentEncrypt
                                     tmpDoc = Nothing
                                     ' Texts of more than ten lines are refused and left unchanged.
                                     If iCount > 10 Then
-                                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrEncrpytMaxLineErr"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                                        Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrEncrpytMaxLineErr"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                                     Else
                                         strValue = PowerToolCenter.Register.EncryptStringToString_Aes(strValue, sCurrentKey)
                                         ' Appends the marker and the ciphertext length. For
@@ -197,15 +197,15 @@ Public Class frmContentEncrypt
                         Catch et As Exception
                             ' The error is reported, and exp keeps the dialog open so the user can
                             ' try another password.
-                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(et.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                            Dialogs.CenteredDialog.CenteredMsgBox(et.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                             exp = True
                         End Try
                     End If
                     If isEmpty And ShowType = 1 Then
-                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrDecodeTips"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                        Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrDecodeTips"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     End If
                 Catch ex As Exception
-                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                    Dialogs.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Finally
                     ' Unless an error was reported, the dialog closes with OK. This includes the
                     ' case where the chosen text was empty and nothing was done.

@@ -59,7 +59,7 @@ Public Class frmMaintanceStyle
             End Try
 
         Catch ex As Exception
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
 
         AddHandler btnOK.Click, AddressOf btnOK_Click

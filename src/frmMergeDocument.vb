@@ -221,7 +221,7 @@ Public Class frmMergeDocument
 
 
         Catch ex As Exception
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
 
     End Sub
@@ -375,9 +375,9 @@ Public Class frmMergeDocument
         ShowDataToList()
 
         If e.Error IsNot Nothing Then
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(e.Error.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(e.Error.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         Else
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("合并文档操作已成功完成。"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("合并文档操作已成功完成。"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         End If
         mApp.ScreenUpdating = True
         Me.btnOK.Enabled = True
@@ -389,7 +389,7 @@ Public Class frmMergeDocument
         If Me.lvFiles.SelectedItems.Count > 0 Then
             ' The confirmation message includes the selected count, and DefaultButton2 makes No
             ' the default answer.
-            Dim sResult As MsgBoxResult = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("确定要删除所选择的{0}个项目吗？").Replace("{0}", Me.lvFiles.SelectedItems.Count.ToString), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
+            Dim sResult As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("确定要删除所选择的{0}个项目吗？").Replace("{0}", Me.lvFiles.SelectedItems.Count.ToString), MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
             If sResult = MsgBoxResult.Yes Then
                 Dim arrToBeRemove As New List(Of String)
                 ' Keys are gathered first because removing from mBooks rebuilds lvFiles and

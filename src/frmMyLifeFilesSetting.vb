@@ -662,7 +662,7 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If _stateUser = False Then
-            Select Case O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingBeforeExitTip"), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+            Select Case Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingBeforeExitTip"), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                 Case MsgBoxResult.Yes
                     sbtnOptimization_ButtonClick(sbtnOptimization, e)
                 Case MsgBoxResult.Cancel
@@ -782,7 +782,7 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuAddNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddNote.Click
         If trvFiles.SelectedNode.Nodes.Count = 8 Then
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingNodeOverflow"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingNodeOverflow"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         Else
             Dim _tn As TreeNode
@@ -837,7 +837,7 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuAddType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddType.Click
         If trvFiles.SelectedNode.Nodes.Count = 8 Then
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingNodeOverflow"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingNodeOverflow"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         Else
             Dim _tn As TreeNode
@@ -891,7 +891,7 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub btnResetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetFile.Click
         Dim i As MsgBoxResult
-        i = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetTip"),
+        i = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetTip"),
                          MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
         If i = MsgBoxResult.No Then Exit Sub
 
@@ -910,7 +910,7 @@ Public Class frmMyLifeFilesSetting
             End If
         Next
         InspFiles()
-        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetOK"), _
+        Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetOK"), _
                         MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         SaveSetting = Windows.Forms.DialogResult.OK
     End Sub
@@ -968,7 +968,7 @@ Public Class frmMyLifeFilesSetting
             End If
         Next
         _stateUser = True
-        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingOptimized"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+        Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingOptimized"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         InspFiles()
 
         ' Reselects by FullPath after the rebuild. If nothing matches, the selection is cleared,
@@ -998,15 +998,15 @@ Public Class frmMyLifeFilesSetting
                 If exportPath <> "" Then
 
                     fileXml.CopyTo(exportPath, True)
-                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully Export the quick start setting file! File Dir:") & vbNewLine & exportPath, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                    Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully Export the quick start setting file! File Dir:") & vbNewLine & exportPath, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 End If
             Else
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: quick setting file is not exists!"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: quick setting file is not exists!"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             End If
             fileXml = Nothing
             SaveSetting = Windows.Forms.DialogResult.None
         Catch ex As Exception
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: "), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: "), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End Try
     End Sub
 
@@ -1036,7 +1036,7 @@ Public Class frmMyLifeFilesSetting
                 End If
                 fileXml = Nothing
                 My.Computer.FileSystem.CopyFile(exportPath, root, True)
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully import the quick setting file!" & vbNewLine & _
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully import the quick setting file!" & vbNewLine & _
                      "Please restart the Word Application to use the quick start settings."), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Call InspFiles()
                 SaveSetting = Windows.Forms.DialogResult.OK
@@ -1098,7 +1098,7 @@ Public Class frmMyLifeFilesSetting
         Try
             Dim _path As String = Globals.ThisAddIn.Application.ActiveDocument.Path
             If _path = "" Then
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: Current file is not saved yet!"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Error: Current file is not saved yet!"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
             txtTitle1.Text = System.IO.Path.GetFileNameWithoutExtension(Globals.ThisAddIn.Application.ActiveDocument.Name)

@@ -40,7 +40,7 @@ Public Class frmSetTemplatePath
             ' A blank box is skipped silently, so clearing it never removes a stored path.
             If txtUserPath.Text.Trim <> "" Then
                 blhasErr = True
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("个人模板路径输入错误！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("个人模板路径输入错误！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             End If
 
         End If
@@ -50,7 +50,7 @@ Public Class frmSetTemplatePath
         Else
             If txtGroupPath.Text.Trim <> "" Then
                 blhasErr = True
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("共享模板路径输入错误！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("共享模板路径输入错误！"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             End If
 
         End If

@@ -261,7 +261,7 @@ Partial Public Class pridetoRibbon
     Public Sub btnRemoveNumsLine_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         ' Asks for a digit count. Empty input does nothing, and anything but a whole number of
         ' digits shows a cancel message.
-        Dim txt As String = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredInputBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.BatchDelete), Globals.ThisAddIn.GetMsgTitle(), 3, -1, -1)
+        Dim txt As String = Dialogs.CenteredDialog.CenteredInputBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.BatchDelete), Globals.ThisAddIn.GetMsgTitle(), 3, -1, -1)
         If Integer.TryParse(txt, Globalization.NumberStyles.None, Nothing, 0) Then
             Dim oldForward As Boolean
             Dim oldText As String
@@ -308,7 +308,7 @@ Partial Public Class pridetoRibbon
             End With
             ur.EndCustomRecord()
         ElseIf txt <> "" Then
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.uMsgCancel), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(rsConstLRESStrings.uMsgCancel), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         End If
     End Sub
 

@@ -24,7 +24,7 @@ Partial Public Class pridetoRibbon
             ' An empty Path means the document has never been saved to disk, so there is no file
             ' to copy and the user only gets a message.
             If (activeDoc.Path = "") Then
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(51932)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(51932)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Else
                 ' The snapshot is a file copy of what is on disk, so unsaved edits have to be
                 ' written first or the copy would miss them.
@@ -108,7 +108,7 @@ Partial Public Class pridetoRibbon
                 frm.ShowType = 0
                 frm.Show()
             Else
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52112)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52112)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -128,7 +128,7 @@ Partial Public Class pridetoRibbon
                 frm.ShowType = 1
                 frm.Show()
             Else
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52148)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52148)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
         End If
@@ -153,7 +153,7 @@ Partial Public Class pridetoRibbon
             Else
                 ' For a document never saved, the user is asked first. OK runs a built-in Office
                 ' command and Cancel abandons the command.
-                Dim result = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52214)).Replace(StringProtection.StringTable.GetString(52250), StringProtection.StringTable.GetString(52264)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                Dim result = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52214)).Replace(StringProtection.StringTable.GetString(52250), StringProtection.StringTable.GetString(52264)), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
 
                 If (result = Microsoft.VisualBasic.MsgBoxResult.Ok) Then
                     Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringProtection.StringTable.GetString(52272))
@@ -217,12 +217,12 @@ Partial Public Class pridetoRibbon
                             ' The placeholder in the message is replaced with the number of
                             ' rejected files. For example, 2 rejected out of 5 picked reports 2,
                             ' and the remaining 3 still go to the form.
-                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52530)).Replace(StringProtection.StringTable.GetString(52566), fileCount.ToString()), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52530)).Replace(StringProtection.StringTable.GetString(52566), fileCount.ToString()), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                         End If
                         ' If every picked file was rejected, the list is empty, so the command
                         ' stops after the message instead of opening an empty form.
                         If lstFiles.Count = 0 Then
-                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52584)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52584)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                             Exit Sub
                         End If
                         Dim frm As frmFileEncrypt = New frmFileEncrypt
@@ -231,10 +231,10 @@ Partial Public Class pridetoRibbon
                         frm.Show()
                     Case StringProtection.StringTable.GetString(52620)
                         If isLowversion Then
-                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52640)).Replace(StringProtection.StringTable.GetString(52676), fileCount.ToString()), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52640)).Replace(StringProtection.StringTable.GetString(52676), fileCount.ToString()), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                         End If
                         If lstFiles.Count = 0 Then
-                            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52694)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                            Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(52694)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                             Exit Sub
                         End If
                         Dim frm As frmFileEncrypt = New frmFileEncrypt

@@ -8,7 +8,7 @@ Partial Public Class pridetoRibbon
     Implements IRibbonExtensibility
 
     '菜单可用标识
-    Private Shared KdROm6IAlC As Boolean
+    Private Shared menuEnabled As Boolean
 
 #Region "通用"
     ''' <summary>
@@ -78,7 +78,7 @@ Partial Public Class pridetoRibbon
         Dim sufix As String
         Dim menuName As String
 
-        KdROm6IAlC = Enabled
+        menuEnabled = Enabled
         menuName = StringTable.GetString(36174)
         sysv = CInt(Globals.ThisAddIn.Application.Version)
         ' Word 16 and later add a separator and the major version to the name. For example,
@@ -149,7 +149,7 @@ Partial Public Class pridetoRibbon
                 ' is shown as an information message instead of being thrown.
                 Process.Start(url)
             Catch exp As Exception
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(exp.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(exp.Message, MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End Try
         End If
     End Sub
@@ -280,7 +280,7 @@ Partial Public Class pridetoRibbon
             ' When closing left no windows open, the user is asked whether to quit Word, and only
             ' OK calls Quit.
             If Globals.ThisAddIn.Application.Windows.Count = 0 Then
-                exitall = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39646)), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                exitall = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39646)), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                 If exitall = MsgBoxResult.Ok Then
                     Globals.ThisAddIn.Application.Quit()
                 End If
@@ -295,7 +295,7 @@ Partial Public Class pridetoRibbon
             ' shown but the closing still goes ahead.
             Dim rscount As Integer = Process.GetProcessesByName(StringTable.GetString(39678)).Count()
             If rscount > 1 Then
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.LocalizeChinese(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39696))), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.LocalizeChinese(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39696))), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
 
             ' One id closes each window directly, and the other two route each window through
@@ -377,7 +377,7 @@ Partial Public Class pridetoRibbon
                     Globals.ThisAddIn.Application.CommandBars.ExecuteMso(StringTable.GetString(39954))
                 End If
             Else
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39974)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringTable.GetString(39974)), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             End If
 
         End If

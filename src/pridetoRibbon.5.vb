@@ -54,7 +54,7 @@ Partial Public Class pridetoRibbon
                 Case Word.WdSaveFormat.wdFormatDocument 'Word文件格式(.doc)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n文件將會儲存為.docm檔\n\n是否要繼續?
-                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43370), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                        MyState = Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43370), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         ' Cancel ends without saving and before ScreenUpdating is touched. Yes
                         ' picks the macro-enabled format, and any other answer falls through to
                         ' the macro-free format.
@@ -73,7 +73,7 @@ Partial Public Class pridetoRibbon
                 Case Word.WdSaveFormat.wdFormatTemplate 'Word範本(.dot)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n文件將會儲存為.dotm檔\n\n是否要繼續?
-                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43398), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                        MyState = Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43398), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
@@ -92,7 +92,7 @@ Partial Public Class pridetoRibbon
                 Case Word.WdSaveFormat.wdFormatXMLDocument To Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled 'Word文件格式 (.docx)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n'文件將會儲存為.docm檔\n\n是否要繼續?
-                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43422), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                        MyState = Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43422), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
@@ -107,7 +107,7 @@ Partial Public Class pridetoRibbon
                 Case Word.WdSaveFormat.wdFormatXMLTemplate To Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled 'Word範本 (.dotx)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n'文件將會儲存為.dotm檔\n\n是否要繼續?
-                        MyState = O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43450), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                        MyState = Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43450), MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
@@ -164,9 +164,9 @@ Partial Public Class pridetoRibbon
 
                 Else
                     If ErrorCount Then
-                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43478), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                        Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43478), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     Else
-                        O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43506), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+                        Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43506), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     End If
                 End If
 
@@ -175,7 +175,7 @@ Partial Public Class pridetoRibbon
             End Try
             curDoc = Nothing
         Else
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43534), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43534), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
             Exit Sub
         End If
 lineEnd:
@@ -196,7 +196,7 @@ lineEnd:
                 AddinCommon.CommonModule.AutoPasteForm = New frmAutoPaste
             End If
         Catch ex As Exception
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
+            Dialogs.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Critical, Globals.ThisAddIn.GetMsgTitle())
         Finally
             If AddinCommon.CommonModule.AutoPasteForm IsNot Nothing Then
                 AddinCommon.CommonModule.AutoPasteForm.pgb1.Value = 0

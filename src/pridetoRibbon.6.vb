@@ -8,49 +8,48 @@ Imports System.Windows.Forms
 Partial Public Class pridetoRibbon
 
     ''' <summary>
-    ''' Shared so every instance invalidates the same ribbon; SetCharShadingPress and
-    ''' SetCharShadingPress2 call InvalidateControl on it, which makes Word query the getPressed and
-    ''' getImage callbacks again.
+    ''' LineUnitBefore of the first selected paragraph, saved before it is set to 1 and written back
+    ''' when shading is removed.
     ''' </summary>
-    Dim V0kOjDXxaO As Single
+    Dim savedLineUnitBefore As Single
     ''' <summary>
     ''' LineUnitAfter of the last selected paragraph, saved before it is set to 0.5 and written back
     ''' when shading is removed.
     ''' </summary>
-    Dim CfFOUg8X7q As Single
+    Dim savedLineUnitAfter As Single
     ''' <summary>
     ''' Holds the value passed to the last toggle, or True after a colour is picked in
     ''' btnSetShadingColor_Click.
     ''' </summary>
-    Dim dUlOzKNNJA As Boolean
+    Dim lastShadingValue As Boolean
 
     ''' <summary>
-    ''' SpaceBefore of the first selected paragraph. It is saved together with V0kOjDXxaO, which
+    ''' SpaceBefore of the first selected paragraph. It is saved together with savedLineUnitBefore, which
     ''' holds that paragraph's LineUnitBefore, and both are restored on removal.
     ''' </summary>
-    Dim a1qi0E9u4U As Single
+    Dim savedSpaceBefore As Single
     ''' <summary>
-    ''' SpaceAfter of the last selected paragraph, paired with CfFOUg8X7q.
+    ''' SpaceAfter of the last selected paragraph, paired with savedLineUnitAfter.
     ''' </summary>
-    Dim tOxiZcjYao As Single
+    Dim savedSpaceAfter As Single
     ''' <summary>
     ''' Colour used for both the shading and the four borders. It is stored as a WdColor integer
     ''' converted from the dialog colour with ColorTranslator.ToOle.
     ''' </summary>
-    Dim F9diORPYwu As WdColor
+    Dim shadingColor As WdColor
     ''' <summary>
-    ''' Pressed state reported while eNriqWU049 is empty or "ShadingAutomatic".
+    ''' Pressed state reported while lastShadingControlId is empty or "ShadingAutomatic".
     ''' </summary>
-    Dim eChiiRqjUr As Boolean
+    Dim automaticShadingPressed As Boolean
     ''' <summary>
     ''' Pressed state reported for any other remembered control Id.
     ''' </summary>
-    Dim srcibC1cOS As Boolean
+    Dim pictureShadingPressed As Boolean
     ''' <summary>
     ''' Id of the last control clicked, other than "图片底纹". It starts empty, and empty is treated the
     ''' same as "ShadingAutomatic" in every Select below.
     ''' </summary>
-    Dim eNriqWU049 As String
+    Dim lastShadingControlId As String
 
     '开发时隐藏：开发时的开关，发布时关闭
     Private Const 开发时隐藏 As Boolean = False
@@ -65,7 +64,7 @@ Partial Public Class pridetoRibbon
     '字底纹按钮的图片：最近一次选中的底纹控件的图片
     Private ReadOnly Property aBtnSetStyleShadingImg As String
         Get
-            Return eNriqWU049
+            Return lastShadingControlId
         End Get
     End Property
 
@@ -79,12 +78,12 @@ Partial Public Class pridetoRibbon
         If 开发时隐藏 Then Return
 
         Dim imageFlag As Integer = 0
-        ' Example: after the user clicks a control with Id "X", eNriqWU049 is "X". A later click
+        ' Example: after the user clicks a control with Id "X", lastShadingControlId is "X". A later click
         ' on "图片底纹" then sets imageFlag to 1 and takes the image branch. If "ShadingAutomatic" was
         ' clicked last, or nothing has been clicked yet, it takes the formatting branch.
         Select Case control.Id
             Case "图片底纹"
-                Select Case eNriqWU049
+                Select Case lastShadingControlId
                     Case "", "ShadingAutomatic"
                         imageFlag = 0
                     Case Else
@@ -92,9 +91,9 @@ Partial Public Class pridetoRibbon
                 End Select
             Case "ShadingAutomatic"
                 imageFlag = 0
-                eNriqWU049 = control.Id
+                lastShadingControlId = control.Id
             Case Else
-                eNriqWU049 = control.Id
+                lastShadingControlId = control.Id
                 imageFlag = 1
         End Select
 
@@ -120,13 +119,13 @@ Partial Public Class pridetoRibbon
                         ' Only when the colour equals exactly 15066597 is a 10 percent texture
                         ' used, with an automatic foreground and a fixed background value. Every
                         ' other colour gets a solid fill in that colour.
-                        If F9diORPYwu = 15066597 Then
+                        If shadingColor = 15066597 Then
                             .Texture = Word.WdTextureIndex.wdTexture10Percent
                             .ForegroundPatternColor = WdColor.wdColorAutomatic
                             .BackgroundPatternColor = -603914241
                         Else
                             .Texture = Word.WdTextureIndex.wdTextureSolid
-                            .ForegroundPatternColor = F9diORPYwu
+                            .ForegroundPatternColor = shadingColor
                             .BackgroundPatternColor = WdColor.wdColorAutomatic
                         End If
                     End With
@@ -136,28 +135,28 @@ Partial Public Class pridetoRibbon
 
                         .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                         .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                        .Color = F9diORPYwu
+                        .Color = shadingColor
                     End With
 
                     With .Borders(Word.WdBorderType.wdBorderRight)
 
                         .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                         .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                        .Color = F9diORPYwu
+                        .Color = shadingColor
                     End With
 
                     With .Borders(Word.WdBorderType.wdBorderTop)
 
                         .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                         .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                        .Color = F9diORPYwu
+                        .Color = shadingColor
                     End With
 
                     With .Borders(Word.WdBorderType.wdBorderBottom)
 
                         .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                         .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                        .Color = F9diORPYwu
+                        .Color = shadingColor
                     End With
 
                     ' Clearing the horizontal border keeps a multi-paragraph selection inside one
@@ -178,11 +177,11 @@ Partial Public Class pridetoRibbon
                 ' The old spacing is captured before it is overwritten, so removal can put it
                 ' back. Only the first paragraph's space before and the last paragraph's space
                 ' after are changed; Paragraphs(Count) is the last paragraph.
-                V0kOjDXxaO = Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore
-                a1qi0E9u4U = Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore
+                savedLineUnitBefore = Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore
+                savedSpaceBefore = Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore
                 Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = 1
-                CfFOUg8X7q = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter
-                tOxiZcjYao = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter
+                savedLineUnitAfter = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter
+                savedSpaceAfter = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter
                 Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = 0.5
 
             Else
@@ -213,11 +212,11 @@ Partial Public Class pridetoRibbon
                 ' The values written back are those saved by the most recent apply in either
                 ' handler. If no apply has run, the fields still hold their defaults.
                 ' FirstLineIndent of the first paragraph is also reset to 0.
-                Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = V0kOjDXxaO
+                Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = savedLineUnitBefore
                 Globals.ThisAddIn.Application.Selection.Paragraphs(1).FirstLineIndent = Globals.ThisAddIn.Application.CentimetersToPoints(0)
-                Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore = a1qi0E9u4U
-                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = CfFOUg8X7q
-                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter = tOxiZcjYao
+                Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore = savedSpaceBefore
+                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = savedLineUnitAfter
+                Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter = savedSpaceAfter
 
             End If
 
@@ -227,7 +226,7 @@ Partial Public Class pridetoRibbon
         Else
 
             ' The image branch changes no paragraph formatting. It only runs the
-            ' "ShowFormatRibbonTab" command and updates srcibC1cOS, though it still opens and
+            ' "ShowFormatRibbonTab" command and updates pictureShadingPressed, though it still opens and
             ' closes an undo record.
             urCustom.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("设置字底色图"))
             Globals.ThisAddIn.Application.CommandBars.ExecuteMso("ShowFormatRibbonTab")
@@ -237,7 +236,7 @@ Partial Public Class pridetoRibbon
 
         urCustom.EndCustomRecord()
 
-        dUlOzKNNJA = value
+        lastShadingValue = value
 
     End Sub
     ''' <summary>
@@ -250,9 +249,9 @@ Partial Public Class pridetoRibbon
         Dim dlg As New ColorDialog()
         ' FromOle and ToOle convert between the integer form stored in the field and a
         ' System.Drawing.Color, so the dialog opens on the colour last used.
-        dlg.Color = ColorTranslator.FromOle(CInt(F9diORPYwu))
+        dlg.Color = ColorTranslator.FromOle(CInt(shadingColor))
         If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            F9diORPYwu = ColorTranslator.ToOle(dlg.Color)
+            shadingColor = ColorTranslator.ToOle(dlg.Color)
 
             Dim urCustom As UndoRecord = Globals.ThisAddIn.Application.UndoRecord
 
@@ -266,13 +265,13 @@ Partial Public Class pridetoRibbon
                 .CharacterUnitRightIndent = 4
 
                 With .Shading
-                    If F9diORPYwu = 15066597 Then
+                    If shadingColor = 15066597 Then
                         .Texture = Word.WdTextureIndex.wdTexture10Percent
                         .ForegroundPatternColor = WdColor.wdColorAutomatic
                         .BackgroundPatternColor = -603914241
                     Else
                         .Texture = Word.WdTextureIndex.wdTextureSolid
-                        .ForegroundPatternColor = F9diORPYwu
+                        .ForegroundPatternColor = shadingColor
                         .BackgroundPatternColor = WdColor.wdColorAutomatic
                     End If
                 End With
@@ -281,28 +280,28 @@ Partial Public Class pridetoRibbon
 
                     .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                     .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                    .Color = F9diORPYwu
+                    .Color = shadingColor
                 End With
 
                 With .Borders(Word.WdBorderType.wdBorderRight)
 
                     .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                     .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                    .Color = F9diORPYwu
+                    .Color = shadingColor
                 End With
 
                 With .Borders(Word.WdBorderType.wdBorderTop)
 
                     .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                     .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                    .Color = F9diORPYwu
+                    .Color = shadingColor
                 End With
 
                 With .Borders(Word.WdBorderType.wdBorderBottom)
 
                     .LineStyle = Word.WdLineStyle.wdLineStyleSingle
                     .LineWidth = Word.WdLineWidth.wdLineWidth600pt
-                    .Color = F9diORPYwu
+                    .Color = shadingColor
                 End With
 
                 .Borders(Word.WdBorderType.wdBorderHorizontal).LineStyle = Word.WdLineStyle.wdLineStyleNone
@@ -319,17 +318,17 @@ Partial Public Class pridetoRibbon
 
             ' This overwrites the saved spacing again, so a later removal restores what was
             ' captured here rather than from an earlier toggle.
-            V0kOjDXxaO = Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore
-            a1qi0E9u4U = Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore
+            savedLineUnitBefore = Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore
+            savedSpaceBefore = Globals.ThisAddIn.Application.Selection.Paragraphs(1).SpaceBefore
             Globals.ThisAddIn.Application.Selection.Paragraphs(1).LineUnitBefore = 1
-            CfFOUg8X7q = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter
-            tOxiZcjYao = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter
+            savedLineUnitAfter = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter
+            savedSpaceAfter = Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).SpaceAfter
             Globals.ThisAddIn.Application.Selection.Paragraphs(Globals.ThisAddIn.Application.Selection.Paragraphs.Count).LineUnitAfter = 0.5
 
             SetCharShadingPress(True)
 
             urCustom.EndCustomRecord()
-            dUlOzKNNJA = True
+            lastShadingValue = True
 
         End If
 
@@ -342,7 +341,7 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Function SetCharShadingImage(ByVal control As Microsoft.Office.Core.IRibbonControl) As String
 
-        Select Case eNriqWU049
+        Select Case lastShadingControlId
             Case "ShadingAutomatic", ""
                 Return "字符底纹_压透"
 
@@ -359,29 +358,29 @@ Partial Public Class pridetoRibbon
     ''' </summary>
     Public Sub SetCharShadingPress(ByVal setvalue As Boolean)
 
-        eChiiRqjUr = setvalue
+        automaticShadingPressed = setvalue
         ribbon.InvalidateControl("图片底纹")
         ribbon.InvalidateControl("ShadingAutomatic")
 
     End Sub
     Public Sub SetCharShadingPress2(ByVal setvalue As Boolean)
 
-        srcibC1cOS = setvalue
+        pictureShadingPressed = setvalue
         ribbon.InvalidateControl("字底色")
         ribbon.InvalidateControl("设置底纹颜色")
 
     End Sub
     ''' <summary>
-    ''' getPressed callback. Which flag it returns depends on eNriqWU049, so the same control can
+    ''' getPressed callback. Which flag it returns depends on lastShadingControlId, so the same control can
     ''' show a different state after the remembered Id changes.
     ''' </summary>
     Public Function btnCharShading_getPress(ByVal control As Microsoft.Office.Core.IRibbonControl) As Boolean
 
-        Select Case eNriqWU049
+        Select Case lastShadingControlId
             Case "ShadingAutomatic", ""
-                Return eChiiRqjUr
+                Return automaticShadingPressed
             Case Else
-                Return srcibC1cOS
+                Return pictureShadingPressed
         End Select
 
 
@@ -409,8 +408,8 @@ Partial Public Class pridetoRibbon
         ' The filter is set on the active document before the styles pane is opened, and the two
         ' TaskPaneHelper calls run after it opens.
         Globals.ThisAddIn.Application.CommandBars.ExecuteMso("ApplyStyles")
-        N7LIZXeTI8XqQWP2EV.TaskPaneHelper.ToggleFormattingPaneOption()
-        N7LIZXeTI8XqQWP2EV.TaskPaneHelper.ClickFormattingPaneButton()
+        TaskPanes.TaskPaneHelper.ToggleFormattingPaneOption()
+        TaskPanes.TaskPaneHelper.ClickFormattingPaneButton()
     End Sub
 
 End Class

@@ -34,7 +34,7 @@ Partial Public Class pridetoRibbon
                 ' Path is empty for a document that was never saved, so there is no folder on disk
                 ' to rename within.
                 If filePath = "" Then
-                    O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate("当前文档必须保存到硬盘才能使用该功能！"), MsgBoxStyle.Exclamation)
+                    Dialogs.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate("当前文档必须保存到硬盘才能使用该功能！"), MsgBoxStyle.Exclamation)
                     Exit Sub
                 End If
 
@@ -130,10 +130,10 @@ Partial Public Class pridetoRibbon
             Else
                 ' Reached when a protected-view window is active; ActiveDocument is never read in
                 ' that case.
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate(StringProtection.StringTable.GetString(45512)), MsgBoxStyle.Information)
+                Dialogs.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate(StringProtection.StringTable.GetString(45512)), MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Dialogs.CenteredDialog.CenteredMsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -219,7 +219,7 @@ Partial Public Class pridetoRibbon
         If My.Computer.FileSystem.FileExists(strFileName) Then
             Process.Start(strFileName)
         Else
-            O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate(StringProtection.StringTable.GetString(46010)), MsgBoxStyle.Exclamation)
+            Dialogs.CenteredDialog.CenteredMsgBox(Globals.ThisAddIn.Translate(StringProtection.StringTable.GetString(46010)), MsgBoxStyle.Exclamation)
         End If
     End Sub
 

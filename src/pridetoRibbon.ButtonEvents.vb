@@ -7,7 +7,7 @@ Partial Public Class pridetoRibbon
     ''' Holds the image name that glyAlign_getImage hands back to the ribbon, in the form
     ''' "image_background|" followed by the alignment suffix of the last gallery item clicked.
     ''' </summary>
-    Private hAKO6Ornrt As String
+    Private alignGalleryImage As String
 #Region " 段落设置 "
 
 #End Region
@@ -76,7 +76,7 @@ Partial Public Class pridetoRibbon
             ' always closes the undo record.
             Try
                 With Globals.ThisAddIn.Application.Selection
-                    hAKO6Ornrt = "image_background|" & id.Replace("word_alignment_", "")
+                    alignGalleryImage = "image_background|" & id.Replace("word_alignment_", "")
                     Select Case id.Replace("word_alignment_", "")
                         Case "LeftTop"
                             .ParagraphFormat.Alignment = Word.WdParagraphAlignment.wdAlignParagraphLeft
@@ -121,7 +121,7 @@ Partial Public Class pridetoRibbon
     ''' clicked.
     ''' </summary>
     Public Function glyAlign_getImage(ByVal control As Office.IRibbonControl) As String
-        Return hAKO6Ornrt
+        Return alignGalleryImage
     End Function
 
 #End Region

@@ -41,9 +41,9 @@ Namespace Global.PowerToolCenter
 
         Private Sub btnRegister_Click(ByVal sender As Object, ByVal e As EventArgs)
             If Register.SetRegInfo(txtName.Text.Trim(), txtKey.Text.Trim(), "", "", "", "", "", "") Then
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox("注册成功", MsgBoxStyle.Information, Text)
+                Dialogs.CenteredDialog.CenteredMsgBox("注册成功", MsgBoxStyle.Information, Text)
             Else
-                O7LPJMRZREsGpn6F5f.CenteredDialog.CenteredMsgBox("注册失败: 注册服务未接受此注册码", MsgBoxStyle.Exclamation, Text)
+                Dialogs.CenteredDialog.CenteredMsgBox("注册失败: 注册服务未接受此注册码", MsgBoxStyle.Exclamation, Text)
             End If
             ShowRegistration()
         End Sub

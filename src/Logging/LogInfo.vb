@@ -1,5 +1,5 @@
 Imports melvavan
-Namespace Global.FCXU1CoGLTKB3nQ4er
+Namespace Global.Logging
 Class LogInfo
     Public Sub New()
 

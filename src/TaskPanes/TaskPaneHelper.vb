@@ -3,7 +3,7 @@ Option Explicit On
 
 
 Imports melvavan
-Namespace Global.N7LIZXeTI8XqQWP2EV
+Namespace Global.TaskPanes
     Module TaskPaneHelper
 
         '声明API函数

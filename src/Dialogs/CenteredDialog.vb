@@ -3,7 +3,7 @@ Option Explicit On
 
 
 Imports melvavan
-Namespace Global.O7LPJMRZREsGpn6F5f
+Namespace Global.Dialogs
     Module CenteredDialog
 
 
@@ -84,7 +84,7 @@ Namespace Global.O7LPJMRZREsGpn6F5f
                     Exit Function
                 End If
 
-                ownerFound = GetWindowRect(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), ownerRect) <> 0
+                ownerFound = GetWindowRect(TaskPanes.TaskPaneHelper.GetWordWindowHandle(), ownerRect) <> 0
 
                 Call GetWindowRect(wParam, dialogRect)
 
@@ -107,7 +107,7 @@ Namespace Global.O7LPJMRZREsGpn6F5f
         Public Function CenteredMsgBox(ByVal prompt As Object, Optional ByVal buttons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal title As Object = Nothing) As MsgBoxResult
             ' 得到调用Msgbox的窗口句柄; where Windows' hooks are missing the box shows uncentred.
             Try
-                Dim hInstance As Integer = GetWindowLong(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
+                Dim hInstance As Integer = GetWindowLong(TaskPanes.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
                 ' 得到Msgbox窗口的线程ID
                 Dim threadId As Int32 = GetCurrentThreadId()
                 ' 为新窗口创建消息钩子
@@ -131,7 +131,7 @@ Namespace Global.O7LPJMRZREsGpn6F5f
             ' Installs the same centring hook as CenteredMsgBox. Any positive centred position
             ' replaces the placement set by xPos and yPos.
             Try
-                hInstance = GetWindowLong(N7LIZXeTI8XqQWP2EV.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
+                hInstance = GetWindowLong(TaskPanes.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
                 threadId = GetCurrentThreadId()
 
                 hookProc = AddressOf CenterDialogHookProc
