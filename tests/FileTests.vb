@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Core = Microsoft.Office.Core
 Imports Word = Microsoft.Office.Interop.Word
 
-''' <summary>F1-F18: files and windows, run from the ribbon on documents saved in a fresh folder.</summary>
+''' <summary>Files and windows, run from the ribbon on documents saved in a fresh folder.</summary>
 Public Class FileTests
 
     ''' <summary>The text of a file as Word opens it afresh, without the final paragraph mark.</summary>
@@ -16,7 +16,7 @@ Public Class FileTests
         f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, name).PerformClick()))
     End Sub
 
-    ''' <summary>F1: with no template Word's new-document command runs; the template in the stored template folder gives the new document, shown with its map.</summary>
+    ''' <summary>With no template Word's new-document command runs; the template in the stored template folder gives the new document, shown with its map.</summary>
     <Fact>
     Public Sub NewDocumentComesFromTheStoredTemplateFolder()
         Using s As New Session("body")
@@ -31,7 +31,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F2: Save writes the edits to the file; a document never saved goes to Word's Save As.</summary>
+    ''' <summary>Save writes the edits to the file; a document never saved goes to Word's Save As.</summary>
     <Fact>
     Public Sub SaveWritesTheFileOrAsksWordToSaveAs()
         Using s As New Session("old")
@@ -48,7 +48,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F3: save and close writes and closes the document, then quits Word when the user agrees.</summary>
+    ''' <summary>Save and close writes and closes the document, then quits Word when the user agrees.</summary>
     <Fact>
     Public Sub SaveAndCloseWritesTheFileAndOffersToQuit()
         Using s As New Session("old"), a As New Answers("OK")
@@ -60,7 +60,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F3: close all without saving leaves the files as they were on disk.</summary>
+    ''' <summary>Close all without saving leaves the files as they were on disk.</summary>
     <Fact>
     Public Sub CloseAllWithoutSavingClosesEveryWindow()
         Using s As New Session("one")
@@ -73,7 +73,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F4: copy puts a copy beside the file; move takes the file away and reopens it there.</summary>
+    ''' <summary>Copy puts a copy beside the file; move takes the file away and reopens it there.</summary>
     <Fact>
     Public Sub CopyAndMoveTheFile()
         Using s As New Session("text")
@@ -88,7 +88,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F5: after the confirmation the document is closed, its file deleted and dropped from the recent files.</summary>
+    ''' <summary>After the confirmation the document is closed, its file deleted and dropped from the recent files.</summary>
     <Fact>
     Public Sub CloseAndDeleteRemovesTheFileAndItsRecentEntry()
         Using s As New Session("text"), a As New Answers("OK")
@@ -100,7 +100,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F6: each file chosen in the open dialog is opened.</summary>
+    ''' <summary>Each file chosen in the open dialog is opened.</summary>
     <Fact>
     Public Sub OpenUnsavedFilesOpensEachChosenFile()
         Using s As New Session("text")
@@ -114,7 +114,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F7: the full file name goes to the clipboard.</summary>
+    ''' <summary>The full file name goes to the clipboard.</summary>
     <Fact>
     Public Sub CopyFilePathPutsTheFullNameOnTheClipboard()
         Using s As New Session("text"), a As New Answers("OK")
@@ -123,7 +123,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F8: the page with the caret, and the selection, are printed.</summary>
+    ''' <summary>The page with the caret, and the selection, are printed.</summary>
     <Fact>
     Public Sub PrintCurrentPageAndSelection()
         Using s As New Session("one" & ChrW(12) & "two words")
@@ -135,7 +135,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F9: the rename dialog and the garbled-name dialog save the document under the new name and delete the old file.</summary>
+    ''' <summary>The rename dialog and the garbled-name dialog save the document under the new name and delete the old file.</summary>
     <Fact>
     Public Sub RenameSavesUnderTheNewNameAndDeletesTheOldFile()
         Using s As New Session("text")
@@ -163,7 +163,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F9: a new name that cannot be saved is reported, the file stays and Word's alerts come back on.</summary>
+    ''' <summary>A new name that cannot be saved is reported, the file stays and Word's alerts come back on.</summary>
     <Fact>
     Public Sub RenameThatCannotSaveTurnsAlertsBackOn()
         Using s As New Session("text"), a As New Answers(New Action(Of Form)(Sub(f)
@@ -177,7 +177,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F10, F11: unregistered, conversion to the new format and the snapshot stop at their licence checks.</summary>
+    ''' <summary>Unregistered, conversion to the new format and the snapshot stop at their licence checks.</summary>
     <Fact>
     Public Sub SaveAsNewAndSnapshotStopAtTheLicenceCheck()
         Using s As New Session("text")
@@ -190,7 +190,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F12: the document is split into files of N pages each; a folder that cannot be written to is reported, not answered with success.</summary>
+    ''' <summary>The document is split into files of N pages each; a folder that cannot be written to is reported, not answered with success.</summary>
     <Fact>
     Public Sub SplitEveryNPagesWritesOneFilePerChunk()
         Dim folder As String = Nothing
@@ -221,7 +221,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F13: the pages typed in the box, the last page too, are copied into new documents.</summary>
+    ''' <summary>The pages typed in the box, the last page too, are copied into new documents.</summary>
     <Fact>
     Public Sub CopyChosenPagesIntoNewDocuments()
         Using s As New Session("p1" & ChrW(12) & "p2" & ChrW(12) & "p3")
@@ -236,7 +236,7 @@ Public Class FileTests
         End Using
     End Sub
 
-    ''' <summary>F14: the chosen files are merged, one after another on new pages, into a new document; OK on an empty list leaves OK usable.</summary>
+    ''' <summary>The chosen files are merged, one after another on new pages, into a new document; OK on an empty list leaves OK usable.</summary>
     <Fact>
     Public Sub MergeJoinsTheChosenFilesInANewDocument()
         Using s As New Session("text")
@@ -269,7 +269,7 @@ Public Class FileTests
         Return XDocument.Load(SlotStore).Root.Element("MySaveFilesPath").Element("MyFilePath" & n)
     End Function
 
-    ''' <summary>F15: the file and its folder take the first free slots, open from their button and are renamed in the settings form, whose reset keeps them; the slot buttons stay hidden behind the trial check.</summary>
+    ''' <summary>The file and its folder take the first free slots, open from their button and are renamed in the settings form, whose reset keeps them; the slot buttons stay hidden behind the trial check.</summary>
     <Fact>
     Public Sub SlotsAreAddedOpenedAndEdited()
         File.Delete(SlotStore)
@@ -312,7 +312,7 @@ Public Class FileTests
         File.Delete(SlotStore)
     End Sub
 
-    ''' <summary>F15: a menu with no path type yet opens empty; a type's entries, as the settings form writes them, fill its menu and open their file.</summary>
+    ''' <summary>A menu with no path type yet opens empty; a type's entries, as the settings form writes them, fill its menu and open their file.</summary>
     <Fact>
     Public Sub PathTypeMenuListsAndOpensItsEntries()
         File.Delete(SlotStore)
@@ -330,7 +330,7 @@ Public Class FileTests
         File.Delete(SlotStore)
     End Sub
 
-    ''' <summary>F16: after the confirmation, the recent-file entries of Word's list are deleted from the registry.</summary>
+    ''' <summary>After the confirmation, the recent-file entries of Word's list are deleted from the registry.</summary>
     <Fact>
     Public Sub ClearRecentDeletesTheRecentFileEntries()
         ' The key, the value marker and the version are hidden strings joined with Word's version.
@@ -348,7 +348,7 @@ Public Class FileTests
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(key, False)
     End Sub
 
-    ''' <summary>F17: the personal and shared template folders chosen are stored as Word's user and workgroup templates paths.</summary>
+    ''' <summary>The personal and shared template folders chosen are stored as Word's user and workgroup templates paths.</summary>
     <Fact>
     Public Sub TemplateFolderIsStoredForWord()
         Dim key As String = "HKEY_CURRENT_USER\Software\Microsoft\Office\16.0\Word\Options\Paths"
@@ -366,7 +366,7 @@ Public Class FileTests
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft\Office\16.0\Word\Options\Paths", False)
     End Sub
 
-    ''' <summary>F18: resetting the quick access toolbar writes Word's first toolbar back and marks it reset; the default reset clears the mark.</summary>
+    ''' <summary>Resetting the quick access toolbar writes Word's first toolbar back and marks it reset; the default reset clears the mark.</summary>
     <Fact>
     Public Sub ResetQuickAccessToolbarWritesTheDefaultToolbar()
         ' The folder and file names are hidden strings.

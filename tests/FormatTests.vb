@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Word = Microsoft.Office.Interop.Word
 
-''' <summary>P1-P21: formatting and view jobs, run from the ribbon on documents made for them.</summary>
+''' <summary>Formatting and view jobs, run from the ribbon on documents made for them.</summary>
 Public Class FormatTests
 
     ''' <summary>A 200x100 pixel picture (150x75 pt) inserted at position at.</summary>
@@ -25,7 +25,7 @@ Public Class FormatTests
                End Sub
     End Function
 
-    ''' <summary>P1 and the shading label: unregistered, both stop at their licence check.</summary>
+    ''' <summary>Superscript, subscript and the shading label: unregistered, both stop at their licence check.</summary>
     <Fact>
     Public Sub SuperscriptAndShadingLabelStopAtTheLicenceCheck()
         Using s As New Session("H2O")
@@ -38,7 +38,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P2: automatic shading boxes the selected paragraphs; pressing again removes the box and restores the spacing.</summary>
+    ''' <summary>Automatic shading boxes the selected paragraphs; pressing again removes the box and restores the spacing.</summary>
     <Fact>
     Public Sub CharShadingBoxesTheParagraphsAndRemovesTheBox()
         Using s As New Session("one" & vbCr & "two" & vbCr & "three")
@@ -63,7 +63,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P2: the colour button boxes the paragraph in the colour chosen; cancelling the colour changes nothing.</summary>
+    ''' <summary>The colour button boxes the paragraph in the colour chosen; cancelling the colour changes nothing.</summary>
     <Fact>
     Public Sub ShadingColourBoxesOnlyWhenAColourIsChosen()
         Using s As New Session("one")
@@ -79,7 +79,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P2: a picture shading choice only opens Word's format tab and becomes the button's image.</summary>
+    ''' <summary>A picture shading choice only opens Word's format tab and becomes the button's image.</summary>
     <Fact>
     Public Sub ShadingPictureChoiceOnlyOpensTheFormatTab()
         Using s As New Session("one")
@@ -90,7 +90,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P3: the styles pane opens filtered to the styles in use.</summary>
+    ''' <summary>The styles pane opens filtered to the styles in use.</summary>
     <Fact>
     Public Sub StylePaneOpensOnTheStylesInUse()
         Using s As New Session("one")
@@ -101,7 +101,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P4: a gallery item aligns the paragraph and the cell, and becomes the gallery's image.</summary>
+    ''' <summary>A gallery item aligns the paragraph and the cell, and becomes the gallery's image.</summary>
     <Fact>
     Public Sub AlignGalleryAlignsParagraphAndCell()
         Using s As New Session("x")
@@ -116,7 +116,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P5: the two centring buttons centre the cell vertically and the paragraph horizontally.</summary>
+    ''' <summary>The two centring buttons centre the cell vertically and the paragraph horizontally.</summary>
     <Fact>
     Public Sub CentringButtonsCentreCellAndParagraph()
         Using s As New Session("x")
@@ -131,7 +131,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P6: paragraph adjusting gives the body layout: no side indents, two characters first line, justified.</summary>
+    ''' <summary>Paragraph adjusting gives the body layout: no side indents, two characters first line, justified.</summary>
     <Fact>
     Public Sub AdjustParagraphGivesTheBodyLayout()
         Using s As New Session("one" & vbCr & "two")
@@ -147,7 +147,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P7: tight spacing: at least 12 pt lines, no space between, half a line before the first and after the last.</summary>
+    ''' <summary>Tight spacing: at least 12 pt lines, no space between, half a line before the first and after the last.</summary>
     <Fact>
     Public Sub TightBulletSpacing()
         Using s As New Session("one" & vbCr & "two" & vbCr & "three")
@@ -163,7 +163,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P8: picture centring takes the pictures of the selection, or of the whole document.</summary>
+    ''' <summary>Picture centring takes the pictures of the selection, or of the whole document.</summary>
     <Fact>
     Public Sub PictureCentringTakesTheSelectionOrTheDocument()
         Using s As New Session("a" & vbCr & "b" & vbCr & "c")
@@ -179,7 +179,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P9: pictures of the whole document are scaled by the height percent, keeping their aspect.</summary>
+    ''' <summary>Pictures of the whole document are scaled by the height percent, keeping their aspect.</summary>
     <Fact>
     Public Sub ZoomPhotoScalesEveryPictureKeepingItsAspect()
         Using s As New Session("a" & ChrW(12) & "b")
@@ -192,7 +192,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P9: on the current page only, with the aspect unlocked, each side takes its own percent once.</summary>
+    ''' <summary>On the current page only, with the aspect unlocked, each side takes its own percent once.</summary>
     <Fact>
     Public Sub ZoomPhotoOnTheCurrentPageScalesEachSideOnce()
         Using s As New Session("a" & ChrW(12) & "b")
@@ -207,7 +207,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P9: chosen pages through the last one take the last page's pictures too, and none before them.</summary>
+    ''' <summary>Chosen pages through the last one take the last page's pictures too, and none before them.</summary>
     <Fact>
     Public Sub ZoomPhotoOnChosenPagesTakesTheLastPage()
         Using s As New Session("a" & ChrW(12) & "b" & ChrW(12) & "c")
@@ -225,7 +225,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P10: a spacing button sets the selection's line spacing and alone shows pressed.</summary>
+    ''' <summary>A spacing button sets the selection's line spacing and alone shows pressed.</summary>
     <Fact>
     Public Sub LineSpacingButtonSetsTheSpacing()
         Using s As New Session("one" & vbCr & "two")
@@ -239,7 +239,7 @@ Public Class FormatTests
     End Sub
 
     ''' <summary>
-    ''' P11: six pages, first page unnumbered, sections ending at pages 2 and 4: four sections, the last
+    ''' Six pages, first page unnumbered, sections ending at pages 2 and 4: four sections, the last
     ''' three numbered from 1 in their chosen styles, in the footer font kept when the font dialog is cancelled;
     ''' clearing removes the breaks again.
     ''' </summary>
@@ -278,7 +278,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P12: the zoom presets ask Word for page width, then one or two pages; text width fits the text.</summary>
+    ''' <summary>The zoom presets ask Word for page width, then one or two pages; text width fits the text.</summary>
     <Fact>
     Public Sub ZoomPresetsAskWordForTheirViews()
         Using s As New Session("x")
@@ -291,7 +291,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P13: the display menu's boxes set Word's view flags and read them back.</summary>
+    ''' <summary>The display menu's boxes set Word's view flags and read them back.</summary>
     <Fact>
     Public Sub DisplayMenuSetsViewFlags()
         Using s As New Session("x")
@@ -307,7 +307,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P14: the language chosen is stored for the user and still pressed after Word restarts.</summary>
+    ''' <summary>The language chosen is stored for the user and still pressed after Word restarts.</summary>
     <Fact>
     Public Sub LanguageChoiceIsKeptAcrossARestart()
         Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
@@ -325,7 +325,7 @@ Public Class FormatTests
         End Try
     End Sub
 
-    ''' <summary>P15: the edit-links button is enabled and opens Word's Links dialog.</summary>
+    ''' <summary>The edit-links button is enabled and opens Word's Links dialog.</summary>
     <Fact>
     Public Sub EditLinksOpensWordsLinksDialog()
         Using s As New Session("x")
@@ -335,7 +335,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P16: the date chosen in the list is typed at the selection.</summary>
+    ''' <summary>The date chosen in the list is typed at the selection.</summary>
     <Fact>
     Public Sub InsertDateTypesTheChosenFormat()
         Using s As New Session("Date: ")
@@ -350,7 +350,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P17: the AutoCorrect button opens Word's AutoCorrect dialog.</summary>
+    ''' <summary>The AutoCorrect button opens Word's AutoCorrect dialog.</summary>
     <Fact>
     Public Sub AutoCorrectOpensWordsDialog()
         Using s As New Session("x")
@@ -359,7 +359,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P18: select-shapes toggles Word's object selection; the selection pane opens with its gridlines once.</summary>
+    ''' <summary>Select-shapes toggles Word's object selection; the selection pane opens with its gridlines once.</summary>
     <Fact>
     Public Sub SelectShapesAndSelectionPaneRunWordsCommands()
         Using s As New Session("x")
@@ -371,7 +371,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P19: page optimisation hides the page gaps and fits the page; unchecked, it shows them again.</summary>
+    ''' <summary>Page optimisation hides the page gaps and fits the page; unchecked, it shows them again.</summary>
     <Fact>
     Public Sub PageOptimisationHidesPageGapsAndUndoesIt()
         Using s As New Session("x")
@@ -386,7 +386,7 @@ Public Class FormatTests
     End Sub
 
     ''' <summary>
-    ''' P20: the title format is taken in Word's Font dialog (which shows the font at the document's
+    ''' The title format is taken in Word's Font dialog (which shows the font at the document's
     ''' start); OK applies it with the indent to the selected paragraph; run again there, it takes the
     ''' indent off and takes the restore format, set in the same dialog. The dialog gives the colour as
     ''' Word's colour index.
@@ -417,7 +417,7 @@ Public Class FormatTests
         End Using
     End Sub
 
-    ''' <summary>P21: the magnifier's program is not in the system folder here, so the user is warned.</summary>
+    ''' <summary>The magnifier's program is not in the system folder here, so the user is warned.</summary>
     <Fact>
     Public Sub MagnifierWarnsWhenItsProgramIsMissing()
         Using s As New Session("x")

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports melvavan
 Imports Word = Microsoft.Office.Interop.Word
 
-''' <summary>G1-G7: calendars, name cards, six degrees, bookmarks, text and file encryption.</summary>
+''' <summary>Calendars, name cards, six degrees, bookmarks, text and file encryption.</summary>
 Public Class GeneratedTests
 
     Private Shared ReadOnly LocalData As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
@@ -41,7 +41,7 @@ Public Class GeneratedTests
         Return f
     End Function
 
-    ''' <summary>G1: a page for each year asked, each with the age in that year (counted from 1 at birth).</summary>
+    ''' <summary>A page for each year asked, each with the age in that year (counted from 1 at birth).</summary>
     <Fact>
     Public Sub YearCalendarHasAPageForEachYearWithItsAge()
         Using s As New Session(), a As New Answers(Calendar("1980", "2000", "2002", False))
@@ -58,7 +58,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G1 printed: the years go to a file, the working copy goes, and the user is asked about the folder.</summary>
+    ''' <summary>Printed, the year calendar: the years go to a file, the working copy goes, and the user is asked about the folder.</summary>
     <Fact>
     Public Sub YearCalendarPrintedToAFileRemovesTheWorkingCopy()
         Using s As New Session(), a As New Answers(Calendar("", "2010", "2011", True), "No")
@@ -79,7 +79,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G1, G2: years outside what the templates hold are refused before any file is written.</summary>
+    ''' <summary>Years outside what the templates hold are refused before any file is written.</summary>
     <Fact>
     Public Sub CalendarYearsOutsideTheTemplatesAreRefused()
         Using s As New Session(), a As New Answers(Calendar("", "1948", "1950", False), "OK", "1919", "OK", "abc", "OK")
@@ -94,7 +94,7 @@ Public Class GeneratedTests
     End Sub
 
     ''' <summary>
-    ''' G2: the caption lands in the first table's first cell and its first five characters are italic;
+    ''' The caption lands in the first table's first cell and its first five characters are italic;
     ''' each month's days go by weekday into its own table, December's leaving no earlier month's behind.
     ''' </summary>
     <Fact>
@@ -118,7 +118,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G3: a folded card per name in a new document, in the order typed, one page each, with the logo on both halves.</summary>
+    ''' <summary>A folded card per name in a new document, in the order typed, one page each, with the logo on both halves.</summary>
     <Fact>
     Public Sub NameCardsOnePagePerNameInTheOrderTyped()
         Using s As New Session()
@@ -151,7 +151,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G4: the six-degrees workbook is written to the temporary folder and handed to the shell.</summary>
+    ''' <summary>The six-degrees workbook is written to the temporary folder and handed to the shell.</summary>
     <Fact>
     Public Sub SixDegreesWorkbookWrittenToTempAndStarted()
         Using s As New Session()
@@ -169,7 +169,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G5: adding stops at its licence check; the list shows the added bookmarks, jumps to one and deletes them.</summary>
+    ''' <summary>Adding stops at its licence check; the list shows the added bookmarks, jumps to one and deletes them.</summary>
     <Fact>
     Public Sub BookmarksListedJumpedToAndDeleted()
         Using s As New Session("first" & vbCr & "second" & vbCr & "third")
@@ -195,7 +195,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G6: the caret's paragraph is encrypted and hidden, and decrypting gives the original back.</summary>
+    ''' <summary>The caret's paragraph is encrypted and hidden, and decrypting gives the original back.</summary>
     <Fact>
     Public Sub TextEncryptedHiddenAndDecryptedBack()
         Using s As New Session("secret line" & vbCr & "other")
@@ -217,7 +217,7 @@ Public Class GeneratedTests
     End Sub
 
     ''' <summary>
-    ''' G6 rules: a blank password uses the built-in key both ways; encrypted text is not encrypted
+    ''' Text encryption rules: a blank password uses the built-in key both ways; encrypted text is not encrypted
     ''' again; a wrong password keeps the form open and the text as it is; over ten lines are refused.
     ''' </summary>
     <Fact>
@@ -241,7 +241,7 @@ Public Class GeneratedTests
         End Using
     End Sub
 
-    ''' <summary>G7: the ribbon stops at the licence check; behind it, frmFileEncrypt encrypts the closed document and decrypts it back.</summary>
+    ''' <summary>The ribbon stops at the licence check; behind it, frmFileEncrypt encrypts the closed document and decrypts it back.</summary>
     <Fact>
     Public Sub FilesEncryptedAndDecryptedBackThroughTheForm()
         Using s As New Session("plain text")
@@ -277,7 +277,7 @@ Public Class GeneratedTests
     End Sub
 
     ''' <summary>
-    ''' G7 rules: a plain file is format 0; an encrypted name is format 2 and comes back on
+    ''' File encryption rules: a plain file is format 0; an encrypted name is format 2 and comes back on
     ''' decryption; a wrong password writes nothing; a name already taken gets a numbered one when
     ''' the user keeps the old file; encrypting in place keeps each file and removes each original.
     ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 ''' <summary>
-''' R1-R5: settings centre, online update, update switch, help, and the registration services, against
+''' Settings centre, online update, update switch, help, and the registration services, against
 ''' the licence server stand-in, started here on this machine; the add-in's service settings are
 ''' pointed at it, as the host's configuration does.
 ''' </summary>
@@ -16,7 +16,7 @@ Public Class RegistrationTests
         Threading.Thread.Sleep(300)
     End Sub
 
-    ''' <summary>R1: the settings centre shows the user unregistered; registering gets the service's refusal.</summary>
+    ''' <summary>The settings centre shows the user unregistered; registering gets the service's refusal.</summary>
     <Fact>
     Public Sub SettingsCentreRegistrationIsRefusedAndUserStaysUnregistered()
         Using s As New Session(), a As New Answers(
@@ -35,7 +35,7 @@ Public Class RegistrationTests
         End Using
     End Sub
 
-    ''' <summary>R1: About opens the same centre and then has the whole ribbon asked again.</summary>
+    ''' <summary>About opens the same centre and then has the whole ribbon asked again.</summary>
     <Fact>
     Public Sub AboutOpensTheCentreAndRefreshesTheRibbon()
         Using s As New Session(), a As New Answers("关闭")
@@ -45,7 +45,7 @@ Public Class RegistrationTests
         End Using
     End Sub
 
-    ''' <summary>R2: with no registration the online update stops before it asks the service.</summary>
+    ''' <summary>With no registration the online update stops before it asks the service.</summary>
     <Fact>
     Public Sub OnlineUpdateStopsWithoutRegistration()
         Using s As New Session(), a As New Answers()
@@ -55,7 +55,7 @@ Public Class RegistrationTests
     End Sub
 
     ''' <summary>
-    ''' R2/R5: the update check asks the service; its refusal of the key (-100) clears the stored
+    ''' The update check asks the service; its refusal of the key (-100) clears the stored
     ''' registration and refreshes the ribbon, so the user stays unregistered.
     ''' </summary>
     <Fact>
@@ -68,7 +68,7 @@ Public Class RegistrationTests
         End Using
     End Sub
 
-    ''' <summary>R3: the automatic update switch stores the user's choice.</summary>
+    ''' <summary>The automatic update switch stores the user's choice.</summary>
     <Fact>
     Public Sub AutoUpdateSwitchStoresTheChoice()
         Using s As New Session()
@@ -77,7 +77,7 @@ Public Class RegistrationTests
         End Using
     End Sub
 
-    ''' <summary>R4: the help video's address cannot be started here; the failure is reported, not thrown.</summary>
+    ''' <summary>The help video's address cannot be started here; the failure is reported, not thrown.</summary>
     <Fact>
     Public Sub HelpVideoReportsWhatStoppedIt()
         Using s As New Session(), a As New Answers("OK")
@@ -86,7 +86,7 @@ Public Class RegistrationTests
         End Using
     End Sub
 
-    ''' <summary>R5: each service client gets the stand-in's refusal.</summary>
+    ''' <summary>Each service client gets the stand-in's refusal.</summary>
     <Fact>
     Public Sub RegistrationServicesRefuse()
         Dim v1 As New melvavan.RegAuth.AddinRegAuth()

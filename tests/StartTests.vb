@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports WordHost
 
-''' <summary>S1-S4: the add-in starts in Word, gives its ribbon and keeps its tab choices.</summary>
+''' <summary>The add-in starts in Word, gives its ribbon and keeps its tab choices.</summary>
 Public Class StartTests
 
     ''' <summary>Every callback the ribbon XML names exists on the ribbon object with the signature Office calls.</summary>
@@ -37,7 +37,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ''' <summary>S2: unregistered, the licence-level controls stay hidden; texts come from the resources or the id.</summary>
+    ''' <summary>Unregistered, the licence-level controls stay hidden; texts come from the resources or the id.</summary>
     <Fact>
     Public Sub LicenceLevelControlsStayHiddenWhenUnregistered()
         Using s As New Session()
@@ -51,7 +51,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ''' <summary>S3: hiding the add-in's extra tab is kept across a restart of Word.</summary>
+    ''' <summary>Hiding the add-in's extra tab is kept across a restart of Word.</summary>
     <Fact>
     Public Sub HidingTheExtraTabIsKeptAcrossARestart()
         Using s As New Session()
@@ -63,7 +63,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ''' <summary>S4: the built-in tabs go by Word's ids; a tab's box in the Word-tabs menu stores the tab settings and refreshes that tab.</summary>
+    ''' <summary>The built-in tabs go by Word's ids; a tab's box in the Word-tabs menu stores the tab settings and refreshes that tab.</summary>
     <Fact>
     Public Sub BuiltInTabChoiceIsStoredAndItsTabRefreshed()
         Using s As New Session()

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Word = Microsoft.Office.Interop.Word
 
-''' <summary>T1-T21: text clean-up and conversion, run from the ribbon on documents holding the text.</summary>
+''' <summary>Text clean-up and conversion, run from the ribbon on documents holding the text.</summary>
 Public Class TextTests
 
     ''' <summary>The add-in's open modeless window of that type.</summary>
@@ -25,7 +25,7 @@ Public Class TextTests
         s.Doc.Range(start, [end]).Select()
     End Sub
 
-    ''' <summary>T1: the text button opens the trim form, which removes the spaces at both ends of each line and joins runs of tabs; it opens again after OK.</summary>
+    ''' <summary>The text button opens the trim form, which removes the spaces at both ends of each line and joins runs of tabs; it opens again after OK.</summary>
     <Fact>
     Public Sub TrimSpaceRemovesSpacesAndJoinsTabs()
         Using s As New Session("  a b  " & vbCr & "   " & vbCr & "c" & vbTab & vbTab & vbTab & "d ")
@@ -39,7 +39,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T1: trimming a selection keeps its formatting, and the other option makes full-width spaces half-width.</summary>
+    ''' <summary>Trimming a selection keeps its formatting, and the other option makes full-width spaces half-width.</summary>
     <Fact>
     Public Sub TrimSpaceKeepsFormatsAndHalvesFullWidthSpaces()
         Using s As New Session("a" & vbCr & "b" & ChrW(&H3000) & "c")
@@ -56,7 +56,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T2: soft returns become paragraphs, an empty paragraph follows each, and empty ones go again.</summary>
+    ''' <summary>Soft returns become paragraphs, an empty paragraph follows each, and empty ones go again.</summary>
     <Fact>
     Public Sub ParagraphMarksAreFixedAddedAndRemoved()
         Using s As New Session("a" & ChrW(11) & "b")
@@ -69,7 +69,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T3: half-width text becomes full-width, commas become enumeration commas, and the text button repeats the last.</summary>
+    ''' <summary>Half-width text becomes full-width, commas become enumeration commas, and the text button repeats the last.</summary>
     <Fact>
     Public Sub WidthAndCommaConversionAndTheTextButtonRepeatsTheLast()
         Using s As New Session("a,1 b")
@@ -84,7 +84,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T4: automatic numbering is taken off the selected paragraphs.</summary>
+    ''' <summary>Automatic numbering is taken off the selected paragraphs.</summary>
     <Fact>
     Public Sub ListNumbersAreRemoved()
         Using s As New Session("one" & vbCr & "two")
@@ -96,7 +96,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T5: line breaks followed by at least the given number of digits go with the digits.</summary>
+    ''' <summary>Line breaks followed by at least the given number of digits go with the digits.</summary>
     <Fact>
     Public Sub LineNumberRunsAreRemoved()
         Using s As New Session("a" & ChrW(11) & "1234b" & ChrW(11) & "12c")
@@ -107,7 +107,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T6: the marked text becomes italic, the rest stays upright.</summary>
+    ''' <summary>The marked text becomes italic, the rest stays upright.</summary>
     <Fact>
     Public Sub MarkedTextBecomesItalic()
         Using s As New Session("x (<<*>>) y")
@@ -119,7 +119,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T7: the selection goes through the ANSI code page: what it cannot hold becomes "?".</summary>
+    ''' <summary>The selection goes through the ANSI code page: what it cannot hold becomes "?".</summary>
     <Fact>
     Public Sub UnicodeToAnsiReplacesWhatTheCodePageLacks()
         Dim was As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
@@ -135,7 +135,7 @@ Public Class TextTests
         End Try
     End Sub
 
-    ''' <summary>T8: quotes, brackets and punctuation are stripped from the selection.</summary>
+    ''' <summary>Quotes, brackets and punctuation are stripped from the selection.</summary>
     <Fact>
     Public Sub QuotesAndPunctuationAreCleared()
         Using s As New Session(ChrW(8220) & "甲" & ChrW(8221) & "（乙）！丙.丁,戊；")
@@ -145,7 +145,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T9: the years are found and rewritten through the conversion tables, which are hidden, so they stay.</summary>
+    ''' <summary>The years are found and rewritten through the conversion tables, which are hidden, so they stay.</summary>
     <Fact>
     Public Sub YearNumbersAreRewrittenThroughTheHiddenTables()
         Using s As New Session("2023年和1999年")
@@ -158,7 +158,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T10: GBK text written as UTF-8 and read back as GBK is written back in place of the selection.</summary>
+    ''' <summary>GBK text written as UTF-8 and read back as GBK is written back in place of the selection.</summary>
     <Fact>
     Public Sub TranscodingReplacesTheSelection()
         Using s As New Session("你好")
@@ -171,7 +171,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T11: unregistered, the currency format stops at its licence check.</summary>
+    ''' <summary>Unregistered, the currency format stops at its licence check.</summary>
     <Fact>
     Public Sub CurrencySymbolStopsAtTheLicenceCheck()
         Using s As New Session("1234.5"), a As New Answers()
@@ -182,7 +182,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T12: unregistered, the symbol gallery stops at its licence check.</summary>
+    ''' <summary>Unregistered, the symbol gallery stops at its licence check.</summary>
     <Fact>
     Public Sub SymbolGalleryStopsAtTheLicenceCheck()
         Using s As New Session("ab")
@@ -192,7 +192,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T13: Word's Enclose Characters dialog is shown for the selection; the text stays.</summary>
+    ''' <summary>Word's Enclose Characters dialog is shown for the selection; the text stays.</summary>
     <Fact>
     Public Sub EnclosedCharactersShowWordsDialog()
         Using s As New Session("甲乙")
@@ -204,7 +204,7 @@ Public Class TextTests
     End Sub
 
     ''' <summary>
-    ''' T14: link addresses holding the find text get the new text, a display text that is the address
+    ''' Link addresses holding the find text get the new text, a display text that is the address
     ''' too; with no selection in every link, with text selected only in the links in it.
     ''' </summary>
     <Theory>
@@ -226,7 +226,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T15: the ticked kinds of object go from the document, the others stay.</summary>
+    ''' <summary>The ticked kinds of object go from the document, the others stay.</summary>
     <Fact>
     Public Sub TickedObjectsAreRemoved()
         Using s As New Session("ab")
@@ -246,7 +246,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T16: the document goes to the clipboard as text, one line a paragraph.</summary>
+    ''' <summary>The document goes to the clipboard as text, one line a paragraph.</summary>
     <Fact>
     Public Sub DocumentIsCopiedAsLineBrokenText()
         Using s As New Session("一" & vbCr & "二" & vbCr), a As New Answers("OK")
@@ -256,7 +256,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T17: the current page, or the pages typed, are deleted.</summary>
+    ''' <summary>The current page, or the pages typed, are deleted.</summary>
     <Fact>
     Public Sub PagesAreDeleted()
         Dim page As String = vbCr & ChrW(12)
@@ -271,7 +271,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T17: typed pages go whatever their order, the last pages too, and an empty item is skipped.</summary>
+    ''' <summary>Typed pages go whatever their order, the last pages too, and an empty item is skipped.</summary>
     <Fact>
     Public Sub TypedPagesAreDeletedInAnyOrder()
         Dim page As String = vbCr & ChrW(12)
@@ -286,7 +286,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T18, T19: unregistered, the outline sort and the removal of empty headings stop at their licence checks.</summary>
+    ''' <summary>Unregistered, the outline sort and the removal of empty headings stop at their licence checks.</summary>
     <Fact>
     Public Sub OutlineSortAndEmptyHeadingsStopAtTheLicenceCheck()
         Using s As New Session("A" & vbCr & "B" & vbCr & "body")
@@ -299,7 +299,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T20: the clipboard is pasted with the ticked clean-ups (empty lines and extra spaces go), or as a picture.</summary>
+    ''' <summary>The clipboard is pasted with the ticked clean-ups (empty lines and extra spaces go), or as a picture.</summary>
     <Fact>
     Public Sub SuperPasteCleansThePastedText()
         Using s As New Session("x")
@@ -321,7 +321,7 @@ Public Class TextTests
         End Using
     End Sub
 
-    ''' <summary>T21: the paragraphs of one style get another.</summary>
+    ''' <summary>The paragraphs of one style get another.</summary>
     <Fact>
     Public Sub StylesAreReplaced()
         Using s As New Session("A" & vbCr & "b" & vbCr & "C")
