@@ -27,7 +27,7 @@ Partial Public Class pridetoRibbon
         System.Windows.Forms.Application.DoEvents()
 
         Dim curDoc As Word.Document
-        Dim NATName As String = ""
+        Dim newName As String = ""
         Dim FullPath As String
 
         ' Only a normally opened document is handled; a protected-view window gets message 43534
@@ -42,9 +42,9 @@ Partial Public Class pridetoRibbon
                 FullPath = curDoc.FullName
             End If
 
-            ' Despite its name this is a Boolean flag. It is set only when an already current
-            ' format carries no macros, and it picks message 43478 instead of 43506.
-            Dim ErrorCount = False
+            ' Set only when an already current format carries no macros; it picks message 43478
+            ' instead of 43506.
+            Dim alreadyCurrent = False
 
             Dim mySaveFormat As Word.WdSaveFormat
             Dim MyState As MsgBoxResult
@@ -61,14 +61,14 @@ Partial Public Class pridetoRibbon
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docm")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".docm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
                         End If
                     Else
                         mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
-                        NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
+                        newName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
                     End If
                 Case Word.WdSaveFormat.wdFormatTemplate 'Word範本(.dot)
                     If curDoc.HasVBProject = True Then
@@ -77,18 +77,18 @@ Partial Public Class pridetoRibbon
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotm")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
                         End If
                     Else
                         mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
-                        NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
+                        newName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
                     End If
                 ' The To range matches every WdSaveFormat value from XMLDocument through
                 ' XMLDocumentMacroEnabled. These files are already current, so without a VB
-                ' project there is nothing to convert and ErrorCount is set.
+                ' project there is nothing to convert and alreadyCurrent is set.
                 Case Word.WdSaveFormat.wdFormatXMLDocument To Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled 'Word文件格式 (.docx)
                     If curDoc.HasVBProject = True Then
                         '儲存文件 內含巨集 \n\n'文件將會儲存為.docm檔\n\n是否要繼續?
@@ -96,13 +96,13 @@ Partial Public Class pridetoRibbon
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocumentMacroEnabled
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docm")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".docm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLDocument
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".docx")
                         End If
                     Else
-                        ErrorCount = True
+                        alreadyCurrent = True
                     End If
                 Case Word.WdSaveFormat.wdFormatXMLTemplate To Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled 'Word範本 (.dotx)
                     If curDoc.HasVBProject = True Then
@@ -111,31 +111,31 @@ Partial Public Class pridetoRibbon
                         If MyState = MsgBoxResult.Cancel Then GoTo lineEnd
                         If MyState = MsgBoxResult.Yes Then
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplateMacroEnabled
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotm")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotm")
                         Else
                             mySaveFormat = Word.WdSaveFormat.wdFormatXMLTemplate
-                            NATName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
+                            newName = System.IO.Path.ChangeExtension(curDoc.Name, ".dotx")
                         End If
                     Else
-                        ErrorCount = True
+                        alreadyCurrent = True
                     End If
 
-                ' Any other format leaves NATName empty, which leads to message 43506 with no
+                ' Any other format leaves newName empty, which leads to message 43506 with no
                 ' save.
                 Case Else
-                    NATName = ""
+                    newName = ""
             End Select
 
             ' Screen updating stays off through save, close and reopen, and is turned back on at
             ' the end of this branch, even when a step throws.
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Try
-                If NATName <> "" Then
+                If newName <> "" Then
                     ' ReadOnly is captured before Close, because the same value is reused both as
                     ' the read-only recommendation for SaveAs2 and as the ReadOnly flag when
                     ' reopening.
                     Dim MyReadOnlyValue As Boolean = curDoc.ReadOnly
-                    Dim myNewFileName As String = System.IO.Path.Combine(curDoc.Path, NATName)
+                    Dim myNewFileName As String = System.IO.Path.Combine(curDoc.Path, newName)
 
                     ' Alerts are suppressed only around SaveAs2 and Close so no prompt interrupts
                     ' the conversion; they are restored immediately after, even when either step
@@ -163,7 +163,7 @@ Partial Public Class pridetoRibbon
                     End If
 
                 Else
-                    If ErrorCount Then
+                    If alreadyCurrent Then
                         Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43478), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     Else
                         Dialogs.CenteredDialog.CenteredMsgBox(StringProtection.StringTable.GetString(43506), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
@@ -247,10 +247,10 @@ lineEnd:
     ''' 取得上一個相對按鈕狀態
     ''' </summary>
     ''' <remarks></remarks>
-    Private getScriptIdPress As String
+    Private lastScriptButtonId As String
 
     ''' <summary>
-    ''' Handles three buttons by Id and remembers the last explicit choice in getScriptIdPress.
+    ''' Handles three buttons by Id and remembers the last explicit choice in lastScriptButtonId.
     ''' btnScript repeats that choice, meaning superscript when nothing or btnSuperscript was chosen
     ''' and subscript otherwise; btnSuperscript records itself and applies superscript; any other Id
     ''' records itself and applies subscript. Example: clicking btnSubscript and then btnScript
@@ -261,7 +261,7 @@ lineEnd:
         Dim ValueMode As Integer = 0
         Select Case control.Id
             Case "btnScript"
-                Select Case getScriptIdPress
+                Select Case lastScriptButtonId
                     Case "", "btnSuperscript"
                         ValueMode = 0
                     Case Else
@@ -269,10 +269,10 @@ lineEnd:
                 End Select
 
             Case "btnSuperscript"
-                getScriptIdPress = control.Id
+                lastScriptButtonId = control.Id
                 ValueMode = 0
             Case Else
-                getScriptIdPress = control.Id
+                lastScriptButtonId = control.Id
                 ValueMode = 1
         End Select
 
@@ -302,7 +302,7 @@ lineEnd:
     ''' superscript image, and anything else shows the subscript image.
     ''' </summary>
     Function btnScript_getImage(control As IRibbonControl) As String
-        Select Case getScriptIdPress
+        Select Case lastScriptButtonId
             Case "", "btnSuperscript"
                 Return "new_script_sup.png"
             Case Else
@@ -325,7 +325,7 @@ lineEnd:
     Function btnScript_getPressed(control As IRibbonControl) As Boolean
         ' The pressed state is taken from Word's built-in Superscript or Subscript command via
         ' GetPressedMso, chosen by the remembered Id with the same rule as the click.
-        Select Case getScriptIdPress
+        Select Case lastScriptButtonId
             Case "", "btnSuperscript"
                 Return Globals.ThisAddIn.Application.CommandBars.GetPressedMso("Superscript")
             Case Else
