@@ -146,15 +146,15 @@ Partial Public Class pridetoRibbon
                 ' The original range is saved before the selection is narrowed to one character,
                 ' because its character count sets how many steps the loop takes.
                 Dim rngSel As Word.Range = Globals.ThisAddIn.Application.Selection.Range
-                Dim dlgBox1 As Object
-                dlgBox1 = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogFormatEncloseCharacters)
+                Dim encloseDialog As Object
+                encloseDialog = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogFormatEncloseCharacters)
                 Globals.ThisAddIn.Application.Selection.Characters(1).Select()
                 ' Show applies the dialog to the first character only; when the user cancels it, the
                 ' loop below takes no step. Option and Option2 are then read back so the same
                 ' settings can be reused for the rest.
-                Dim iLast As Integer = If(dlgBox1.Show() = -1, rngSel.Characters.Count, 1)
-                Dim iOpt1 As Integer = dlgBox1.Option
-                Dim iOpt2 As Integer = dlgBox1.Option2
+                Dim iLast As Integer = If(encloseDialog.Show() = -1, rngSel.Characters.Count, 1)
+                Dim iOpt1 As Integer = encloseDialog.Option
+                Dim iOpt2 As Integer = encloseDialog.Option2
                 Dim iStart As Integer
                 Dim strName As String
                 Globals.ThisAddIn.Application.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
@@ -175,7 +175,7 @@ Partial Public Class pridetoRibbon
                     End If
                     ' Execute applies the stored settings to the current character only when
                     ' Option2 is nonzero.
-                    If iOpt2 Then dlgBox1.Execute()
+                    If iOpt2 Then encloseDialog.Execute()
                     ' The selection does not move past the last character of the original range.
                     If i < rngSel.Characters.Count Then Globals.ThisAddIn.Application.Selection.Characters(1).Next(Word.WdUnits.wdCharacter, 1).Select()
                 Next
@@ -299,13 +299,13 @@ Partial Public Class pridetoRibbon
         Dim intEndPage As Integer
         Dim intZoomHeight As Integer
         Dim intZoomWidth As Integer
-        Dim FileEncryptionDialog As New frmSelectionOption
-        FileEncryptionDialog.ShowType = 1
-        FileEncryptionDialog.StartPage = 1
+        Dim zoomDialog As New frmSelectionOption
+        zoomDialog.ShowType = 1
+        zoomDialog.StartPage = 1
         ' The dialog's default page range runs from 1 to the page count of the first pane in the
         ' active window.
-        FileEncryptionDialog.EndPage = Globals.ThisAddIn.Application.ActiveDocument.ActiveWindow.Panes(1).Pages.Count
-        If FileEncryptionDialog.ShowDialog = DialogResult.OK Then
+        zoomDialog.EndPage = Globals.ThisAddIn.Application.ActiveDocument.ActiveWindow.Panes(1).Pages.Count
+        If zoomDialog.ShowDialog = DialogResult.OK Then
             With Globals.ThisAddIn.Application.UndoRecord
                 .StartCustomRecord(Globals.ThisAddIn.Application.LanguageSettings.LanguageID(Office.MsoAppLanguageID.msoLanguageIDUI))
                 With Globals.ThisAddIn.Application
@@ -314,14 +314,14 @@ Partial Public Class pridetoRibbon
 
                     Dim oImgShape As Word.InlineShape
                     oImgShapes = Nothing
-                    intStartPage = FileEncryptionDialog.StartPage
-                    intEndPage = FileEncryptionDialog.EndPage
-                    intZoomHeight = FileEncryptionDialog.ZoomHeight
-                    intZoomWidth = FileEncryptionDialog.ZoomWidth
+                    intStartPage = zoomDialog.StartPage
+                    intEndPage = zoomDialog.EndPage
+                    intZoomHeight = zoomDialog.ZoomHeight
+                    intZoomWidth = zoomDialog.ZoomWidth
                     'lngType 0：活动文档 
                     'lngType 1：当前页（书签 \Page）
                     'lngType 2:指定页 
-                    Select Case FileEncryptionDialog.PageType
+                    Select Case zoomDialog.PageType
                         Case 0
                             oImgShapes = .ActiveDocument.InlineShapes
                         Case 1
@@ -345,7 +345,7 @@ Partial Public Class pridetoRibbon
                     For Each oImgShape In oImgShapes
                         ' LockAspectRatio is set from the checkbox before the height and width are
                         ' assigned.
-                        oImgShape.LockAspectRatio = FileEncryptionDialog.chbLock.Checked
+                        oImgShape.LockAspectRatio = zoomDialog.chbLock.Checked
                         ' The / operator does floating-point division, so 50 gives a factor of
                         ' 0.5: a 200 pt high picture becomes 100 pt high. With the aspect ratio
                         ' locked, the new height already scales the width.
