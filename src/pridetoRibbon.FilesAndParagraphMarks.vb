@@ -28,11 +28,11 @@ Partial Public Class pridetoRibbon
             ' A saved file gets a confirmation that shows its full path. DefaultButton2 makes
             ' Cancel the default, so pressing Enter does not delete the file.
             If RecentPath <> "" Then  'Document da~ luu~
-                Dim tlkq As Microsoft.VisualBasic.MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("000000000877483B29837B2A879B82743E7C7B8B3D73368B88830A0A0DCABCB0BFCCCC0A0A0A0A504F484A550000000877485F4853832D2A7A823D798C3737877B0877848B8C3C8A7D837A2C7C0A0A0B0DCDCCC8C0C50000000877485F48538D3639877B0877848B8C3C8A7D837A2C7C0E3C0D0A0B0DCDCCC5BCC6C50000000877485F48538D3639877B0877848B8C3C8A7D837A2C7C0E210D0A0A0A0A504F484A550000") & "" & RecentPath & "" & Xor_String(""), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
-                If tlkq = MsgBoxResult.Cancel Then Exit Sub
+                Dim answer As Microsoft.VisualBasic.MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("000000000877483B29837B2A879B82743E7C7B8B3D73368B88830A0A0DCABCB0BFCCCC0A0A0A0A504F484A550000000877485F4853832D2A7A823D798C3737877B0877848B8C3C8A7D837A2C7C0A0A0B0DCDCCC8C0C50000000877485F48538D3639877B0877848B8C3C8A7D837A2C7C0E3C0D0A0B0DCDCCC5BCC6C50000000877485F48538D3639877B0877848B8C3C8A7D837A2C7C0E210D0A0A0A0A504F484A550000") & "" & RecentPath & "" & Xor_String(""), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
+                If answer = MsgBoxResult.Cancel Then Exit Sub
             ElseIf Not Globals.ThisAddIn.Application.ActiveDocument.Saved Then
-                Dim tlkq As Microsoft.VisualBasic.MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("000000000833051C2C8A0E0B083E3E735E70738A090F7F8B78898406372F2B340C0E000008B6E08FB68BB533470A6F657C686566756D760A0A0DCABCB0BFCCCC0A0A0A0A504F484A550000000833053B458A8A7F07417984347E882F288B8F068B769A913B2C0E001086CA233F0271677565110F02043B65072F090A0DCDCCC8C0C50000000833053B458A8A7F07417984347E882F288B8F068B769A913B2C0E001086CA233F0271677565110F02043B650F3C0D0A0B0DCDCCC5BCC6C50000000833053B458A8A7F07417984347E882F288B8F068B769A913B2C0E001086CA233F0271677565110F02043B650F210D0A0A0A0A504F484A550000") & "" & Globals.ThisAddIn.Application.ActiveDocument.Name & "" & Xor_String(""), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
-                If tlkq = MsgBoxResult.Cancel Then Exit Sub
+                Dim answer As Microsoft.VisualBasic.MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("000000000833051C2C8A0E0B083E3E735E70738A090F7F8B78898406372F2B340C0E000008B6E08FB68BB533470A6F657C686566756D760A0A0DCABCB0BFCCCC0A0A0A0A504F484A550000000833053B458A8A7F07417984347E882F288B8F068B769A913B2C0E001086CA233F0271677565110F02043B65072F090A0DCDCCC8C0C50000000833053B458A8A7F07417984347E882F288B8F068B769A913B2C0E001086CA233F0271677565110F02043B650F3C0D0A0B0DCDCCC5BCC6C50000000833053B458A8A7F07417984347E882F288B8F068B769A913B2C0E001086CA233F0271677565110F02043B650F210D0A0A0A0A504F484A550000") & "" & Globals.ThisAddIn.Application.ActiveDocument.Name & "" & Xor_String(""), MsgBoxStyle.Exclamation Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
+                If answer = MsgBoxResult.Cancel Then Exit Sub
             End If
 
             ' The document is closed before the file is touched, so it no longer holds the file
@@ -124,15 +124,15 @@ Partial Public Class pridetoRibbon
                     Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("00000000054572453D28773773"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
 
                 Case "4" ' mo tep tin voi MS Explorer
-                    Dim tlkq As Microsoft.VisualBasic.MsgBoxResult
+                    Dim answer As Microsoft.VisualBasic.MsgBoxResult
                     ' The question is asked before the process starts, but its answer is used only
                     ' afterwards.
-                    tlkq = Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("000000000447463D323735683237354445417D3C354045593F32417D353D343741"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
+                    answer = Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("000000000447463D323735683237354445417D3C354045593F32417D353D343741"), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
 
                     ' The argument is a fixed prefix joined directly to the full file name.
                     RecentPath = Xor_String("0005463F284036") + Globals.ThisAddIn.Application.ActiveDocument.FullName
                     System.Diagnostics.Process.Start(Xor_String("005E536B6B7574"), RecentPath)
-                    If (tlkq = MsgBoxResult.Yes) Then
+                    If (answer = MsgBoxResult.Yes) Then
                         ' Close(True) saves pending changes before closing, and only when the user
                         ' answered Yes.
                         Globals.ThisAddIn.Application.ActiveDocument.Close(True)

@@ -290,7 +290,7 @@ Partial Public Class pridetoRibbon
     Public Sub btnCloseAll_Click(ByVal [control] As Microsoft.Office.Core.IRibbonControl)
         If StringTable.IsEnabled(220) Then
             System.Windows.Forms.Application.DoEvents()
-            Dim curwDialog As Microsoft.Office.Interop.Word.Window = Globals.ThisAddIn.Application.ActiveWindow
+            Dim curWindow As Microsoft.Office.Interop.Word.Window = Globals.ThisAddIn.Application.ActiveWindow
             ' Counts running processes with a given name. When there is more than one, a notice is
             ' shown but the closing still goes ahead.
             Dim rscount As Integer = Process.GetProcessesByName(StringTable.GetString(39678)).Count()

@@ -86,8 +86,8 @@ Partial Public Class pridetoRibbon
                         Dim s As String = c.Range.Text.Substring(0, c.Range.Text.Length - 2)
                         ' Matches runs of digits, '.', '(', ')' and ','. Only runs that IsNumeric
                         ' accepts are reformatted.
-                        Dim matchCurrentSymbol As Regex = New Regex("[0123456789.(),]+")
-                        Dim mc As MatchCollection = matchCurrentSymbol.Matches(s)
+                        Dim numberPattern As Regex = New Regex("[0123456789.(),]+")
+                        Dim mc As MatchCollection = numberPattern.Matches(s)
                         Dim bReplace As Boolean = False
                         For Each cas As Match In mc
                             If IsNumeric(cas.Value) Then
@@ -131,8 +131,8 @@ Partial Public Class pridetoRibbon
                                 CurencySymbol = ""
                         End Select
                         Dim s As String = R.Text
-                        Dim matchCurrentSymbol As Regex = New Regex("[0123456789.(),]+")
-                        Dim mc As MatchCollection = matchCurrentSymbol.Matches(s)
+                        Dim numberPattern As Regex = New Regex("[0123456789.(),]+")
+                        Dim mc As MatchCollection = numberPattern.Matches(s)
                         For Each c As Match In mc
                             If IsNumeric(c.Value) Then
                                 Dim rp As String = Format(CDec(c.Value), sFormat)
