@@ -230,7 +230,7 @@ Partial Public Class pridetoRibbon
             ' closes an undo record.
             urCustom.StartCustomRecord(AddinCommon.CommonModule.GetLocalizedResource("设置字底色图"))
             Globals.ThisAddIn.Application.CommandBars.ExecuteMso("ShowFormatRibbonTab")
-            SetCharShadingPress2(value)
+            SetPictureShadingPress(value)
 
         End If
 
@@ -363,7 +363,7 @@ Partial Public Class pridetoRibbon
         ribbon.InvalidateControl("ShadingAutomatic")
 
     End Sub
-    Public Sub SetCharShadingPress2(ByVal setvalue As Boolean)
+    Public Sub SetPictureShadingPress(ByVal setvalue As Boolean)
 
         pictureShadingPressed = setvalue
         ribbon.InvalidateControl("字底色")

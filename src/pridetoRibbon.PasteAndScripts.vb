@@ -294,7 +294,7 @@ lineEnd:
 
         ' Invalidating makes the ribbon query the image and pressed callbacks again, so the split
         ' button shows the newly remembered direction.
-        SetScriptPress1()
+        InvalidateScriptButtons()
     End Sub
 
     ''' <summary>
@@ -310,7 +310,7 @@ lineEnd:
         End Select
     End Function
 
-    Sub SetScriptPress1()
+    Sub InvalidateScriptButtons()
         ribbon.InvalidateControl("btnScript")
         ribbon.InvalidateControl("btnSuperscript")
         ribbon.InvalidateControl("btnSubscript")

@@ -251,7 +251,7 @@ Partial Public Class pridetoRibbon
     ''' 删除文档中每一页后面的表格
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub RemoveTailTable_2(ByVal myDoc As Word.Document)
+    Private Sub RemoveTailTableAndDeletePages(ByVal myDoc As Word.Document)
         '删除整个第一行
         myDoc.Tables(1).Rows(1).Select()
         myDoc.ActiveWindow.Selection.Delete(Word.WdUnits.wdCharacter, 1)

@@ -25,7 +25,7 @@ Partial Public Class pridetoRibbon
     ''' unless IsEnabled(196) holds. Every recursive call has its own Try, so an error in one child
     ''' is swallowed there and its siblings are still visited.
     ''' </summary>
-    Public Shared Sub GetRibbonXmlNote(ByVal _note As System.Xml.XmlNode)
+    Public Shared Sub InvalidateRibbonXmlControls(ByVal _note As System.Xml.XmlNode)
         If StringTable.IsEnabled(196) Then
             Try
                 Dim node_list As New List(Of System.Xml.XmlNode)
@@ -63,7 +63,7 @@ Partial Public Class pridetoRibbon
 
                 If node_list.Count > 0 Then
                     For Each node As System.Xml.XmlNode In node_list
-                        GetRibbonXmlNote(node)
+                        InvalidateRibbonXmlControls(node)
                     Next
                 End If
             Catch ex As Exception
@@ -96,7 +96,7 @@ Partial Public Class pridetoRibbon
 
         ' LastChild is the last top-level node, so an XML declaration before the root element is
         ' skipped.
-        GetRibbonXmlNote(xmlDoc.LastChild)
+        InvalidateRibbonXmlControls(xmlDoc.LastChild)
 
     End Sub
     ''// 功能控件可用性设置
