@@ -118,7 +118,7 @@ Partial Public Class pridetoRibbon
                 Exit Sub
             End If
 
-            Select Case CStr(control.Tag)
+            Select Case control.Tag
                 Case "3"
                     System.Windows.Forms.Clipboard.SetText(Globals.ThisAddIn.Application.ActiveDocument.FullName)
                     Dialogs.CenteredDialog.CenteredMsgBox(Xor_String("00000000054572453D28773773"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
@@ -209,7 +209,7 @@ Partial Public Class pridetoRibbon
     Public Sub btnBanToQuan_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
         System.Windows.Forms.Application.DoEvents()
         If control.Id <> Xor_String("0003413D7041") Then
-            m_sLabel = CStr(control.Tag)
+            m_sLabel = control.Tag
             m_sSettingType = control.Id
         End If
         ribbon.InvalidateControl(Xor_String("00053C39312E20242B377F3C38482838"))
@@ -221,7 +221,7 @@ Partial Public Class pridetoRibbon
         ' Uses the same recording rule as btnBanToQuan_Click, with its own excluded Id, and
         ' invalidates the same control.
         If control.Id <> Xor_String("0003413D7242") Then
-            m_sLabel = CStr(control.Tag)
+            m_sLabel = control.Tag
             m_sSettingType = control.Id
         End If
         ribbon.InvalidateControl(Xor_String("00053C39312E20242B377F3C38482838"))
