@@ -68,8 +68,7 @@ Partial Public Class pridetoRibbon
                         Dim fxRenameEncoding = New frmRenameEncoding() With {
                             .OldFileName = strFileNameOnly
                         }
-                        Dim result As DialogResult = fxRenameEncoding.ShowDialog
-                        If result = DialogResult.OK Then
+                        If fxRenameEncoding.ShowDialog = DialogResult.OK Then
                             strFileName = fxRenameEncoding.NewFileName : bForceExtension = True
                         Else
                             Exit Sub
@@ -240,8 +239,7 @@ Partial Public Class pridetoRibbon
             Dim whichTable As Integer = CInt(Val(Mid(strT1, 2 * (i - 1) + 1, 2)) + 1)
             Dim b As Word.Table = myDoc.Tables(whichTable)
             '删除整行
-            Dim r1 As Word.Range = myDoc.Range(b.Rows(4).Range.Start, b.Rows(9).Range.End)
-            r1.Delete()
+            myDoc.Range(b.Rows(4).Range.Start, b.Rows(9).Range.End).Delete()
         Next
         ' Clearing the undo stack means these deletions cannot be undone from Word.
         Call myDoc.UndoClear()
@@ -263,8 +261,7 @@ Partial Public Class pridetoRibbon
             Dim whichTable As Integer = CInt(Val(Mid(strT1, 2 * (i - 1) + 1, 2)) + 1)
             Dim b As Word.Table = myDoc.Tables(whichTable)
             '删除整行
-            Dim r1 As Word.Range = myDoc.Range(b.Rows(4).Range.Start, b.Rows(9).Range.End)
-            r1.Delete()
+            myDoc.Range(b.Rows(4).Range.Start, b.Rows(9).Range.End).Delete()
         Next
         ' The leading page is removed only when the document's page-count property is greater than
         ' 1.

@@ -30,13 +30,11 @@ Partial Public Class pridetoRibbon
             Try
                 Dim node_list As New List(Of System.Xml.XmlNode)
                 If _note.ChildNodes.Count > 0 Then
-                    ' True only when the node has attributes and the named one exists. The
+                    ' Passes only when the node has attributes and the named one exists. The
                     ' attribute read on the next line uses a separate key, and if that key is
                     ' missing the exception skips this node's children as well.
-                    Dim AttributesNull As Boolean = _note.Attributes IsNot Nothing AndAlso _note.Attributes(StringTable.GetString(35962)) IsNot Nothing
-                    If AttributesNull Then
-                        Dim bolget As Boolean = _note.Attributes(StringTable.GetString(35986)).[Value] = StringTable.GetString(36010)
-                        If bolget Then
+                    If _note.Attributes IsNot Nothing AndAlso _note.Attributes(StringTable.GetString(35962)) IsNot Nothing Then
+                        If _note.Attributes(StringTable.GetString(35986)).[Value] = StringTable.GetString(36010) Then
                             ribbon.InvalidateControl(_note.Attributes.Item(StringTable.GetString(36060)).[Value])
                         End If
                     End If
@@ -49,12 +47,9 @@ Partial Public Class pridetoRibbon
                 Else
                     ' Leaf nodes get the same test but use their own separately fetched key
                     ' strings.
-                    Dim AttributesNull As Boolean = _note.Attributes IsNot Nothing AndAlso _note.Attributes(StringTable.GetString(36068)) IsNot Nothing
-                    If AttributesNull Then
-                        Dim bolget As Boolean = _note.Attributes(StringTable.GetString(36092)). _
-                            [Value] = StringTable.GetString(36116)
-
-                        If bolget Then
+                    If _note.Attributes IsNot Nothing AndAlso _note.Attributes(StringTable.GetString(36068)) IsNot Nothing Then
+                        If _note.Attributes(StringTable.GetString(36092)). _
+                            [Value] = StringTable.GetString(36116) Then
                             ribbon.InvalidateControl(_note.Attributes.Item(StringTable.GetString(36166)). _
                                 [Value])
                         End If
