@@ -218,13 +218,13 @@ Partial Public Class pridetoRibbon
 
             If My.Computer.FileSystem.FileExists(ndfpath) Then
                 ' The arguments are the template path, False to create a document rather than a
-                ' template, and 0 (wdNewBlankDocument).
-                Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, 0)
+                ' template, and the blank document type.
+                Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, Microsoft.Office.Interop.Word.WdNewDocumentType.wdNewBlankDocument)
             Else
                 Dim dft As String = CStr(My.Computer.Registry.GetValue(StringTable.GetString(39374), StringTable.GetString(39440), ""))
                 ndfpath = Path.Combine(dft, StringTable.GetString(39460))
                 If My.Computer.FileSystem.FileExists(ndfpath) Then
-                    Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, 0)
+                    Globals.ThisAddIn.Application.Documents.Add(ndfpath, False, Microsoft.Office.Interop.Word.WdNewDocumentType.wdNewBlankDocument)
                 Else
                     ' When neither template file exists, a built-in Mso command creates the
                     ' document instead.
