@@ -318,9 +318,9 @@ Partial Public Class pridetoRibbon
                     intEndPage = zoomDialog.EndPage
                     intZoomHeight = zoomDialog.ZoomHeight
                     intZoomWidth = zoomDialog.ZoomWidth
-                    'lngType 0：活动文档 
-                    'lngType 1：当前页（书签 \Page）
-                    'lngType 2:指定页 
+                    'PageType 0：活动文档 
+                    'PageType 1：当前页（书签 \Page）
+                    'PageType 2:指定页 
                     Select Case zoomDialog.PageType
                         Case 0
                             oImgShapes = .ActiveDocument.InlineShapes

@@ -155,7 +155,7 @@ Partial Public Class pridetoRibbon
 
                     ' The original is deleted only if it had been saved and its path differs from
                     ' the new file. It goes to the Recycle Bin, and both paths are then passed to
-                    ' Files_Folder_chk.
+                    ' UpdateCustomFile.
                     If FullPath <> "" And FullPath <> myNewFileName Then
                         My.Computer.FileSystem.DeleteFile(FullPath, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
 
@@ -356,7 +356,7 @@ lineEnd:
     Dim CsBtnIsTextLabel As Boolean '註記SAYSBUTTON的呈現方式
 
     ''' <summary>
-    ''' Returns Nothing before choosing any label when ChkControl_ver fails for this control style.
+    ''' Returns Nothing before choosing any label when the user's authorization level is 0 or below.
     ''' Otherwise btnCharShading gets 44200 or 44232, and every other Id gets 44264 or 44296, picked
     ''' by CsBtnIsTextLabel.
     ''' </summary>

@@ -358,7 +358,7 @@ Partial Public Class pridetoRibbon
 
     ''' <summary>
     ''' onLoad callback, which runs before any other callback can invalidate controls. It saves the
-    ''' shared ribbon handle and publishes the Word application to GlobalModule.
+    ''' shared ribbon handle and publishes the Word application to CommonModule.
     ''' </summary>
     Public Sub Ribbon_Load(ByVal ribbonUI As IRibbonUI)
         ribbon = ribbonUI
