@@ -18,7 +18,7 @@ Partial Public Class pridetoRibbon
     ''' the Recycle Bin.
     ''' </summary>
     Public Sub btnCloseAndDelete_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If GetSetting_Renamed(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
+        If GetIntegerSetting(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
             System.Windows.Forms.Application.DoEvents()
             ' Path is empty for a document that was never saved, and only a non-empty Path is
             ' replaced by FullName. For example, Path "C:\Docs" becomes "C:\Docs\a.docx", while a
@@ -76,7 +76,7 @@ Partial Public Class pridetoRibbon
     ''' application-data directory, and opens each chosen file as its own document.
     ''' </summary>
     Public Sub btnOpenNotSaveFile_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If GetSetting_Renamed(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("565"), 0) = 0 Then
+        If GetIntegerSetting(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("565"), 0) = 0 Then
             Dim strFileName As String
             Dim strDefaultPath As String
             strDefaultPath = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
@@ -107,7 +107,7 @@ Partial Public Class pridetoRibbon
     ''' nothing.
     ''' </summary>
     Public Sub btnOpenCurrentFolder_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If GetSetting_Renamed(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("562"), 0) = 0 Then
+        If GetIntegerSetting(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("562"), 0) = 0 Then
             System.Windows.Forms.Application.DoEvents()
 
             Dim RecentPath As String = Globals.ThisAddIn.Application.ActiveDocument.Path
@@ -152,7 +152,7 @@ Partial Public Class pridetoRibbon
     End Sub
 
     Public Sub btnPrintCurrentPage_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If GetSetting_Renamed(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
+        If GetIntegerSetting(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
             System.Windows.Forms.Application.DoEvents()
             ' Only the Range argument is given, so all other print options keep their defaults;
             ' wdPrintCurrentPage prints the page that holds the insertion point.
@@ -161,7 +161,7 @@ Partial Public Class pridetoRibbon
     End Sub
 
     Public Sub btnPrintSelection_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If GetSetting_Renamed(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
+        If GetIntegerSetting(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
             System.Windows.Forms.Application.DoEvents()
             ' wdPrintSelection prints only the current selection, with all other print options
             ' left at their defaults.
@@ -229,7 +229,7 @@ Partial Public Class pridetoRibbon
     End Sub
 
     Public Sub btnRemoveList_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        If GetSetting_Renamed(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
+        If GetIntegerSetting(Xor_String("AF8B798C8B8D8C9E979D92"), Xor_String("818691978C809E8C938C928992958C"), Xor_String(""), Xor_String("564"), 0) = 0 Then
             ' Resume Next stops errors from escaping the ribbon callback and also ensures
             ' EndCustomRecord is still reached if the removal fails.
             On Error Resume Next
@@ -306,7 +306,7 @@ Partial Public Class pridetoRibbon
     ''' An Integer setting of the add-in stored for the current user under
     ''' HKCU\Software\appName\section[\subKey], value valueName; valueDefault when none is stored.
     ''' </summary>
-    Private Shared Function GetSetting_Renamed(ByVal appName As String, ByVal section As String, ByVal subKey As String, ByVal valueName As String, ByVal valueDefault As Integer) As Integer
+    Private Shared Function GetIntegerSetting(ByVal appName As String, ByVal section As String, ByVal subKey As String, ByVal valueName As String, ByVal valueDefault As Integer) As Integer
         Dim v As Object = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\" & appName & "\" & section & If(subKey <> "", "\" & subKey, ""), valueName, valueDefault)
         Return If(IsNumeric(v), CInt(v), valueDefault)
     End Function
