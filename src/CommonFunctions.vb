@@ -1118,7 +1118,7 @@ Public Class CommonFunctions
                 My.Computer.Registry.SetValue(StringProtection.StringTable.GetString(11596), StringProtection.StringTable.GetString(11688), 0)
             End If
             If powerhwnd <> 0 Then
-                Call ShowWindowAsync(powerhwnd, 1)
+                Call ShowWindowAsync(powerhwnd, SW_NORMAL)
                 Call SetForegroundWindow(powerhwnd)
             Else
                 Dim frm As PowerToolCenter.frmPowerToolCenter = New PowerToolCenter.frmPowerToolCenter(tFlag, OfficePath)

@@ -70,7 +70,7 @@ Public Class GetFileIcon
             ' The return value is ignored, so if nothing is filled in, hIcon stays IntPtr.Zero
             ' from the constructor.
             SHGetFileInfo(strPath, _
-                If(IO.Directory.Exists(strPath), &H10, &H80), udtFi, iTotal, uFlags)
+                If(IO.Directory.Exists(strPath), IO.FileAttributes.Directory, IO.FileAttributes.Normal), udtFi, iTotal, uFlags)
             ' The icon is copied so that the shell's handle can be destroyed here.
             Dim ico As Icon = CType(Icon.FromHandle(udtFi.hIcon).Clone(), Icon)
             DestroyIcon(udtFi.hIcon)
@@ -95,7 +95,7 @@ Public Class GetFileIcon
             End If
 
             SHGetFileInfo(strPath, _
-                If(IO.Directory.Exists(strPath), &H10, &H80), udtFi, iTotal, uFlags)
+                If(IO.Directory.Exists(strPath), IO.FileAttributes.Directory, IO.FileAttributes.Normal), udtFi, iTotal, uFlags)
             DestroyIcon(udtFi.hIcon)
             Return udtFi.iIcon
         Catch ex As Exception

@@ -14,8 +14,8 @@ Namespace Global.Dialogs
         Private Const GWL_HINSTANCE As Integer = (-6)
 
         ''' <summary>
-        ''' SWP_NOSIZE, SWP_NOZORDER and SWP_NOACTIVATE add up to the &amp;H15 (21) used in the
-        ''' SetWindowPos calls: 1 + 4 + 16.
+        ''' SWP_NOSIZE, SWP_NOZORDER and SWP_NOACTIVATE together let SetWindowPos move a dialog
+        ''' without resizing, reordering or activating it.
         ''' </summary>
         Private Const SWP_NOSIZE As Integer = 1
 
@@ -58,7 +58,7 @@ Namespace Global.Dialogs
         Private Function ResetDialogHookProc(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
             If nCode = HCBT_ACTIVATE Then
-                Call SetWindowPos(wParam, 0, 0, 0, 0, 0, &H15)
+                Call SetWindowPos(wParam, 0, 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOZORDER Or SWP_NOACTIVATE)
                 ' 将按钮移动到原设定的坐标
                 Call UnhookWindowsHookEx(hHook)
             End If
@@ -98,7 +98,7 @@ Namespace Global.Dialogs
             ' When the Word window was not found, the dialog stays where the system put it. A
             ' negative position is kept, for a Word window on a monitor left of or above the primary.
             If ownerFound Then
-                Call SetWindowPos(wParam, 0, newLeft, newTop, 0, 0, &H15)
+                Call SetWindowPos(wParam, 0, newLeft, newTop, 0, 0, SWP_NOSIZE Or SWP_NOZORDER Or SWP_NOACTIVATE)
             End If
             ' Unhooking after the first activation means only the dialog opened by the caller is
             ' moved.
