@@ -811,7 +811,7 @@ Public Class CommonFunctions
         Dim bRet As Boolean = False
         Dim wordapp As Word.Application = Globals.ThisAddIn.Application
         Dim NewVersion As String = "" '服务器方传过来的新版本号
-        Dim ServerVer As String = "" '服务器最新版本
+        Dim UpdateNotes As String = "" '服务器传过来的更新说明
         Dim UpdateUrl As String
         Dim UserRegNumber As String = PowerToolCenter.Register.GetMachineNumber()
         Dim RegAuths = New melvavan.RegAuthV2.AddinRegAuthV2
@@ -857,21 +857,21 @@ Public Class CommonFunctions
                                 noBD = False
                                 Dim uList As melvavan.RegAuthV2.UpdateNoteItem()
                                 uList = RegAuths.GetUpdateNoteRecord(UserRegNumber, Val(GetUserAuthLevel()), CurVer)
-                                ServerVer = ""
+                                UpdateNotes = ""
                                 If lang = StringProtection.StringTable.GetString(9648) Then
                                     UpdateUrl = ta.UpdateUrlCHT
                                     For Each u As melvavan.RegAuthV2.UpdateNoteItem In uList
-                                        ServerVer += u.NoteCHT.Replace(StringProtection.StringTable.GetString(9658), StringProtection.StringTable.GetString(9666)) + StringProtection.StringTable.GetString(9674)
+                                        UpdateNotes += u.NoteCHT.Replace(StringProtection.StringTable.GetString(9658), StringProtection.StringTable.GetString(9666)) + StringProtection.StringTable.GetString(9674)
                                     Next
                                 Else
                                     UpdateUrl = ta.UpdateUrlCHS
 
                                     For Each u As melvavan.RegAuthV2.UpdateNoteItem In uList
-                                        ServerVer += u.NoteCHS.Replace(StringProtection.StringTable.GetString(9686), StringProtection.StringTable.GetString(9694)) + StringProtection.StringTable.GetString(9702)
+                                        UpdateNotes += u.NoteCHS.Replace(StringProtection.StringTable.GetString(9686), StringProtection.StringTable.GetString(9694)) + StringProtection.StringTable.GetString(9702)
                                     Next
                                 End If
-                                If ServerVer <> "" Then
-                                    ServerVer = ServerVer.Substring(0, ServerVer.Length - 2)
+                                If UpdateNotes <> "" Then
+                                    UpdateNotes = UpdateNotes.Substring(0, UpdateNotes.Length - 2)
                                 End If
                             End If
                         End If
@@ -904,18 +904,18 @@ Public Class CommonFunctions
                                 If (StrTempPath <> "") And My.Computer.FileSystem.FileExists(StrTempPath) Then
                                     System.Diagnostics.Process.Start(StrTempPath, UpdateUrl)
                                 Else
-                                    Dim RegexBytes() As Byte
+                                    Dim UpdaterBytes() As Byte
                                     Dim AddTempPath As String
-                                    RegexBytes = My.Resources.AutoUpdater
+                                    UpdaterBytes = My.Resources.AutoUpdater
                                     AddTempPath = System.IO.Path.GetTempPath()
                                     StrTempPath = AddTempPath & StringProtection.StringTable.GetString(9856)
                                     Try
-                                        Dim RegexStream As System.IO.FileStream
-                                        RegexStream = New System.IO.FileStream(StrTempPath, System.IO.FileMode.Create, System.IO.FileAccess.Write)
-                                        Dim RegexStreamWriter As System.IO.BinaryWriter = New System.IO.BinaryWriter(RegexStream)
-                                        RegexStreamWriter.Write(RegexBytes, 0, RegexBytes.Length)
-                                        RegexStreamWriter.Close()
-                                        RegexStream.Close()
+                                        Dim UpdaterStream As System.IO.FileStream
+                                        UpdaterStream = New System.IO.FileStream(StrTempPath, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+                                        Dim UpdaterWriter As System.IO.BinaryWriter = New System.IO.BinaryWriter(UpdaterStream)
+                                        UpdaterWriter.Write(UpdaterBytes, 0, UpdaterBytes.Length)
+                                        UpdaterWriter.Close()
+                                        UpdaterStream.Close()
                                         System.Diagnostics.Process.Start(StrTempPath, UpdateUrl)
                                         System.Threading.Thread.Sleep(1000)
 
@@ -1312,7 +1312,7 @@ Public Class CommonFunctions
                                 If fs.Length * 1.5 > tmpDvr.AvailableFreeSpace Then
                                     Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12510)) & TempPath & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12546)) & Decimal.Ceiling((fs.Length * 1.5) / (1024 * 1024 * 1)) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12582)))
                                 End If
-                                Using encryptFS As New System.IO.FileStream(DecryptFilePath, IO.FileMode.Create, System.IO.FileAccess.Write)
+                                Using decryptFS As New System.IO.FileStream(DecryptFilePath, IO.FileMode.Create, System.IO.FileAccess.Write)
 
                                     Using tempFS As New System.IO.FileStream(TempFilePath, IO.FileMode.Create, System.IO.FileAccess.ReadWrite)
                                         If ShowProgBar Then
@@ -1345,7 +1345,7 @@ Public Class CommonFunctions
                                                 iRead = 1
                                                 Do While iRead > 0
                                                     iRead = cStream.Read(buff2, 0, ChunkSize)
-                                                    encryptFS.Write(buff2, 0, iRead)
+                                                    decryptFS.Write(buff2, 0, iRead)
                                                     readCnt += iRead
                                                     If ShowProgBar Then
                                                         If prog.Visible = False Then
@@ -1363,7 +1363,7 @@ Public Class CommonFunctions
                                                 Throw New Exception(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12690)))
                                             Finally
                                                 Try
-                                                    encryptFS.Close()
+                                                    decryptFS.Close()
                                                     cStream.Close()
                                                 Catch
                                                 End Try
