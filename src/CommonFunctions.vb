@@ -421,17 +421,17 @@ Public Class CommonFunctions
         Dim j As Double
         Dim yy As Double
         If InStr(c, StringProtection.StringTable.GetString(6412)) > 0 Then
-            If Not ChiInt2FloatInt2(Split(c, StringProtection.StringTable.GetString(6418))(0), j) Then
+            If Not ChiIntBelowYi2FloatInt(Split(c, StringProtection.StringTable.GetString(6418))(0), j) Then
                 ChiInt2FloatInt = False
                 Exit Function
             End If
-            If Not ChiInt2FloatInt2(Split(c, StringProtection.StringTable.GetString(6424))(1), yy) Then
+            If Not ChiIntBelowYi2FloatInt(Split(c, StringProtection.StringTable.GetString(6424))(1), yy) Then
                 ChiInt2FloatInt = False
                 Exit Function
             End If
         Else
             j = 0
-            If Not ChiInt2FloatInt2(c, yy) Then
+            If Not ChiIntBelowYi2FloatInt(c, yy) Then
                 ChiInt2FloatInt = False
                 Exit Function
             End If
@@ -440,34 +440,34 @@ Public Class CommonFunctions
         ChiInt2FloatInt = True
     End Function
 
-    Private Shared Function ChiInt2FloatInt2(ByVal c As String, ByRef x As Double) As Boolean
+    Private Shared Function ChiIntBelowYi2FloatInt(ByVal c As String, ByRef x As Double) As Boolean
         Dim j As Double
         Dim yy As Double
         If Microsoft.VisualBasic.Left(c, 1) = StringProtection.StringTable.GetString(6430) Or Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6436), "")) > 1 Then
-            ChiInt2FloatInt2 = False
+            ChiIntBelowYi2FloatInt = False
             Exit Function
         End If
         If InStr(c, StringProtection.StringTable.GetString(6442)) > 0 Then
-            If Not ChiInt2FloatInt3(Split(c, StringProtection.StringTable.GetString(6448))(0), j) Then
-                ChiInt2FloatInt2 = False
+            If Not ChiIntBelowWan2FloatInt(Split(c, StringProtection.StringTable.GetString(6448))(0), j) Then
+                ChiIntBelowYi2FloatInt = False
                 Exit Function
             End If
-            If Not ChiInt2FloatInt3(Split(c, StringProtection.StringTable.GetString(6454))(1), yy) Then
-                ChiInt2FloatInt2 = False
+            If Not ChiIntBelowWan2FloatInt(Split(c, StringProtection.StringTable.GetString(6454))(1), yy) Then
+                ChiIntBelowYi2FloatInt = False
                 Exit Function
             End If
         Else
             j = 0
-            If Not ChiInt2FloatInt3(c, yy) Then
-                ChiInt2FloatInt2 = False
+            If Not ChiIntBelowWan2FloatInt(c, yy) Then
+                ChiIntBelowYi2FloatInt = False
                 Exit Function
             End If
         End If
         x = j * 10000 + yy
-        ChiInt2FloatInt2 = True
+        ChiIntBelowYi2FloatInt = True
     End Function
 
-    Private Shared Function ChiInt2FloatInt3(ByVal c As String, ByRef x As Double) As Boolean
+    Private Shared Function ChiIntBelowWan2FloatInt(ByVal c As String, ByRef x As Double) As Boolean
         Dim i As Byte
         Dim Qian As String
         Dim Bai As String
@@ -481,7 +481,7 @@ Public Class CommonFunctions
         Ge = ""
 
         If Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6460), "")) > 1 Or Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6466), "")) > 1 Or Len(c) - Len(Replace(c, StringProtection.StringTable.GetString(6472), "")) > 1 Or Microsoft.VisualBasic.Left(c, 1) = StringProtection.StringTable.GetString(6478) Or Microsoft.VisualBasic.Left(c, 1) = StringProtection.StringTable.GetString(6484) Then
-            ChiInt2FloatInt3 = False
+            ChiIntBelowWan2FloatInt = False
             Exit Function
         End If
         nPos = 0
@@ -492,38 +492,38 @@ Public Class CommonFunctions
                 nPos = nPos + 1
             End If
             If nPos > 1 Then
-                ChiInt2FloatInt3 = False
+                ChiIntBelowWan2FloatInt = False
                 Exit Function
             End If
         Next
         If InStr(c, StringProtection.StringTable.GetString(6490)) > 0 Then
             If InStr(Split(c, StringProtection.StringTable.GetString(6496))(0), StringProtection.StringTable.GetString(6502)) > 0 Or InStr(Split(c, StringProtection.StringTable.GetString(6508))(0), StringProtection.StringTable.GetString(6514)) > 0 Then
-                ChiInt2FloatInt3 = False
+                ChiIntBelowWan2FloatInt = False
                 Exit Function
             End If
             Qian = Mid(c, InStr(c, StringProtection.StringTable.GetString(6520)) - 1, 1)
         End If
         If InStr(c, StringProtection.StringTable.GetString(6526)) > 0 Then
             If InStr(Split(c, StringProtection.StringTable.GetString(6532))(0), StringProtection.StringTable.GetString(6538)) > 0 Then
-                ChiInt2FloatInt3 = False
+                ChiIntBelowWan2FloatInt = False
                 Exit Function
             End If
             If Mid(c, InStr(c, StringProtection.StringTable.GetString(6544)) - 1, 1) = StringProtection.StringTable.GetString(6550) Then
-                ChiInt2FloatInt3 = False
+                ChiIntBelowWan2FloatInt = False
                 Exit Function
             End If
             Bai = Mid(c, InStr(c, StringProtection.StringTable.GetString(6556)) - 1, 1)
         End If
         If InStr(c, StringProtection.StringTable.GetString(6562)) > 0 Then
             If Mid(c, InStr(c, StringProtection.StringTable.GetString(6568)) - 1, 1) = StringProtection.StringTable.GetString(6574) Or Mid(c, InStr(c, StringProtection.StringTable.GetString(6580)) - 1, 1) = StringProtection.StringTable.GetString(6586) Then
-                ChiInt2FloatInt3 = False
+                ChiIntBelowWan2FloatInt = False
                 Exit Function
             End If
             Shi = Mid(c, InStr(c, StringProtection.StringTable.GetString(6592)) - 1, 1)
         End If
         Ge = Microsoft.VisualBasic.Right(c, 1)
         x = OneChiStr2One(Qian) * 1000 + OneChiStr2One(Bai) * 100 + OneChiStr2One(Shi) * 10 + OneChiStr2One(Ge)
-        ChiInt2FloatInt3 = True
+        ChiIntBelowWan2FloatInt = True
     End Function
     Private Shared Function OneChiStr2One(ByVal c As String) As Byte
         If c = "" Then
