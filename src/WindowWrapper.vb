@@ -53,7 +53,7 @@ Public Class WindowWrapper
 
     #End Region
 
-    ''' <summary>Bounds of a monitor, as SysMo_fn_Parent fills them.</summary>
+    ''' <summary>Bounds of a monitor, as GetMonitorWorkingArea fills them.</summary>
     Private Structure SYS_MONITOR
         Dim left As Integer
         Dim top As Integer
@@ -62,7 +62,7 @@ Public Class WindowWrapper
     End Structure
 
     ''' <summary>The working area of the monitor showing the window; 1 when it was found.</summary>
-    Private Shared Function SysMo_fn_Parent(ByVal hwnd As IntPtr, ByRef monitor As SYS_MONITOR) As Integer
+    Private Shared Function GetMonitorWorkingArea(ByVal hwnd As IntPtr, ByRef monitor As SYS_MONITOR) As Integer
         Dim area As System.Drawing.Rectangle = Screen.FromHandle(hwnd).WorkingArea
         monitor = New SYS_MONITOR With {.left = area.Left, .top = area.Top, .right = area.Right, .bottom = area.Bottom}
         Return 1
@@ -70,15 +70,15 @@ Public Class WindowWrapper
 
     Public Shadows Sub Show()
         Try
-            Dim opu As SYS_MONITOR
-            ' Only a result of 1 uses the bounds in opu; anything else centres on the screen.
-            Dim anInit As Integer = SysMo_fn_Parent(Me.Handle, opu)
-            If anInit = 1 Then
+            Dim monitor As SYS_MONITOR
+            ' Only a result of 1 uses the bounds in monitor; anything else centres on the screen.
+            Dim areaFound As Integer = GetMonitorWorkingArea(Me.Handle, monitor)
+            If areaFound = 1 Then
                 Dim aX, aY As Integer
                 ' Integer assignment rounds the Double; left 0, right 1920, width 800 gives 0 +
                 ' 960 - 400 = 560.
-                aX = opu.left + (opu.right - opu.left) / 2 - Me.Width / 2
-                aY = opu.top + (opu.bottom - opu.top) / 2 - Me.Height / 2
+                aX = monitor.left + (monitor.right - monitor.left) / 2 - Me.Width / 2
+                aY = monitor.top + (monitor.bottom - monitor.top) / 2 - Me.Height / 2
                 ' Manual is required for Location to be honoured.
                 Me.StartPosition = FormStartPosition.Manual
                 Me.Location = New Drawing.Point(aX, aY)
