@@ -217,8 +217,7 @@ Public Class CommonFunctions
     Public Shared Function Validation(ByVal validValue As String, ByVal regularExpression As String) As Boolean
         Dim numLib As Regex
         Try
-            Dim myReg As New Regex(regularExpression)
-            numLib = myReg
+            numLib = New Regex(regularExpression)
         Catch e As Exception
             Return False
         End Try
@@ -355,12 +354,10 @@ Public Class CommonFunctions
     ''' <param name="ReplaceRegStr">每个兀配项的替换模式</param>
     ''' <returns></returns>
     Public Shared Function RegReplaceStr(ByVal RepStr As String, ByVal PattenRegStr As String, ByVal ReplaceRegStr As String)
-        Dim rs As String
         'RepStr 被替换的字符串
         'PattenRegStr 要替换的匹配项的正则表达式
         'ReplaceRegStr 每个兀配项的替换模式
-        rs = Regex.Replace(RepStr, PattenRegStr, ReplaceRegStr)
-        Return rs
+        Return Regex.Replace(RepStr, PattenRegStr, ReplaceRegStr)
     End Function
 
     Public Shared Function ChiStr2FloatStr(ByVal sIn As String, ByRef sOut As String) As Boolean

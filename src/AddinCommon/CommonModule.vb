@@ -193,13 +193,11 @@ Module CommonModule
 
     Public Function CleanText(ByVal text As String) As String
 
-        Dim source As String = text
-
         Dim regex As System.Text.RegularExpressions.Regex = New System.Text.RegularExpressions.Regex(StringTable.GetString(19456))
 
         ' Every match of the pattern is replaced with an empty string; text without matches is
         ' returned unchanged.
-        Return (regex.Replace(source, ""))
+        Return regex.Replace(text, "")
 
     End Function
 
