@@ -1396,7 +1396,7 @@ Public Class CommonFunctions
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
                         Dim eatAll As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12794)) & StringProtection.StringTable.GetString(12830) & fileFullName & StringProtection.StringTable.GetString(12838) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(12846)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
-                        If eatAll = MsgBoxResult.No Then '可以自动设置
+                        If eatAll = MsgBoxResult.No Then '不覆盖时另取带编号的文件名
                             Dim jj As Integer = 1
                             Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(12882) + jj.ToString + Path.GetExtension(fileFullName))
                             Do While My.Computer.FileSystem.FileExists(nFile)
@@ -1579,7 +1579,7 @@ Public Class CommonFunctions
                     End If
                     If My.Computer.FileSystem.FileExists(fileFullName) Then 
                         Dim eatAll As MsgBoxResult = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13708)) & StringProtection.StringTable.GetString(13744) & fileFullName & StringProtection.StringTable.GetString(13752) & AddinCommon.CommonModule.GetLocalizedResource(StringProtection.StringTable.GetString(13760)), MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle()) 'Question标记
-                        If eatAll = MsgBoxResult.No Then '可以自动设置
+                        If eatAll = MsgBoxResult.No Then '不覆盖时另取带编号的文件名
                             Dim jj As Integer = 1
                             Dim nFile As String = Path.Combine(Path.GetDirectoryName(fileFullName), Path.GetFileNameWithoutExtension(fileFullName) + StringProtection.StringTable.GetString(13796) + jj.ToString + Path.GetExtension(fileFullName))
                             Do While My.Computer.FileSystem.FileExists(nFile)

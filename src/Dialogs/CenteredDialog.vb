@@ -128,8 +128,8 @@ Namespace Global.Dialogs
 
             Dim threadId As Int32
 
-            ' Installs the same centring hook as CenteredMsgBox. Any positive centred position
-            ' replaces the placement set by xPos and yPos.
+            ' Installs the same centring hook as CenteredMsgBox. Wherever Word's window is found,
+            ' the centred position replaces the placement set by xPos and yPos.
             Try
                 hInstance = GetWindowLong(TaskPanes.TaskPaneHelper.GetWordWindowHandle(), GWL_HINSTANCE)
                 threadId = GetCurrentThreadId()
