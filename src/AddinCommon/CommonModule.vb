@@ -228,7 +228,7 @@ Module CommonModule
 
         ' Returns False only for a live form; Nothing and disposed forms both count as disposed,
         ' so callers can use it before creating or reusing a form.
-        If (Not (form) Is Nothing) AndAlso Not (form.IsDisposed) Then
+        If form IsNot Nothing AndAlso Not form.IsDisposed Then
             IsFormDisposed = False
             Exit Function
         End If
