@@ -215,14 +215,14 @@ Public Class CommonFunctions
     End Function
 
     Public Shared Function Validation(ByVal validValue As String, ByVal regularExpression As String) As Boolean
-        Dim numLib As Regex
+        Dim pattern As Regex
         Try
-            numLib = New Regex(regularExpression)
+            pattern = New Regex(regularExpression)
         Catch e As Exception
             Return False
         End Try
         Dim IsValid As Boolean
-        If numLib.IsMatch(validValue) Then
+        If pattern.IsMatch(validValue) Then
             IsValid = True
         Else
             IsValid = False
