@@ -19,8 +19,8 @@ Public Class frmAutoPageNums
     ''' </summary>
     Dim pagenumStyles(2) As Integer '每个节的页码格式
     ''' <summary>
-    ''' Load starts it as a copy of the first section's footer font; cmdFont_Click writes into it and
-    ''' btnSet_Click copies it onto every numbered footer.
+    ''' Load starts it as a copy of the first section's footer font; btnFont_Click writes into it
+    ''' and btnSet_Click copies it onto every numbered footer.
     ''' </summary>
     Dim ftSection As Word.Font '页码的字体
 #End Region
@@ -194,11 +194,11 @@ Public Class frmAutoPageNums
     End Sub
 
     '改变结束页码时，自动设置下一节的开始页码
-    Private Sub nud11_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudEnd1.ValueChanged
+    Private Sub nudEnd1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudEnd1.ValueChanged
         Try
             ' Keeps section 2 starting on the page after section 1 ends. This raises
-            ' nud44_ValueChanged, which can raise nudEnd2, which in turn moves nudStart3 through
-            ' nud22_ValueChanged.
+            ' nudStart2_ValueChanged, which can raise nudEnd2, which in turn moves nudStart3
+            ' through nudEnd2_ValueChanged.
             nudStart2.Value = nudEnd1.Value + 1
 
             '保证结束值不小于开始值
@@ -214,9 +214,9 @@ Public Class frmAutoPageNums
     End Sub
 
     '改变结束页码时，自动设置下一节的开始页码
-    Private Sub nud22_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudEnd2.ValueChanged
+    Private Sub nudEnd2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudEnd2.ValueChanged
         Try
-            ' Same cascade as nud11_ValueChanged, one section further on.
+            ' Same cascade as nudEnd1_ValueChanged, one section further on.
             nudStart3.Value = nudEnd2.Value + 1
 
             '保证结束值不小于开始值
@@ -278,7 +278,7 @@ Public Class frmAutoPageNums
     End Sub
 
     '保证第3节结束值不小于开始值
-    Private Sub nud33_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudEnd3.ValueChanged
+    Private Sub nudEnd3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudEnd3.ValueChanged
         ' Raises the end of section 3 to its start when the user lowers it below the start.
         If nudEnd3.Value < nudStart3.Value Then
             nudEnd3.Value = nudStart3.Value
@@ -286,7 +286,7 @@ Public Class frmAutoPageNums
     End Sub
 
     '保证第2节结束值不小于开始值
-    Private Sub nud44_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudStart2.ValueChanged
+    Private Sub nudStart2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudStart2.ValueChanged
         Try
 
             ' Runs whenever nudStart2 changes, including the automatic change made from nudEnd1.
@@ -300,7 +300,7 @@ Public Class frmAutoPageNums
     End Sub
 
     '设置字体
-    Private Sub cmdFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFont.Click
+    Private Sub btnFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFont.Click
         Dim fontDlg As New System.Windows.Forms.FontDialog()
 
         Dim result As Integer = fontDlg.ShowDialog
@@ -345,7 +345,7 @@ Public Class frmAutoPageNums
     End Sub
 
     '关闭窗口
-    Private Sub BtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Me.Close()
     End Sub
 

@@ -67,11 +67,11 @@ Partial Public Class frmAutoPaste
         Me.ckb7.Enabled = optGraph.Checked
     End Sub
 
-    Private Sub CommandButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Hide()
     End Sub
 
-    Private Sub btnCancel_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmAutoPaste_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancelling the user's close keeps the form alive for the next showing; Windows shutting
         ' down or the application exiting still closes it. A modal showing ends without this, since
         ' closing a modal form only hides it (under Mono, hiding it here left Word's window disabled).
