@@ -98,15 +98,15 @@ Public Class frmAutoPageNums
                 ' Maps Word NumberStyle back to a list index; btnSet_Click applies the inverse.
                 ' For example, style 1 selects index 1, and any style not listed falls back to
                 ' index 0.
-                Case 0 '阿拉伯数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleArabic '阿拉伯数字
                     cobStyle1.SelectedIndex = 0
-                Case 1 '大写罗马数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleUppercaseRoman '大写罗马数字
                     cobStyle1.SelectedIndex = 1
-                Case 2 '小写罗马数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleLowercaseRoman '小写罗马数字
                     cobStyle1.SelectedIndex = 2
-                Case 3 '大写字母
+                Case Word.WdPageNumberStyle.wdPageNumberStyleUppercaseLetter '大写字母
                     cobStyle1.SelectedIndex = 3
-                Case 4 '小写字母
+                Case Word.WdPageNumberStyle.wdPageNumberStyleLowercaseLetter '小写字母
                     cobStyle1.SelectedIndex = 4
                 Case 39 '汉字数字
                     cobStyle1.SelectedIndex = 5
@@ -116,15 +116,15 @@ Public Class frmAutoPageNums
 
             '设置第2节页码格式
             Select Case Me.pagenumStyles(1)
-                Case 0 '阿拉伯数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleArabic '阿拉伯数字
                     cobStyle2.SelectedIndex = 0
-                Case 1 '大写罗马数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleUppercaseRoman '大写罗马数字
                     cobStyle2.SelectedIndex = 1
-                Case 2 '小写罗马数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleLowercaseRoman '小写罗马数字
                     cobStyle2.SelectedIndex = 2
-                Case 3 '大写字母
+                Case Word.WdPageNumberStyle.wdPageNumberStyleUppercaseLetter '大写字母
                     cobStyle2.SelectedIndex = 3
-                Case 4 '小写字母
+                Case Word.WdPageNumberStyle.wdPageNumberStyleLowercaseLetter '小写字母
                     cobStyle2.SelectedIndex = 4
                 Case 39 '汉字数字
                     cobStyle2.SelectedIndex = 5
@@ -134,15 +134,15 @@ Public Class frmAutoPageNums
 
             '设置第3节页码格式
             Select Case Me.pagenumStyles(2)
-                Case 0 '阿拉伯数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleArabic '阿拉伯数字
                     cobStyle3.SelectedIndex = 0
-                Case 1 '大写罗马数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleUppercaseRoman '大写罗马数字
                     cobStyle3.SelectedIndex = 1
-                Case 2 '小写罗马数字
+                Case Word.WdPageNumberStyle.wdPageNumberStyleLowercaseRoman '小写罗马数字
                     cobStyle3.SelectedIndex = 2
-                Case 3 '大写字母
+                Case Word.WdPageNumberStyle.wdPageNumberStyleUppercaseLetter '大写字母
                     cobStyle3.SelectedIndex = 3
-                Case 4 '小写字母
+                Case Word.WdPageNumberStyle.wdPageNumberStyleLowercaseLetter '小写字母
                     cobStyle3.SelectedIndex = 4
                 Case 39 '汉字数字
                     cobStyle3.SelectedIndex = 5
@@ -390,15 +390,15 @@ Public Class frmAutoPageNums
         ' 5 becomes 39 and index 4 becomes 4.
         Select Case cobStyle1.SelectedIndex
             Case 0
-                Me.pagenumStyles(0) = 0 '阿拉伯数字
+                Me.pagenumStyles(0) = Word.WdPageNumberStyle.wdPageNumberStyleArabic '阿拉伯数字
             Case 1
-                Me.pagenumStyles(0) = 1 '大写罗马数字
+                Me.pagenumStyles(0) = Word.WdPageNumberStyle.wdPageNumberStyleUppercaseRoman '大写罗马数字
             Case 2
-                Me.pagenumStyles(0) = 2 '小写罗马数字
+                Me.pagenumStyles(0) = Word.WdPageNumberStyle.wdPageNumberStyleLowercaseRoman '小写罗马数字
             Case 3
-                Me.pagenumStyles(0) = 3 '大写字母
+                Me.pagenumStyles(0) = Word.WdPageNumberStyle.wdPageNumberStyleUppercaseLetter '大写字母
             Case 4
-                Me.pagenumStyles(0) = 4 '小写字母
+                Me.pagenumStyles(0) = Word.WdPageNumberStyle.wdPageNumberStyleLowercaseLetter '小写字母
             Case 5
                 Me.pagenumStyles(0) = 39 '汉字数字
             Case Else
@@ -407,15 +407,15 @@ Public Class frmAutoPageNums
 
         Select Case cobStyle2.SelectedIndex
             Case 0
-                Me.pagenumStyles(1) = 0 '阿拉伯数字
+                Me.pagenumStyles(1) = Word.WdPageNumberStyle.wdPageNumberStyleArabic '阿拉伯数字
             Case 1
-                Me.pagenumStyles(1) = 1 '大写罗马数字
+                Me.pagenumStyles(1) = Word.WdPageNumberStyle.wdPageNumberStyleUppercaseRoman '大写罗马数字
             Case 2
-                Me.pagenumStyles(1) = 2 '小写罗马数字
+                Me.pagenumStyles(1) = Word.WdPageNumberStyle.wdPageNumberStyleLowercaseRoman '小写罗马数字
             Case 3
-                Me.pagenumStyles(1) = 3 '大写字母
+                Me.pagenumStyles(1) = Word.WdPageNumberStyle.wdPageNumberStyleUppercaseLetter '大写字母
             Case 4
-                Me.pagenumStyles(1) = 4 '小写字母
+                Me.pagenumStyles(1) = Word.WdPageNumberStyle.wdPageNumberStyleLowercaseLetter '小写字母
             Case 5
                 Me.pagenumStyles(1) = 39 '汉字数字
             Case Else
@@ -424,15 +424,15 @@ Public Class frmAutoPageNums
 
         Select Case cobStyle3.SelectedIndex
             Case 0
-                Me.pagenumStyles(2) = 0 '阿拉伯数字
+                Me.pagenumStyles(2) = Word.WdPageNumberStyle.wdPageNumberStyleArabic '阿拉伯数字
             Case 1
-                Me.pagenumStyles(2) = 1 '大写罗马数字
+                Me.pagenumStyles(2) = Word.WdPageNumberStyle.wdPageNumberStyleUppercaseRoman '大写罗马数字
             Case 2
-                Me.pagenumStyles(2) = 2 '小写罗马数字
+                Me.pagenumStyles(2) = Word.WdPageNumberStyle.wdPageNumberStyleLowercaseRoman '小写罗马数字
             Case 3
-                Me.pagenumStyles(2) = 3 '大写字母
+                Me.pagenumStyles(2) = Word.WdPageNumberStyle.wdPageNumberStyleUppercaseLetter '大写字母
             Case 4
-                Me.pagenumStyles(2) = 4 '小写字母
+                Me.pagenumStyles(2) = Word.WdPageNumberStyle.wdPageNumberStyleLowercaseLetter '小写字母
             Case 5
                 Me.pagenumStyles(2) = 39 '汉字数字
             Case Else
@@ -461,11 +461,11 @@ Public Class frmAutoPageNums
         Dim pageNumAdd As Integer '页码的选项
         ' 0, 1 and 2 are passed to PageNumbers.Add as left, center and right alignment.
         If rbtnLeft.Checked Then
-            pageNumAdd = 0
+            pageNumAdd = Word.WdPageNumberAlignment.wdAlignPageNumberLeft
         ElseIf rbtnCenter.Checked Then
-            pageNumAdd = 1
+            pageNumAdd = Word.WdPageNumberAlignment.wdAlignPageNumberCenter
         Else
-            pageNumAdd = 2 '居右
+            pageNumAdd = Word.WdPageNumberAlignment.wdAlignPageNumberRight '居右
         End If
         ' The first error ends the whole loop. For example, a fourth numbered section makes
         ' pagenumStyles(3) index past the array, so at most three sections get numbers.

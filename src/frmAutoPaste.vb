@@ -35,7 +35,7 @@ Partial Public Class frmAutoPaste
             For Each s As Microsoft.Office.Interop.Word.Style In g_app.ActiveDocument.Styles
                 ' Type values 1 and 2 are Word's paragraph and character styles, so table and list
                 ' styles are skipped.
-                If s.Type < 3 Then
+                If s.Type < Microsoft.Office.Interop.Word.WdStyleType.wdStyleTypeTable Then
                     Dim a = New StyleItem
                     a.StyleName = s.NameLocal
                     a.Seq = s.Priority
