@@ -59,7 +59,7 @@ Public Class frmAutoPageNums
         sectionNums = wordapp.ActiveDocument.Sections.Count
 
         '第1节首页是否有页码
-        Dim flag As Boolean
+        Dim noFirstPageNumber As Boolean
         ' Styles and ranges are read back only when the document has more than two sections;
         ' otherwise the designer defaults stay.
         If sectionNums > 2 Then
@@ -68,10 +68,10 @@ Public Class frmAutoPageNums
             ' unnumbered opening and reading starts at section 2.
             If Not ws.Footers(Word.WdHeaderFooterIndex.wdHeaderFooterFirstPage).PageNumbers.ShowFirstPageNumber Then
                 i = 2
-                flag = True
+                noFirstPageNumber = True
             Else
                 i = 1
-                flag = False
+                noFirstPageNumber = False
             End If
             ws = Nothing
 
@@ -91,7 +91,7 @@ Public Class frmAutoPageNums
             Next
 
             '初始化第1节首页无页码复选框
-            chbNotNumsFirst.Checked = flag
+            chbNotNumsFirst.Checked = noFirstPageNumber
 
             '设置第1节页码格式
             Select Case Me.pagenumStyles(0)
@@ -155,17 +155,17 @@ Public Class frmAutoPageNums
             Dim m As Integer '循环变量
             ' Steps through every page and compares the first section index of the range GoTo
             ' returns with the section k stands for (k runs one ahead of the index when the first
-            ' page is numbered). For example, with flag True and sections starting on pages 1, 2, 5
-            ' and 9: page 2 gives k = 2, so nudStart1 = 2; page 5 gives k = 3, so nudEnd1 = 4 and
-            ' nudStart2 = 5; page 9 gives nudEnd2 = 8 and nudStart3 = 9.
+            ' page is numbered). For example, with noFirstPageNumber True and sections starting on
+            ' pages 1, 2, 5 and 9: page 2 gives k = 2, so nudStart1 = 2; page 5 gives k = 3, so
+            ' nudEnd1 = 4 and nudStart2 = 5; page 9 gives nudEnd2 = 8 and nudStart3 = 9.
             For m = 1 To CInt(nudEnd1.Maximum)
                 Dim a As Word.Range = wordapp.ActiveDocument.GoTo( _
                    Word.WdGoToItem.wdGoToPage, _
                    Word.WdGoToDirection.wdGoToNext, _
                    m - 1)
-                If a.Sections.First.Index <> k - If(flag, 0, 1) Then
+                If a.Sections.First.Index <> k - If(noFirstPageNumber, 0, 1) Then
                     k = a.Sections.First.Index
-                    If Not flag Then '第1页无页码
+                    If Not noFirstPageNumber Then '第1页无页码
                         k = k + 1
                     End If
                     Select Case k

@@ -95,12 +95,12 @@ Public Class frmContentEncrypt
         Select Case ShowType
             Case 0, 1
                 '加密和解密适用
-                Dim exp As Boolean = False
+                Dim errorShown As Boolean = False
                 ' isEnc records whether the text already carries the marker-and-length ending.
-                ' isEmpty records that decryption found nothing it could decrypt. exp keeps the
-                ' dialog open after a reported error.
+                ' notEncrypted records that decryption found nothing it could decrypt. errorShown
+                ' keeps the dialog open after a reported error.
                 Dim isEnc As Boolean = False
-                Dim isEmpty As Boolean = False
+                Dim notEncrypted As Boolean = False
                 Try
                     If oValue <> "" Then
                         Application.DoEvents()
@@ -190,18 +190,18 @@ Public Class frmContentEncrypt
                                 Else
                                     ' The text is not in encrypted form, so the tip below is shown
                                     ' and the document is left unchanged.
-                                    isEmpty = True
+                                    notEncrypted = True
                                 End If
                             End If
 
                         Catch et As Exception
-                            ' The error is reported, and exp keeps the dialog open so the user can
-                            ' try another password.
+                            ' The error is reported, and errorShown keeps the dialog open so the user
+                            ' can try another password.
                             Dialogs.CenteredDialog.CenteredMsgBox(et.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
-                            exp = True
+                            errorShown = True
                         End Try
                     End If
-                    If isEmpty And ShowType = 1 Then
+                    If notEncrypted And ShowType = 1 Then
                         Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("StrDecodeTips"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                     End If
                 Catch ex As Exception
@@ -209,7 +209,7 @@ Public Class frmContentEncrypt
                 Finally
                     ' Unless an error was reported, the dialog closes with OK. This includes the
                     ' case where the chosen text was empty and nothing was done.
-                    If Not exp Then
+                    If Not errorShown Then
                         Me.DialogResult = Windows.Forms.DialogResult.OK
                         Me.Close()
                     End If

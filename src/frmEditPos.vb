@@ -18,12 +18,12 @@ Public Class frmEditPos
 
             ' Clearing first keeps entries from piling up if the list is reloaded.
             lstEditPos.Items.Clear()
-            Dim OldDoc As Word.Document
-            OldDoc = Globals.ThisAddIn.Application.ActiveDocument
+            Dim doc As Word.Document
+            doc = Globals.ThisAddIn.Application.ActiveDocument
             Dim bkm As Word.Bookmark
             Dim bkmName As String
 
-            For Each bkm In OldDoc.Bookmarks
+            For Each bkm In doc.Bookmarks
 
                 ' The length test runs first so Substring cannot throw on shorter names.
                 If bkm.Name.Length >= BookmarkHead.Length AndAlso bkm.Name.Substring(0, BookmarkHead.Length) = BookmarkHead Then

@@ -75,26 +75,26 @@ Public Class frmFileEncrypt
         frm.Max1 = 100
         frm.Show()
         ' 对每个文件进行处理
-        Dim färbig As String
-        For Each färbig In _FileName
+        Dim filePath As String
+        For Each filePath In _FileName
             frm.lblState1.Text = (ns + 1) & "/" & _FileName.Count
-            frm.SetProcessPath(IO.Path.GetDirectoryName(färbig))
-            frm.SetProcessFileName(IO.Path.GetFileName(färbig))
+            frm.SetProcessPath(IO.Path.GetDirectoryName(filePath))
+            frm.SetProcessFileName(IO.Path.GetFileName(filePath))
             If Not frm.Visible Then
                 ifcancel = True
                 Exit For
             End If
             Try
                 ' ShowType 3 decrypts the files; the other types encrypt them.
-                If Not If(ShowType = 3, CommonFunctions.BreakFileConverToNewFormat(färbig, tmppwd, False, retstr, "", True, frm),
-                          CommonFunctions.FileConverToBreakFormat(färbig, tmppwd, chbEncFileName.Checked, _
+                If Not If(ShowType = 3, CommonFunctions.BreakFileConverToNewFormat(filePath, tmppwd, False, retstr, "", True, frm),
+                          CommonFunctions.FileConverToBreakFormat(filePath, tmppwd, chbEncFileName.Checked, _
                                                                 False, retstr, "", True, frm)) Then
-                    fn.Add(färbig)
-                    Outstr = Outstr & färbig & StringProtection.StringTable.GetString(10090) & vbCrLf & vbCrLf
+                    fn.Add(filePath)
+                    Outstr = Outstr & filePath & StringProtection.StringTable.GetString(10090) & vbCrLf & vbCrLf
                 End If
             Catch ex As Exception
-                fn.Add(färbig)
-                Outstr = Outstr & StringProtection.StringTable.GetString(10140) & färbig & "(" & ex.Message & ")"
+                fn.Add(filePath)
+                Outstr = Outstr & StringProtection.StringTable.GetString(10140) & filePath & "(" & ex.Message & ")"
                 ex.Data.Clear()
 
             End Try
