@@ -165,7 +165,7 @@ Public Class frmAutoPageNums
                    m - 1)
                 If a.Sections.First.Index <> k - If(noFirstPageNumber, 0, 1) Then
                     k = a.Sections.First.Index
-                    If Not noFirstPageNumber Then '第1页无页码
+                    If Not noFirstPageNumber Then '第1页有页码
                         k = k + 1
                     End If
                     Select Case k

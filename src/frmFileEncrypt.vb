@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Public Class frmFileEncrypt
     Const def_passphrase As String = "WhsRV3QRRzO83i4W70Biv4bzC"
 
-    '加密解密的处理方式0加密,1解密
+    '加密解密的处理方式:3解密,其它加密
     Private _type As Integer = 0
     Private _FileName As List(Of String)
     Private _CloseCurrent As Boolean = False
