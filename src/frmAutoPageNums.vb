@@ -303,9 +303,7 @@ Public Class frmAutoPageNums
     Private Sub btnFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFont.Click
         Dim fontDlg As New System.Windows.Forms.FontDialog()
 
-        Dim result As Integer = fontDlg.ShowDialog
-
-        If result = System.Windows.Forms.DialogResult.OK Then
+        If fontDlg.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             With fontDlg.Font
 
                 ' The same face name goes into the general, East Asian and ASCII name slots, so
@@ -525,11 +523,9 @@ Public Class frmAutoPageNums
     '清除页码
     Private Sub clearpagenumSub()
         Dim sect As Word.Section
-        Dim app As Word.Application
         Dim rng As Word.Range
 
-        app = wordapp
-        For Each sect In app.ActiveDocument.Sections
+        For Each sect In wordapp.ActiveDocument.Sections
             With sect
                 ' Only continuous section breaks are removed, which is the kind setSectionBreak
                 ' inserts; page-starting breaks stay.
@@ -543,8 +539,6 @@ Public Class frmAutoPageNums
                 rng.Delete()
             End With
         Next sect
-
-        app = Nothing
     End Sub
 
     Private Sub btnTxt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -111,8 +111,7 @@ Public Class frmFileEncrypt
         If Outstr = "" Then
             Select Case MsgBox(StringProtection.StringTable.GetString(20167), MsgBoxStyle.YesNo Or MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Case MsgBoxResult.Yes
-                    Dim tmp1 As String = "/select," & """" & retstr & """"
-                    System.Diagnostics.Process.Start("explorer.exe", tmp1)
+                    System.Diagnostics.Process.Start("explorer.exe", "/select," & """" & retstr & """")
                 Case Else
             End Select
             Me.DialogResult = Windows.Forms.DialogResult.OK
