@@ -456,14 +456,14 @@ Public Class frmAutoPageNums
         End If
         sectionNums = wordapp.ActiveDocument.Sections.Count
         Dim styleIdx As Integer = 0 '页码格式序号
-        Dim pageNumAdd As Integer '页码的选项
+        Dim pageNumAlignment As Integer '页码的选项
         ' 0, 1 and 2 are passed to PageNumbers.Add as left, center and right alignment.
         If rbtnLeft.Checked Then
-            pageNumAdd = Word.WdPageNumberAlignment.wdAlignPageNumberLeft
+            pageNumAlignment = Word.WdPageNumberAlignment.wdAlignPageNumberLeft
         ElseIf rbtnCenter.Checked Then
-            pageNumAdd = Word.WdPageNumberAlignment.wdAlignPageNumberCenter
+            pageNumAlignment = Word.WdPageNumberAlignment.wdAlignPageNumberCenter
         Else
-            pageNumAdd = Word.WdPageNumberAlignment.wdAlignPageNumberRight '居右
+            pageNumAlignment = Word.WdPageNumberAlignment.wdAlignPageNumberRight '居右
         End If
         ' The first error ends the whole loop. For example, a fourth numbered section makes
         ' pagenumStyles(3) index past the array, so at most three sections get numbers.
@@ -484,7 +484,7 @@ Public Class frmAutoPageNums
                         .RestartNumberingAtSection = True
                         .StartingNumber = 1
                         '添加页码
-                        .Add(pageNumAdd)
+                        .Add(pageNumAlignment)
                     End With
                     '为页码添加字体
                     With .Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Range.Font
