@@ -10,7 +10,7 @@ Public Class frmSetTemplatePath
     ''' <summary>
     ''' Its Version string picks the Office version subkey in both registry paths.
     ''' </summary>
-    Dim wdTemp As Word.Application = Globals.ThisAddIn.Application
+    Dim wordApp As Word.Application = Globals.ThisAddIn.Application
 
     Private Sub btnPath1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPath1.Click
         Dim stPath As String
@@ -35,7 +35,7 @@ Public Class frmSetTemplatePath
         ' valid path in the other box is still saved.
         Dim blhasErr As Boolean = False
         If My.Computer.FileSystem.DirectoryExists(txtUserPath.Text.Trim) = True Then
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\" & wdTemp.Version & "\Word\Options\Paths", "User Templates", txtUserPath.Text.Trim)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\" & wordApp.Version & "\Word\Options\Paths", "User Templates", txtUserPath.Text.Trim)
         Else
             ' A blank box is skipped silently, so clearing it never removes a stored path.
             If txtUserPath.Text.Trim <> "" Then
@@ -46,7 +46,7 @@ Public Class frmSetTemplatePath
         End If
         If My.Computer.FileSystem.DirectoryExists(txtGroupPath.Text.Trim) = True Then
             ' Written beside the personal path, as Word's workgroup templates path.
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\" & wdTemp.Version & "\Word\Options\Paths", "Workgroup Templates", txtGroupPath.Text.Trim)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Office\" & wordApp.Version & "\Word\Options\Paths", "Workgroup Templates", txtGroupPath.Text.Trim)
         Else
             If txtGroupPath.Text.Trim <> "" Then
                 blhasErr = True
