@@ -11,7 +11,7 @@ Public Class frmYearNumChange
     Dim m_App As Word.Application = Globals.ThisAddIn.Application
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim m_date As String
+        Dim yearPattern As String
         Dim oldText As String
         Dim oldReplacement As String
         Dim oldForward As Boolean
@@ -20,9 +20,9 @@ Public Class frmYearNumChange
         If rbtnALB.Checked = True Then
             ' With nudCount at 4 the pattern becomes "[0-9]{4}年", so only runs of exactly four
             ' digits directly before 年 match.
-            m_date = "[0-9]{" & CStr(nudCount.Value) & "}年"
+            yearPattern = "[0-9]{" & CStr(nudCount.Value) & "}年"
         Else
-            m_date = "[oxO0-90-9]{" & CStr(nudCount.Value) & "}年"
+            yearPattern = "[oxO0-90-9]{" & CStr(nudCount.Value) & "}年"
         End If
         ' A bare insertion point has zero-length text, so the whole story becomes the search
         ' range.
@@ -52,7 +52,7 @@ Public Class frmYearNumChange
             oldForward = .Forward
             oldWrap = .Wrap
             oldWildcards = .MatchWildcards
-            .Text = m_date
+            .Text = yearPattern
             .Replacement.Text = ""
             .Forward = True
             .Wrap = WdFindWrap.wdFindStop
