@@ -153,7 +153,7 @@ Public Class frmMergeDocument
     Private Sub AddFiles()
 
         Dim fdlg As Microsoft.Office.Core.FileDialog
-        Dim dialogResult As Integer
+        Dim nIndex As Integer
 
         Try
             ' Uses Word's own file picker rather than a Windows Forms dialog, allowing several
@@ -167,12 +167,12 @@ Public Class frmMergeDocument
 
                 ' Show returns -1 if the user clicked OK
                 If .Show = -1 Then
-                    For dialogResult = 1 To .SelectedItems.Count
+                    For nIndex = 1 To .SelectedItems.Count
                         Dim sEachFile As String
                         Dim sPageLabel As String
                         Dim sPageCount As String
 
-                        sEachFile = .SelectedItems(dialogResult).ToString
+                        sEachFile = .SelectedItems(nIndex).ToString
                         sPageLabel = AddinCommon.CommonModule.GetLocalizedResource("Page Count : ")
 
                         ' Duplicates are skipped by exact comparison of the full path, so picking
