@@ -202,8 +202,7 @@ Public Class frmMergeDocument
                                     ' properties. A package lacking that part or element throws;
                                     ' the Catch then shows the message and stops the loop, keeping
                                     ' the files already added.
-                                    Dim sPageV As String = pkg.ExtendedFilePropertiesPart.Properties.Pages.Text
-                                    sPageCount = sPageV
+                                    sPageCount = pkg.ExtendedFilePropertiesPart.Properties.Pages.Text
                                     .PageCount = If(sPageCount = "", "0", sPageCount)
                                     .ToolTipDesc = sPageLabel & sPageCount
                                     pkg.Close()
@@ -236,8 +235,7 @@ Public Class frmMergeDocument
     Private Function CheckDocumentEixst(ByVal sDocName As String, ByVal sDocPath As String) As Boolean
         ' Matches file name and folder separately against the entries. btnOK_Click uses the result
         ' to tell whether the active Word document is itself one of the files to merge.
-        Dim sItem As CWordMergeBook = Me.mBooks.FirstOrDefault(Function(s) s.FileName = sDocName And s.DirPath = sDocPath)
-        Return sItem IsNot Nothing
+        Return Me.mBooks.FirstOrDefault(Function(s) s.FileName = sDocName And s.DirPath = sDocPath) IsNot Nothing
     End Function
 
 #End Region
