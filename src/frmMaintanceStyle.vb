@@ -17,7 +17,7 @@ Public Class frmMaintanceStyle
             For Each ss In WordApp.ActiveDocument.Styles
                 ' Type values 1 and 2 are Word's paragraph and character style types, so only
                 ' those two kinds are listed and table and list styles are skipped.
-                If ss.Type < 3 Then
+                If ss.Type < Microsoft.Office.Interop.Word.WdStyleType.wdStyleTypeTable Then
                     s = New StyleInfo
                     s.Name = ss.NameLocal
                     s.Seq = ss.Priority

@@ -280,7 +280,7 @@ Public Class frmMergeDocument
 
                     ' 再取得加载文件的路径
                     If My.Computer.FileSystem.FileExists(sPath) Then
-                        Me.mdocMerged = mApp.Documents.Add(sPath, False, 0)
+                        Me.mdocMerged = mApp.Documents.Add(sPath, False, Word.WdNewDocumentType.wdNewBlankDocument)
                     Else
                         Dim sRegDir As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\OBNORIOOfficeTools", "Dir", "")
                         ' The template is looked for under the fld_file subfolder of the assembly
@@ -288,7 +288,7 @@ Public Class frmMergeDocument
                         sPath = System.IO.Path.Combine(sPath, "fld_file\OBNORIOOfficeTools.Word.doc")
 
                         If My.Computer.FileSystem.FileExists(sPath) Then
-                            Me.mdocMerged = mApp.Documents.Add(sPath, False, 0)
+                            Me.mdocMerged = mApp.Documents.Add(sPath, False, Word.WdNewDocumentType.wdNewBlankDocument)
                         Else
                             ' 如果这个文件不存，就先新建一个
                             Me.mdocMerged = mApp.Documents.Add(Visible:=True)
