@@ -42,7 +42,7 @@ Public Class frmSplitPage
         '
     End Sub
 
-    Private Sub rbtnSplitCurrent_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnSplitPageNum.CheckedChanged
+    Private Sub rbtnSplitPageNum_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnSplitPageNum.CheckedChanged
         ' This handler is bound to the page-number button, whose CheckedChanged fires both when it
         ' is checked and when it is unchecked. The box is therefore disabled as soon as another
         ' option is chosen.
