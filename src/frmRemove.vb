@@ -86,8 +86,7 @@ Public Class frmRemove
                     Else
                         ' A box holding only spaces reports HasText as true, but TrimText strips
                         ' the spaces, leaving length 0, so it still counts as empty.
-                        Dim strText As String = objShape.TextFrame2.TextRange.TrimText.Text
-                        If strText.Length = 0 Then blnRnS = True
+                        If objShape.TextFrame2.TextRange.TrimText.Text.Length = 0 Then blnRnS = True
                     End If
                 End If
 

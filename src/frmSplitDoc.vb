@@ -140,8 +140,7 @@ Public Class frmSplitDoc
         doc.Characters(1).Copy()
         App.DisplayAlerts = WdAlertLevel.wdAlertsAll
         App.ScreenUpdating = True
-        Dim result As MsgBoxResult = MsgBox(AddinCommon.CommonModule.GetLocalizedResource("String9"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
-        If result = MsgBoxResult.Yes Then
+        If MsgBox(AddinCommon.CommonModule.GetLocalizedResource("String9"), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle()) = MsgBoxResult.Yes Then
             ' Following a hyperlink to the folder path opens that folder.
             doc.FollowHyperlink(strPath)
         End If

@@ -120,8 +120,7 @@ Public Class frmSplitPage
                                     ' The {page} placeholder is filled with the segment text as
                                     ' typed, e.g. "3-5". The method returns without hiding the
                                     ' form and without handling later segments.
-                                    Dim pagestr As String = s
-                                    MsgBox(AddinCommon.CommonModule.GetLocalizedResource("MSG_SPLIT_COPY_FAIL").Replace("{page}", pagestr), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
+                                    MsgBox(AddinCommon.CommonModule.GetLocalizedResource("MSG_SPLIT_COPY_FAIL").Replace("{page}", s), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                                     Me.m_App.ScreenUpdating = True
                                     Exit Sub
                                 End Try
@@ -354,8 +353,7 @@ Public Class frmSplitPage
                             ' The end of the copy is found by moving the source caret to the end
                             ' of the story; the source selection is left there afterwards.
                             doc.ActiveWindow.Selection.EndKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
-                            Dim endkey = doc.ActiveWindow.Selection.End
-                            wdrng_copy = doc.Range(wdrng_start.Start, endkey)
+                            wdrng_copy = doc.Range(wdrng_start.Start, doc.ActiveWindow.Selection.End)
                         Else
                             ' Reached when the forward jump landed at or before the page start
                             ' without equalling its end. The copy ends at the end of that returned
@@ -605,9 +603,7 @@ Public Class frmSplitPage
 
             ' With pageindex 4 and d 0 the box gets "4-4", which btnOK_Click handles as a range
             ' through its dash branch.
-            Dim str As String = (pageindex - d) & "-" & pageindex
-
-            Me.txtPageNum.Text = str
+            Me.txtPageNum.Text = (pageindex - d) & "-" & pageindex
         Catch ex As Exception
         End Try
 
