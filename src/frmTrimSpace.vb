@@ -158,10 +158,9 @@ Public Class frmTrimSpace
     End Sub
 
     ''' <summary>
-    ''' Wired to rbtnLRTrim despite its name; the panel's check boxes are enabled only while line
-    ''' trimming is chosen.
+    ''' The panel's check boxes are enabled only while line trimming is chosen.
     ''' </summary>
-    Private Sub rbtnAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnLRTrim.CheckedChanged
+    Private Sub rbtnLRTrim_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnLRTrim.CheckedChanged
         Me.palOption.Enabled = Me.rbtnLRTrim.Checked
     End Sub
 
