@@ -403,14 +403,14 @@ Public Class frmMyLifeFilesSetting
                         _node.SelectedImageIndex = 3
                         _node.ImageIndex = 3
                     Else
-                        Dim myString As Integer
-                        myString = GetFileIcon.GetIconIndex(_node.ToolTipText, True)
-                        If myString > 0 Then
-                            If Me.ImageList1.Images.ContainsKey(myString.ToString) = False Then
-                                Me.ImageList1.Images.Add(myString.ToString, GetFileIcon.GetIcon(_node.ToolTipText, True))
+                        Dim iconIndex As Integer
+                        iconIndex = GetFileIcon.GetIconIndex(_node.ToolTipText, True)
+                        If iconIndex > 0 Then
+                            If Me.ImageList1.Images.ContainsKey(iconIndex.ToString) = False Then
+                                Me.ImageList1.Images.Add(iconIndex.ToString, GetFileIcon.GetIcon(_node.ToolTipText, True))
                             End If
-                            _node.SelectedImageKey = myString.ToString
-                            _node.ImageKey = myString.ToString
+                            _node.SelectedImageKey = iconIndex.ToString
+                            _node.ImageKey = iconIndex.ToString
                         Else
                             _node.ImageIndex = 2
                             _node.SelectedImageIndex = 2
@@ -449,14 +449,14 @@ Public Class frmMyLifeFilesSetting
         Dim _path As String
         _path = CStr(My.Computer.Registry.GetValue(pridetoRibbon.constRegDirection, pridetoRibbon.constRegAutoInput, ""))
         If _path <> "" And _path = pridetoRibbon.constRegValueYes Then
-            Dim _pathArray As String()
-            _pathArray = System.Environment.GetLogicalDrives()
+            Dim _logicalDrives As String()
+            _logicalDrives = System.Environment.GetLogicalDrives()
             Dim _FilePath As String = txtMemberPath.Text
             If _FilePath <> "" And Not My.Computer.FileSystem.FileExists(_FilePath) Then
-                Dim _drives As String = _FilePath.Substring(0, _FilePath.IndexOf(":\") + 2)
-                If (_drives.Length > 0 And _drives.IndexOf("\") > 0) Then
-                    For Each _driveLetter As String In _pathArray
-                        Dim _currFilePath As String = _FilePath.Replace(_drives, _driveLetter)
+                Dim _drivePrefix As String = _FilePath.Substring(0, _FilePath.IndexOf(":\") + 2)
+                If (_drivePrefix.Length > 0 And _drivePrefix.IndexOf("\") > 0) Then
+                    For Each _driveLetter As String In _logicalDrives
+                        Dim _currFilePath As String = _FilePath.Replace(_drivePrefix, _driveLetter)
                         If (My.Computer.FileSystem.FileExists(_currFilePath)) Then
                             txtMemberPath.Text = _currFilePath
                             ' The parameters shift here: for a nested entry, lastNode holds the
@@ -890,22 +890,22 @@ Public Class frmMyLifeFilesSetting
     ''' an existing folder. Afterwards the tree is reloaded.
     ''' </summary>
     Private Sub btnResetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetFile.Click
-        Dim i As MsgBoxResult
-        i = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetTip"),
+        Dim answer As MsgBoxResult
+        answer = Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingResetTip"),
                          MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Globals.ThisAddIn.GetMsgTitle())
-        If i = MsgBoxResult.No Then Exit Sub
+        If answer = MsgBoxResult.No Then Exit Sub
 
         Dim tmpNote As Xml.XmlNode = Nothing
-        Dim myStr As Integer
-        For myStr = 1 To 8
-            tmpNote = ReadPathFromXml("MySaveFilesPath", MyFilePath & myStr.ToString)
+        Dim slot As Integer
+        For slot = 1 To 8
+            tmpNote = ReadPathFromXml("MySaveFilesPath", MyFilePath & slot.ToString)
             If Not tmpNote Is Nothing Then
                 If tmpNote.Attributes("DisplayName").Value <> "" Then
                     If Not My.Computer.FileSystem.FileExists(tmpNote.InnerText) AndAlso Not My.Computer.FileSystem.DirectoryExists(tmpNote.InnerText) Then
-                        DelPathToXML("MySaveFilesPath", MyFilePath & myStr.ToString, "")
+                        DelPathToXML("MySaveFilesPath", MyFilePath & slot.ToString, "")
                     End If
                 Else
-                    DelPathToXML("MySaveFilesPath", MyFilePath & myStr.ToString, "")
+                    DelPathToXML("MySaveFilesPath", MyFilePath & slot.ToString, "")
                 End If
             End If
         Next
@@ -1017,8 +1017,8 @@ Public Class frmMyLifeFilesSetting
     ''' </summary>
     Private Sub mnuImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImport.Click
         Try
-            Dim exportPath As String = CommonFunctions.GetFilePath("outlook |outlook_*.xml", AddinCommon.CommonModule.GetLocalizedResource("是否要导入文件?"), False)
-            If My.Computer.FileSystem.FileExists(exportPath) Then
+            Dim importPath As String = CommonFunctions.GetFilePath("outlook |outlook_*.xml", AddinCommon.CommonModule.GetLocalizedResource("是否要导入文件?"), False)
+            If My.Computer.FileSystem.FileExists(importPath) Then
                 Dim root As String
                 root = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
                 root &= pridetoRibbon.strCustomFileSavePath
@@ -1035,7 +1035,7 @@ Public Class frmMyLifeFilesSetting
                     fileStream.Dispose()
                 End If
                 fileXml = Nothing
-                My.Computer.FileSystem.CopyFile(exportPath, root, True)
+                My.Computer.FileSystem.CopyFile(importPath, root, True)
                 Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("Successfully import the quick setting file!" & vbNewLine & _
                      "Please restart the Word Application to use the quick start settings."), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Call InspFiles()
