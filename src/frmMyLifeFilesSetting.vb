@@ -486,14 +486,12 @@ Public Class frmMyLifeFilesSetting
         Dim _ctrl As Boolean = True
         While _ctrl = True
             i += 1
-            Dim l As Integer = cn.Nodes.Find(_node & i.ToString, True).Length
-            If l = 0 Then
+            If cn.Nodes.Find(_node & i.ToString, True).Length = 0 Then
                 _ctrl = False
             End If
         End While
 
-        _node = _node & i.ToString
-        Return _node
+        Return _node & i.ToString
     End Function
 
     ''' <summary>
@@ -501,20 +499,17 @@ Public Class frmMyLifeFilesSetting
     ''' first root uses. If 1 and 2 exist, it returns ...3.
     ''' </summary>
     Private Function CreateMyTypename() As String
-        Dim _node As String
         Dim i As Integer = 0
 
         Dim _ctrl As Boolean = True
         While _ctrl = True
             i = i + 1
-            Dim l As Integer = trvFiles.Nodes(0).Nodes.Find("MyFilePathType" & i.ToString, True).Length
-            If l = 0 Then
+            If trvFiles.Nodes(0).Nodes.Find("MyFilePathType" & i.ToString, True).Length = 0 Then
                 _ctrl = False
             End If
         End While
 
-        _node = "MyFilePathType" & i.ToString
-        Return _node
+        Return "MyFilePathType" & i.ToString
     End Function
 
     ''' <summary>
