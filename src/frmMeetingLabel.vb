@@ -24,7 +24,7 @@ Public Class frmMeetingLabel
     ''' <summary>
     ''' Word application whose Options and CentimetersToPoints are used during layout.
     ''' </summary>
-    Private appSettings As Word.Application
+    Private wordApp As Word.Application
 #End Region
 
 #Region "公共属性"
@@ -35,7 +35,7 @@ Public Class frmMeetingLabel
     Public Sub New(ByVal doc As Word.Document)
         InitializeComponent()
         aDoc = doc
-        appSettings = doc.Application
+        wordApp = doc.Application
         For Each family As System.Drawing.FontFamily In New System.Drawing.Text.InstalledFontCollection().Families
             cobFontName.Items.Add(family.Name)
         Next
@@ -76,7 +76,7 @@ Public Class frmMeetingLabel
         Dim aShape As Word.Shape
         Try
             '开始排版
-            appSettings.Options.UseCharacterUnit = False
+            wordApp.Options.UseCharacterUnit = False
             Me.Hide()
 
             aDoc.ActiveWindow.Selection.Font.Size = 96
@@ -88,15 +88,15 @@ Public Class frmMeetingLabel
                 ' that assume this page.
                 .LineNumbering.Active = 0 '行号默认为0
                 .Orientation = Word.WdOrientation.wdOrientPortrait '页面方向－纵向
-                .TopMargin = appSettings.CentimetersToPoints(1.5F)  '页边距顶部
-                .BottomMargin = appSettings.CentimetersToPoints(1.5F) '页边距底部
-                .LeftMargin = appSettings.CentimetersToPoints(2.0F)  '页边距左边
-                .RightMargin = appSettings.CentimetersToPoints(2.0F)  '页边距右边
-                .Gutter = appSettings.CentimetersToPoints(0.0F) '装订线
-                .HeaderDistance = appSettings.CentimetersToPoints(1.25F) '页眉
-                .FooterDistance = appSettings.CentimetersToPoints(1.25F) '页脚
-                .PageWidth = appSettings.CentimetersToPoints(21.0) '纸张宽度
-                .PageHeight = appSettings.CentimetersToPoints(29.7) '纸张高度
+                .TopMargin = wordApp.CentimetersToPoints(1.5F)  '页边距顶部
+                .BottomMargin = wordApp.CentimetersToPoints(1.5F) '页边距底部
+                .LeftMargin = wordApp.CentimetersToPoints(2.0F)  '页边距左边
+                .RightMargin = wordApp.CentimetersToPoints(2.0F)  '页边距右边
+                .Gutter = wordApp.CentimetersToPoints(0.0F) '装订线
+                .HeaderDistance = wordApp.CentimetersToPoints(1.25F) '页眉
+                .FooterDistance = wordApp.CentimetersToPoints(1.25F) '页脚
+                .PageWidth = wordApp.CentimetersToPoints(21.0) '纸张宽度
+                .PageHeight = wordApp.CentimetersToPoints(29.7) '纸张高度
                 .FirstPageTray = Word.WdPaperTray.wdPrinterDefaultBin
                 .OtherPagesTray = Word.WdPaperTray.wdPrinterDefaultBin
                 .SectionStart = Word.WdSectionStart.wdSectionNewPage 'wdSectionNewPage章节开始位置：新建页
@@ -221,7 +221,7 @@ Public Class frmMeetingLabel
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
         Finally
-            appSettings.Options.UseCharacterUnit = True
+            wordApp.Options.UseCharacterUnit = True
             aDoc.ActiveWindow.Activate()
             Me.Close()
         End Try
