@@ -10,9 +10,8 @@ Public Class frmMeetingLabel
 
 #Region "私有变量"
     ''' <summary>
-    ''' Target document. It is set by New or through ActiveDoc and is used by btnOK for the selection, page
-    ''' breaks and final window activation; the page setup goes through the alias tDoc, which refers
-    ''' to the same document.
+    ''' Target document. It is set by New or through ActiveDoc and is used by btnOK for the page setup,
+    ''' the selection, page breaks and final window activation.
     ''' </summary>
     Private aDoc As Word.Document
     ''' <summary>
@@ -71,7 +70,6 @@ Public Class frmMeetingLabel
     ''' reactivates the document and closes the dialog in Finally.
     ''' </summary>
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
-        Dim tDoc = aDoc
         Dim curP As Integer
         Dim aShape As Word.Shape
         Try
@@ -82,7 +80,7 @@ Public Class frmMeetingLabel
             aDoc.ActiveWindow.Selection.Font.Size = 96
 
             '页面配置
-            With tDoc.PageSetup
+            With aDoc.PageSetup
                 ' The page becomes portrait A4 (21 x 29.7 cm) with 1.5 cm top and bottom margins
                 ' and 2 cm side margins. The shapes below are placed at fixed point coordinates
                 ' that assume this page.
