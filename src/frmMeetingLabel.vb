@@ -243,8 +243,7 @@ Public Class frmMeetingLabel
         With OpenFileDialog1
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
             .AddExtension = True
-            ' The filter label text comes from LNG.need, followed by the accepted image
-            ' extensions.
+            ' The translated filter label, followed by the accepted image extensions.
             .Filter = AddinCommon.CommonModule.GetLocalizedResource("图片文件") & "|*.bmp;*.gif;*.ico;*.jpg;*.jpeg;*.png;*.tif;*.tiff"
             If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 sLogoPath = .FileName

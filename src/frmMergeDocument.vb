@@ -43,7 +43,7 @@ Public Class frmMergeDocument
     Private WithEvents mBooks As New ObjectModel.ObservableCollection(Of CWordMergeBook)
 
     ''' <summary>
-    ''' 共通枚举数
+    ''' 上次按列头排序的列与方向（见 lvFiles_ColumnClick）
     ''' </summary>
     ''' <remarks></remarks>
     Private mnSortType As Integer

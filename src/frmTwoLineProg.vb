@@ -22,11 +22,11 @@ Public Class frmTwoLineProg
         End Get
     End Property
 
-    'SetProcessValueѨ窗狫
+    ' The delegate through which SetProcessValue1 and SetProcessValue2 rerun on the UI thread.
     Private Delegate Sub SetProcessValueCallBack(ByVal Value As Integer)
 
     ''' <summary>
-    ''' SetProcessValueѨ窗狫
+    ''' Sets the first bar's value from any thread.
     ''' </summary>
     ''' <param name="Value"></param>
     ''' <remarks></remarks>
@@ -67,7 +67,7 @@ Public Class frmTwoLineProg
     End Property
 
     ''' <summary>
-    ''' SetProcessValueѨ窗狫
+    ''' Sets the second bar's value from any thread.
     ''' </summary>
     ''' <param name="Value"></param>
     ''' <remarks></remarks>
@@ -86,11 +86,11 @@ Public Class frmTwoLineProg
         End Try
     End Sub
 
-    'SetProcessPathѨ窗狫
+    ' The delegate through which SetProcessPath reruns on the UI thread.
     Private Delegate Sub SetProcessPathCallBack(ByVal Value As String)
 
     ''' <summary>
-    ''' SetProcessPathѨ窗狫
+    ''' Shows the folder path from any thread.
     ''' </summary>
     ''' <param name="Value"></param>
     ''' <remarks></remarks>
@@ -109,11 +109,11 @@ Public Class frmTwoLineProg
         End Try
     End Sub
 
-    'SetProcessFileNameѨ窗狫
+    ' The delegate through which SetProcessFileName reruns on the UI thread.
     Private Delegate Sub SetProcessFileNameCallBack(ByVal Value As String)
 
     ''' <summary>
-    ''' SetProcessFileNameѨ窗狫
+    ''' Shows the file name from any thread.
     ''' </summary>
     ''' <param name="Value"></param>
     ''' <remarks></remarks>
