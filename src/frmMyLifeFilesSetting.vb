@@ -30,7 +30,7 @@ Public Class frmMyLifeFilesSetting
     ''' True while there are no unsaved edits. Text edits and adds or removes set it False, and the
     ''' cancel button asks about saving only when it is False.
     ''' </summary>
-    Private _stateUser As Boolean = True
+    Private _saved As Boolean = True
     ''' <summary>
     ''' Side data per entry, matched to tree nodes by FileTag = node Name; saving renames each entry
     ''' with its node.
@@ -515,7 +515,7 @@ Public Class frmMyLifeFilesSetting
     ''' <summary>
     ''' Loads the selected entry into the edit boxes and sets up the context menu for its place in
     ''' the tree. Filling the boxes fires their TextChanged handlers, which write the same values
-    ''' back into the node and mark the form dirty, so _stateUser is reset at the end.
+    ''' back into the node and mark the form dirty, so _saved is reset at the end.
     ''' </summary>
     Private Sub trvFiles_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvFiles.AfterSelect
         If trvFiles.SelectedNode.Level > 0 Then
@@ -648,7 +648,7 @@ Public Class frmMyLifeFilesSetting
             btnMemberFilePath.Enabled = False
 
         End If
-        _stateUser = True
+        _saved = True
     End Sub
 
     ''' <summary>
@@ -656,7 +656,7 @@ Public Class frmMyLifeFilesSetting
     ''' and then closes, No closes without saving, and Cancel keeps the dialog open.
     ''' </summary>
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        If _stateUser = False Then
+        If _saved = False Then
             Select Case Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordsettingBeforeExitTip"), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, Globals.ThisAddIn.GetMsgTitle())
                 Case MsgBoxResult.Yes
                     sbtnOptimization_ButtonClick(sbtnOptimization, e)
@@ -800,7 +800,7 @@ Public Class frmMyLifeFilesSetting
                 .FileOpenAll = False
             End With
             TempFileStorage.Add(mnFile)
-            _stateUser = False
+            _saved = False
         End If
 
     End Sub
@@ -821,7 +821,7 @@ Public Class frmMyLifeFilesSetting
             End If
         End If
         trvFiles.Nodes.Remove(trvFiles.SelectedNode)
-        _stateUser = False
+        _saved = False
         SaveSetting = Windows.Forms.DialogResult.OK
     End Sub
 
@@ -853,7 +853,7 @@ Public Class frmMyLifeFilesSetting
             End With
             TempFileStorage.Add(mnFile)
 
-            _stateUser = False
+            _saved = False
         End If
 
     End Sub
@@ -863,7 +863,7 @@ Public Class frmMyLifeFilesSetting
     ''' root nodes are never changed.
     ''' </summary>
     Private Sub txtTitle1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTitle1.TextChanged
-        _stateUser = False
+        _saved = False
         If trvFiles.SelectedNode.Level > 0 Then
             trvFiles.SelectedNode.Tag = txtTitle1.Text.Trim
         End If
@@ -873,7 +873,7 @@ Public Class frmMyLifeFilesSetting
     ''' Likewise the path is kept in ToolTipText, and an empty value means delete on save.
     ''' </summary>
     Private Sub txtMemberPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMemberPath.TextChanged
-        _stateUser = False
+        _saved = False
         If trvFiles.SelectedNode.Level > 0 Then
             trvFiles.SelectedNode.ToolTipText = txtMemberPath.Text.Trim
         End If
@@ -962,7 +962,7 @@ Public Class frmMyLifeFilesSetting
                 Next
             End If
         Next
-        _stateUser = True
+        _saved = True
         Dialogs.CenteredDialog.CenteredMsgBox(AddinCommon.CommonModule.GetLocalizedResource("WordSettingOptimized"), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
         InspFiles()
 
