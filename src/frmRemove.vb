@@ -24,7 +24,7 @@ Public Class frmRemove
     ''' <param name="objInlineShape"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function GetInlineShapeType(ByRef objInlineShape As Microsoft.Office.Interop.Word.InlineShape)
+    Private Function IsInlineShapeToRemove(ByRef objInlineShape As Microsoft.Office.Interop.Word.InlineShape)
         ' Returns True only when the inline shape's type matches a ticked box; any other type
         ' stays False.
         Dim blnRnS As Boolean
@@ -57,12 +57,12 @@ Public Class frmRemove
     ''' <param name="objShape"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function GetShapeType(ByRef objShape As Microsoft.Office.Interop.Word.Shape)
+    Private Function IsShapeToRemove(ByRef objShape As Microsoft.Office.Interop.Word.Shape)
         Dim blnRnS As Boolean
 
         blnRnS = False
         ' ckbChat, ckbSmartArt, ckbImage, ckbControl and the file boxes are shared with
-        ' GetInlineShapeType, so one tick covers both inline and floating objects of that kind.
+        ' IsInlineShapeToRemove, so one tick covers both inline and floating objects of that kind.
         Select Case objShape.Type
             Case Microsoft.Office.Core.MsoShapeType.msoAutoShape
                 If Me.ckbShape.Checked = True Then blnRnS = True
@@ -115,7 +115,7 @@ Public Class frmRemove
 
     ''' <summary>
     ''' Removes the ticked kinds of object from the whole document or from the selection, as one undo
-    ''' step: inline and floating shapes by their type (GetInlineShapeType, GetShapeType) and, with
+    ''' step: inline and floating shapes by their type (IsInlineShapeToRemove, IsShapeToRemove) and, with
     ''' ckbHyperLink, the hyperlinks, whose text stays. The form stays open.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -128,10 +128,10 @@ Public Class frmRemove
         m_objWord.UndoRecord.StartCustomRecord(Me.Text)
         Try
             For Each objInlineShape As Microsoft.Office.Interop.Word.InlineShape In rng.InlineShapes.Cast(Of Microsoft.Office.Interop.Word.InlineShape)().ToList()
-                If GetInlineShapeType(objInlineShape) Then objInlineShape.Delete()
+                If IsInlineShapeToRemove(objInlineShape) Then objInlineShape.Delete()
             Next
             For Each objShape As Microsoft.Office.Interop.Word.Shape In rng.ShapeRange.Cast(Of Microsoft.Office.Interop.Word.Shape)().ToList()
-                If GetShapeType(objShape) Then objShape.Delete()
+                If IsShapeToRemove(objShape) Then objShape.Delete()
             Next
             If Me.ckbHyperLink.Checked Then
                 For Each objHyperlink As Microsoft.Office.Interop.Word.Hyperlink In rng.Hyperlinks.Cast(Of Microsoft.Office.Interop.Word.Hyperlink)().ToList()
