@@ -262,8 +262,8 @@ Partial Public Class pridetoRibbon
 
         ' The text "XXXX" in the prompt is replaced by the file path, and a literal \n by a line
         ' break.
-        Dim fdg As MsgBoxResult = MsgBox(AddinCommon.CommonModule.GetLocalizedResource("檔案轉檔完成") + AddinCommon.CommonModule.GetLocalizedResource("是否開啟檔案所在資料夾?").Replace("XXXX", ffile).Replace("\n", vbCrLf), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
-        If fdg = vbYes Then
+        Dim answer As MsgBoxResult = MsgBox(AddinCommon.CommonModule.GetLocalizedResource("檔案轉檔完成") + AddinCommon.CommonModule.GetLocalizedResource("是否開啟檔案所在資料夾?").Replace("XXXX", ffile).Replace("\n", vbCrLf), MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Globals.ThisAddIn.GetMsgTitle())
+        If answer = vbYes Then
             Process.Start("explorer.exe", System.IO.Path.GetDirectoryName(ffile))
         End If
     End Sub

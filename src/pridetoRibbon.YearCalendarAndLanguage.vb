@@ -15,7 +15,7 @@ Partial Public Class pridetoRibbon
     ''' Holds the start year as an Object so that it can be checked with Integer.TryParse and
     ''' compared against the 1949 to 2029 range before any file work starts.
     ''' </summary>
-    Private selectionRange As Object
+    Private startYearValue As Object
     Private frmProgress As frmBatchProgOnly
     Private m_Age As Boolean
     Private m_birth As Integer
@@ -59,20 +59,20 @@ Partial Public Class pridetoRibbon
                 Exit Sub
             End If
 
-            selectionRange = m_startYear
-            Dim test As Integer
+            startYearValue = m_startYear
+            Dim parsedYear As Integer
             Dim calFile As String
             Dim sFileData As Byte()
             Dim renamedCalFile As String
             Dim bWrite As BinaryWriter
             Dim tempPath As String
-            If Not Integer.TryParse(selectionRange, test) Then
+            If Not Integer.TryParse(startYearValue, parsedYear) Then
                 MsgBox(StringProtection.StringTable.GetString(21), MsgBoxStyle.Information, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
             ' Start years outside 1949 to 2029 are rejected here, before the progress form appears
             ' or any file is written.
-            If selectionRange < 1949 Or selectionRange > 2029 Then
+            If startYearValue < 1949 Or startYearValue > 2029 Then
                 MsgBox(StringProtection.StringTable.GetString(22), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
                 Exit Sub
             End If
@@ -104,18 +104,18 @@ Partial Public Class pridetoRibbon
             ' the one with index 2 does not, index 2 is used. Setting the index to 0 is what ends
             ' the loop.
             If My.Computer.FileSystem.FileExists(renamedCalFile) Then
-                Dim fileIndex_04 As Integer = 1
+                Dim renamedFileIndex As Integer = 1
                 Try
                     My.Computer.FileSystem.DeleteFile(renamedCalFile)
                 Catch ex As Exception
                     Do While True
-                        renamedCalFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(54) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(55) & fileIndex_04 & StringProtection.StringTable.GetString(56))
+                        renamedCalFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(54) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(55) & renamedFileIndex & StringProtection.StringTable.GetString(56))
                         If Not My.Computer.FileSystem.FileExists(renamedCalFile) Then
-                            fileIndex_04 = 0
+                            renamedFileIndex = 0
                         Else
-                            fileIndex_04 = fileIndex_04 + 1
+                            renamedFileIndex = renamedFileIndex + 1
                         End If
-                        If fileIndex_04 <= 0 Then Exit Do
+                        If renamedFileIndex <= 0 Then Exit Do
                     Loop
                 End Try
             End If
@@ -123,18 +123,18 @@ Partial Public Class pridetoRibbon
             ' Same rule for the working copy of the template: delete it, or fall back to the first
             ' numbered name that does not exist yet.
             If My.Computer.FileSystem.FileExists(calFile) Then
-                Dim fileIndex_01 As Integer = 1
+                Dim calFileIndex As Integer = 1
                 Try
                     My.Computer.FileSystem.DeleteFile(calFile)
                 Catch ex As Exception
                     Do While True
-                        calFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(57) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(58) & fileIndex_01 & StringProtection.StringTable.GetString(59))
+                        calFile = Path.Combine(localAppPath1, m_startYear & StringProtection.StringTable.GetString(57) & StringProtection.StringTable.GetString(25) & StringProtection.StringTable.GetString(58) & calFileIndex & StringProtection.StringTable.GetString(59))
                         If Not My.Computer.FileSystem.FileExists(calFile) Then
-                            fileIndex_01 = 0
+                            calFileIndex = 0
                         Else
-                            fileIndex_01 = fileIndex_01 + 1
+                            calFileIndex = calFileIndex + 1
                         End If
-                        If fileIndex_01 <= 0 Then Exit Do
+                        If calFileIndex <= 0 Then Exit Do
                     Loop
                 End Try
             End If
@@ -191,14 +191,14 @@ Partial Public Class pridetoRibbon
             ' 1980, the pass for 2000 writes 22.
             If m_Age = True Then
                 selection.HomeKey(WdUnits.wdStory)
-                Dim calculateYearNotes As Integer
-                For yearNotes As Integer = m_startYear To m_endYear
-                    If yearNotes < m_endYear Then
-                        calculateYearNotes = (yearNotes - m_birth + 2)
+                Dim age As Integer
+                For calYear As Integer = m_startYear To m_endYear
+                    If calYear < m_endYear Then
+                        age = (calYear - m_birth + 2)
                     Else
-                        calculateYearNotes = (m_startYear - m_birth + 1)
+                        age = (m_startYear - m_birth + 1)
                     End If
-                    Dim txtAge As String = " (" & calculateYearNotes & StringProtection.StringTable.GetString(60)
+                    Dim txtAge As String = " (" & age & StringProtection.StringTable.GetString(60)
                     With selection.Find
                         .Text = StringProtection.StringTable.GetString(25)
                         .Replacement.Text = txtAge
@@ -242,15 +242,15 @@ Partial Public Class pridetoRibbon
                 ' Starts from Word's current printer. It is replaced by the first installed
                 ' printer whose lowercased name contains the resource text at an index greater
                 ' than zero.
-                Dim wdAdvanced As String = Globals.ThisAddIn.Application.ActivePrinter
+                Dim printerName As String = Globals.ThisAddIn.Application.ActivePrinter
 
-                For Each Printers As String In PrinterSettings.InstalledPrinters
-                    If (Printers.ToLower.IndexOf(StringProtection.StringTable.GetString(67))) > 0 Then
-                        wdAdvanced = Printers
+                For Each printer As String In PrinterSettings.InstalledPrinters
+                    If (printer.ToLower.IndexOf(StringProtection.StringTable.GetString(67))) > 0 Then
+                        printerName = printer
                         Exit For
                     End If
                 Next
-                Globals.ThisAddIn.Application.ActivePrinter = wdAdvanced
+                Globals.ThisAddIn.Application.ActivePrinter = printerName
                 ' Prints to the file renamedCalFile, with PrintToFile set to True, instead of to
                 ' paper.
                 activeDoc.PrintOut(, , , renamedCalFile, , , , , , , True, , , , 3, 3, , 25500)
