@@ -18,13 +18,13 @@ Partial Public Class pridetoRibbon
         If (CommonFunctions.GetUserAuthLevel() > 0) = False Then Exit Sub
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Try
-            Dim isBlank As Boolean = False
+            Dim headingFound As Boolean = False
             Dim cnt As Integer
-            Dim cnt1 As Integer
+            Dim headingsDone As Integer
             Dim rangeStartThis As Integer
             Dim rangeEndThis As Integer
-            Dim isBlankThis As Boolean
-            Dim win2 As Word.Window
+            Dim markTyped As Boolean
+            Dim targetWin As Word.Window
             Dim doc As Word.Document = Globals.ThisAddIn.Application.ActiveDocument
             Dim win As Microsoft.Office.Interop.Word.Window = doc.ActiveWindow
             ' Find on the selection searches onward from the cursor, so the cursor is moved to the
@@ -56,13 +56,13 @@ Partial Public Class pridetoRibbon
                     ' Closing the progress form stops the loop early, but the last open section is
                     ' still copied below.
                     If mfrmBatchProg Is Nothing OrElse mfrmBatchProg.IsDisposed OrElse frmBatchProgOnly.lBatchProgCancel Then Exit Do
-                    ' isBlank here only records that the first heading has been seen and that the
+                    ' headingFound records that the first heading has been seen, and so that the
                     ' target document exists.
-                    If Not isBlank Then
+                    If Not headingFound Then
                         '第一次
-                        isBlank = True
+                        headingFound = True
                         Dim blankDoc As Word.Document = Globals.ThisAddIn.Application.Documents.Add
-                        win2 = blankDoc.ActiveWindow
+                        targetWin = blankDoc.ActiveWindow
                         ' A section starts at its heading; its end is provisional until the next
                         ' heading is found.
                         rangeStartThis = .Start
@@ -77,30 +77,30 @@ Partial Public Class pridetoRibbon
 
                         ' Pasting at the start of the new document every time is what reverses the
                         ' order.
-                        win2.Selection.HomeKey(Word.WdUnits.wdStory)
-                        win2.Selection.Paste()
+                        targetWin.Selection.HomeKey(Word.WdUnits.wdStory)
+                        targetWin.Selection.Paste()
                         rangeStartThis = .Start
                         rangeEndThis = .End
                     End If
 
-                    cnt1 += 1
+                    headingsDone += 1
                     ' DoEvents lets the progress form repaint and handle a close click during the
                     ' long loop.
                     Application.DoEvents()
 
-                    mfrmBatchProg.Value = cnt1
+                    mfrmBatchProg.Value = headingsDone
                 Loop
 
                 '尾部
-                If isBlank Then
+                If headingFound Then
                     ' The last section runs to the end of the document. If the final paragraph is
                     ' not an empty one, a paragraph mark is typed first so the copied tail ends
                     ' with one; it is removed again after copying.
-                    isBlankThis = False
+                    markTyped = False
                     win.Selection.EndKey(Word.WdUnits.wdStory)
                     If win.Selection.Characters.Last.Text <> Chr(13) Or win.Selection.Paragraphs(1).Range.Characters.Count > 1 Then
                         '最后一段是空白段就不加回车
-                        isBlankThis = True
+                        markTyped = True
                         win.Selection.TypeParagraph()
                         win.Selection.EndKey(Word.WdUnits.wdStory)
                     End If
@@ -110,20 +110,20 @@ Partial Public Class pridetoRibbon
 
                     Threading.Thread.Sleep(50)
                     thisRange.Copy()
-                    win2.Selection.HomeKey(Word.WdUnits.wdStory)
-                    If isBlankThis Then
+                    targetWin.Selection.HomeKey(Word.WdUnits.wdStory)
+                    If markTyped Then
                         ' The temporary paragraph mark is backspaced out of the source only after
                         ' Copy, so the clipboard keeps it and the source document is left as it
                         ' was.
                         win.Selection.TypeBackspace()
                     End If
-                    win2.Selection.Paste()
+                    targetWin.Selection.Paste()
 
                     ' If the tail still lacks a trailing paragraph mark, one is typed so it does
                     ' not merge into the first paragraph of the sections pasted before it.
                     If thisRange.Characters.Last.Text <> Chr(13) Then
                         '最后一段是空白段就不加回车
-                        win2.Selection.TypeParagraph()
+                        targetWin.Selection.TypeParagraph()
                     End If
 
                     mfrmBatchProg.Value = cnt
@@ -159,9 +159,9 @@ Partial Public Class pridetoRibbon
         With Globals.ThisAddIn.Application.UndoRecord
             .StartCustomRecord(control.Tag)
             Try
-                Dim isBlank As Boolean = False
+                Dim headingFound As Boolean = False
                 Dim cnt As Integer
-                Dim cnt1 As Integer
+                Dim headingsDone As Integer
                 Dim rangeStartThis As Integer
                 Dim rangeEndThis As Integer
                 Dim doc As Word.Document = Globals.ThisAddIn.Application.ActiveDocument
@@ -187,9 +187,9 @@ Partial Public Class pridetoRibbon
                     .Find.ParagraphFormat.OutlineLevel = Word.WdOutlineLevel.wdOutlineLevel1
                     Do While .Find.Execute
                         If mfrmBatchProg Is Nothing OrElse mfrmBatchProg.IsDisposed OrElse frmBatchProgOnly.lBatchProgCancel Then Exit Do
-                        If Not isBlank Then
+                        If Not headingFound Then
                             '第一次
-                            isBlank = True
+                            headingFound = True
                             rangeStartThis = .Start
                             rangeEndThis = .End
                         Else
@@ -213,14 +213,14 @@ Partial Public Class pridetoRibbon
                                 rangeEndThis = .End
                             End If
                         End If
-                        cnt1 += 1
+                        headingsDone += 1
                         Application.DoEvents()
-                        mfrmBatchProg.Value = cnt1
+                        mfrmBatchProg.Value = headingsDone
 
                     Loop
 
                     '尾部
-                    If isBlank Then
+                    If headingFound Then
                         win.Selection.EndKey(Word.WdUnits.wdStory)
                         ' After EndKey the selection start is the document end, so a last heading
                         ' followed by fewer than two characters is deleted too.
