@@ -27,15 +27,15 @@ Partial Public Class pridetoRibbon
     ''' document change must go between them to be undone with the rest. Nothing is changed when
     ''' flag 428 is False.
     ''' </summary>
-    Private Sub buttonStyleA01()
+    Private Sub ApplyBilingualStyle()
         If StringProtection.StringTable.IsEnabled(428) = False Then Exit Sub
         Dim i As Integer
-        Dim WaitingTime As Single
+        Dim pairSpaceAfter As Single
         Dim Undo As Word.UndoRecord = Globals.ThisAddIn.Application.UndoRecord
         Undo.StartCustomRecord(StringProtection.StringTable.GetString(&HCDFA))
         ' The default of 1.5 applies when the value name is absent; the result later becomes the
         ' space after each even paragraph, in line units.
-        WaitingTime = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HCE0A), StringProtection.StringTable.GetString(&HCE70), 1.5), Single)
+        pairSpaceAfter = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HCE0A), StringProtection.StringTable.GetString(&HCE70), 1.5), Single)
         With Globals.ThisAddIn.Application.ActiveDocument
             ''如果编辑区没有任何文字就全选
             If .ActiveWindow.Selection.Characters.Count = 1 Then
@@ -193,8 +193,8 @@ Partial Public Class pridetoRibbon
                         .Range.Font = AddinCommon.CommonModule.CustomFont2
                         .LineUnitBefore = 0.0
                         ' The gap after each pair comes from the registry value read into
-                        ' WaitingTime, 1.5 lines by default.
-                        .LineUnitAfter = CType(WaitingTime, Single)
+                        ' pairSpaceAfter, 1.5 lines by default.
+                        .LineUnitAfter = CType(pairSpaceAfter, Single)
                     Else
                         .Range.Font = AddinCommon.CommonModule.CustomFont
                         ' Each odd paragraph gets half a line before it and nothing after, so it

@@ -106,13 +106,13 @@ Partial Public Class pridetoRibbon
     ''' read is discarded, so the result depends only on whether the access succeeds.
     ''' </summary>
     Public Function btnEditLinks_getEnabled(ByVal control As Office.IRibbonControl) As Boolean
-        Dim isnnd As Boolean = True
+        Dim isEnabled As Boolean = True
         Try
             Dim mycn As String = Globals.ThisAddIn.Application.Dialogs(Word.WdWordDialog.wdDialogEditLinks).CommandName
         Catch ex As Exception
-            isnnd = False
+            isEnabled = False
         End Try
-        Return isnnd
+        Return isEnabled
     End Function
     ''' <summary>
     ''' Invalidating the control makes the ribbon call btnEditLinks_getEnabled again for it.

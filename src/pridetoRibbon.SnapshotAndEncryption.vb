@@ -95,8 +95,8 @@ Partial Public Class pridetoRibbon
     ''' <param name="control"></param>
     ''' <remarks></remarks>
     Public Sub btnFileContentEncrypt_Click(ByVal control As IRibbonControl)
-        Dim doc = Globals.ThisAddIn.Application.Selection
-        If doc IsNot Nothing Then
+        Dim sel = Globals.ThisAddIn.Application.Selection
+        If sel IsNot Nothing Then
             ' Only the length of the first paragraph of the selection is checked before the form
             ' opens: it must hold more than its paragraph mark. The rest of the selection does not
             ' affect this test.
@@ -120,8 +120,8 @@ Partial Public Class pridetoRibbon
     ''' <param name="control"></param>
     ''' <remarks></remarks>
     Public Sub btnFileContentDecrypt_Click(ByVal control As IRibbonControl)
-        Dim doc = Globals.ThisAddIn.Application.Selection
-        If doc IsNot Nothing Then
+        Dim sel = Globals.ThisAddIn.Application.Selection
+        If sel IsNot Nothing Then
             Dim count = Globals.ThisAddIn.Application.Selection.Paragraphs.Item(1).Range.Text.Length
             If count > 0 Then
                 Dim frm As frmContentEncrypt = New frmContentEncrypt
