@@ -80,10 +80,10 @@ Partial Public Class pridetoRibbon
                         blCheckSub = Boolean.Parse(xn.Attributes("PerOpenAll").Value)
                     End If
                     ' FileExists is also False for folders, so a saved folder path always passes
-                    ' through CheckFileVersion, and strFile then holds whatever that call
+                    ' through RepairFilePath, and strFile then holds whatever that call
                     ' returns.
                     If My.Computer.FileSystem.FileExists(strFile) = False Then
-                        strFile = CheckFileVersion(strGroup, control.Tag, strFile, xn.Attributes(strLabelAttribute).Value, "", "")
+                        strFile = RepairFilePath(strGroup, control.Tag, strFile, xn.Attributes(strLabelAttribute).Value, "", "")
                         Me.ribbon.InvalidateControl(control.Id)
                     End If
                 Else

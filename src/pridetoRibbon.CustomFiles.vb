@@ -255,11 +255,11 @@ Partial Public Class pridetoRibbon
                         Return False
                     End If
 
-                    Dim varDelElment As XElement = varElement0.Element(strSubMainNode)
-                    If varDelElment Is Nothing Then
+                    Dim varSubElement As XElement = varElement0.Element(strSubMainNode)
+                    If varSubElement Is Nothing Then
                         Return False
                     End If
-                    varDelElment.Remove()
+                    varSubElement.Remove()
                 End If
 
                 ' Save overwrites the whole file with the edited tree, so all other elements are
@@ -299,9 +299,9 @@ Partial Public Class pridetoRibbon
                     varNewDir.Create()
                 End If
 
-                Dim varReader As XmlTextWriter
-                varReader = New XmlTextWriter(strFilePath, System.Text.Encoding.UTF8)
-                With varReader
+                Dim varWriter As XmlTextWriter
+                varWriter = New XmlTextWriter(strFilePath, System.Text.Encoding.UTF8)
+                With varWriter
                     .Formatting = Formatting.Indented
                     .WriteStartDocument()
                     .WriteComment("大学物理VOA info file")
@@ -495,12 +495,12 @@ Partial Public Class pridetoRibbon
     ''' returning the first variant that exists. The input comes back unchanged when the feature is
     ''' off, the path is empty or already exists, or no drive holds the file.
     ''' </summary>
-    Private Function CheckFileVersion(ByVal strFirstGroup As String,
+    Private Function RepairFilePath(ByVal strFirstGroup As String,
                                           ByVal strSecondGroup As String,
                           ByVal strPath As String,
-                          Optional ByVal strThGroup As String = "",
-                          Optional ByVal strLangCharacter As String = "",
-                          Optional ByVal strLangLabel As String = "") As String
+                          Optional ByVal strLabel As String = "",
+                          Optional ByVal strSubNode As String = "",
+                          Optional ByVal strSubLabel As String = "") As String
         If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return strPath
         Dim varInputSymbol As String
         ' Repair runs only when this registry text equals constRegInputExePathDevide; a missing
@@ -529,15 +529,15 @@ Partial Public Class pridetoRibbon
                             strPath = replaceStr
 
 
-                            ' The found path is saved back at once with strThGroup as the slot
+                            ' The found path is saved back at once with strLabel as the slot
                             ' label, so later reads get it without searching again. When given,
-                            ' strLangCharacter and strLangLabel become the sub element name and
+                            ' strSubNode and strSubLabel become the sub element name and
                             ' its attribute.
-                            If strLangCharacter = "" Then
+                            If strSubNode = "" Then
 
-                                Call WriteCustomFileNode(strFirstGroup, strSecondGroup, strThGroup, strPath)
+                                Call WriteCustomFileNode(strFirstGroup, strSecondGroup, strLabel, strPath)
                             Else
-                                Call WriteCustomFileNode(strFirstGroup, strSecondGroup, strThGroup, strPath, strLangCharacter, strLangLabel)
+                                Call WriteCustomFileNode(strFirstGroup, strSecondGroup, strLabel, strPath, strSubNode, strSubLabel)
                             End If
 
                             Exit For
@@ -673,7 +673,7 @@ Partial Public Class pridetoRibbon
                     ' A missing file triggers the drive-letter repair, which may rewrite the slot
                     ' in the XML before the tip is built.
                     If Not My.Computer.FileSystem.FileExists(path) Then
-                        path = CheckFileVersion(customFileGroup,
+                        path = RepairFilePath(customFileGroup,
                                                 control.Tag,
                                                 path,
                                                 node.Attributes(strValueLabelName).Value, "", "")
