@@ -26,10 +26,6 @@ Partial Public Class pridetoRibbon
     Friend Const constRegAutoInput As String = "AutoPath"
     Friend Const constRegValueYes As String = "True"
     Friend Const constDefaultAutoInput As String = "False"
-    Friend Const constRegInputDefiSymbol As String = constRegAutoInput
-    Friend Const constRegInputExePathDevide As String = constRegValueYes
-    Friend Const constDefaultDefiSymbol As String = constDefaultAutoInput
-    Friend Const constRegVS As String = constRegDirection
     Friend Const constLinkList As String = "LinkList"
     Private Const strPathShow As String = "Path"
     Private Const strLineSpace As String = vbCrLf
@@ -502,11 +498,11 @@ Partial Public Class pridetoRibbon
                           Optional ByVal strSubNode As String = "",
                           Optional ByVal strSubLabel As String = "") As String
         If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return strPath
-        Dim varInputSymbol As String
-        ' Repair runs only when this registry text equals constRegInputExePathDevide; a missing
-        ' value falls back to constDefaultDefiSymbol.
-        varInputSymbol = My.Computer.Registry.GetValue(constRegDirection, constRegInputDefiSymbol, constDefaultDefiSymbol)
-        If varInputSymbol <> "" And varInputSymbol = constRegInputExePathDevide Then
+        Dim varAutoPath As String
+        ' Repair runs only when this registry text equals constRegValueYes; a missing
+        ' value falls back to constDefaultAutoInput.
+        varAutoPath = My.Computer.Registry.GetValue(constRegDirection, constRegAutoInput, constDefaultAutoInput)
+        If varAutoPath <> "" And varAutoPath = constRegValueYes Then
             Dim arryDriver As String() = Environment.GetLogicalDrives()
             Dim orginStr As String
             Dim destirStr As String
@@ -588,7 +584,7 @@ Partial Public Class pridetoRibbon
         Dim intDataCheck As Integer
         ' A missing value returns the default 0, and a missing key returns Nothing, which converts
         ' to 0. Either one hides the group.
-        intDataCheck = My.Computer.Registry.GetValue(constRegVS, constLinkList, 0)
+        intDataCheck = My.Computer.Registry.GetValue(constRegDirection, constLinkList, 0)
         Dim bolDataCheck As Boolean
         'true  = 1,false=0
         bolDataCheck = (intDataCheck <> 0)
