@@ -103,10 +103,10 @@ Partial Public Class pridetoRibbon
                 ' The enum default is turned into a plain Integer so it matches the stored number,
                 ' and the result is cast back to WdUnderline. For example, wdUnderlineSingle
                 ' becomes 1, then "1", then 1 again.
-                .Underline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDA50), StringProtection.StringTable.GetString(&HDAC8), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont.Underline, Integer))), Integer)), WdUnderline)
+                .Underline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDA50), StringProtection.StringTable.GetString(&HDAC8), System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont.Underline, Integer)))), WdUnderline)
                 ' UnderlineColor takes the same Integer round trip, and the value read is cast
                 ' back to WdColor.
-                .UnderlineColor = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDADE), StringProtection.StringTable.GetString(&HDB56), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont.UnderlineColor, Integer))), Integer)), WdColor)
+                .UnderlineColor = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HDADE), StringProtection.StringTable.GetString(&HDB56), System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont.UnderlineColor, Integer)))), WdColor)
             End With
             ''西文段落
             AddinCommon.CommonModule.CustomFont2 = New Word.Font
@@ -156,8 +156,8 @@ Partial Public Class pridetoRibbon
                 .StrikeThrough = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE588), StringProtection.StringTable.GetString(&HE600), AddinCommon.CommonModule.CustomFont2.StrikeThrough), Integer)
                 .Subscript = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE61E), StringProtection.StringTable.GetString(&HE696), AddinCommon.CommonModule.CustomFont2.Subscript), Integer)
                 .Superscript = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE6AC), StringProtection.StringTable.GetString(&HE724), AddinCommon.CommonModule.CustomFont2.Superscript), Integer)
-                .Underline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE73E), StringProtection.StringTable.GetString(&HE7B6), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont2.Underline, Integer))), Integer)), WdUnderline)
-                .UnderlineColor = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE7CC), StringProtection.StringTable.GetString(&HE844), CType(System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont2.UnderlineColor, Integer))), Integer)), WdColor)
+                .Underline = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE73E), StringProtection.StringTable.GetString(&HE7B6), System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont2.Underline, Integer)))), WdUnderline)
+                .UnderlineColor = CType(My.Computer.Registry.GetValue(StringProtection.StringTable.GetString(&HE7CC), StringProtection.StringTable.GetString(&HE844), System.Int32.Parse(CStr(CType(AddinCommon.CommonModule.CustomFont2.UnderlineColor, Integer)))), WdColor)
             End With
 
             ''开始设置段落 并取消左右缩进 间距
@@ -194,7 +194,7 @@ Partial Public Class pridetoRibbon
                         .LineUnitBefore = 0.0
                         ' The gap after each pair comes from the registry value read into
                         ' pairSpaceAfter, 1.5 lines by default.
-                        .LineUnitAfter = CType(pairSpaceAfter, Single)
+                        .LineUnitAfter = pairSpaceAfter
                     Else
                         .Range.Font = AddinCommon.CommonModule.CustomFont
                         ' Each odd paragraph gets half a line before it and nothing after, so it

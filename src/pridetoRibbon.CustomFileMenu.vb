@@ -366,7 +366,7 @@ Partial Public Class pridetoRibbon
 
         Catch ex As Exception
             ' Shows only the exception text and then ends the click.
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -179,14 +179,12 @@ Partial Public Class pridetoRibbon
                             ' B, C give root/A/B/C instead of root/A/B.
                             varCustomFileNode = varCustomFileNode.SelectSingleNode(strSecondaryNode)
                             If varCustomFileNode IsNot Nothing Then
-                                Dim node As XmlNode = varCustomFileNode.SelectSingleNode(strSubMainNode)
-                                Return node
+                                Return varCustomFileNode.SelectSingleNode(strSubMainNode)
                             Else
                                 Return Nothing
                             End If
                         Else
-                            Dim node1 As XmlNode = varCustomFileNode.SelectSingleNode(strSecondaryNode)
-                            Return node1
+                            Return varCustomFileNode.SelectSingleNode(strSecondaryNode)
                         End If
                     Else
                         Return Nothing
@@ -614,24 +612,19 @@ Partial Public Class pridetoRibbon
         Else
             path = ""
         End If
-        Dim str1 As String
-        str1 = path
         ' Empty paths, paths without an extension and files with no icon all return the string
         ' 'ToolbarInfo' instead of a bitmap.
-        If str1 = "" Then
+        If path = "" Then
             Return "ToolbarInfo"
         End If
 
 
-        Dim str2 As String
-        str2 = System.IO.Path.GetExtension(str1)
-
-        If str2 = "" Then
+        If System.IO.Path.GetExtension(path) = "" Then
             Return "ToolbarInfo"
         End If
 
         Dim varIcon As System.Drawing.Icon
-        varIcon = GetFileIcon.GetIcon(str1, False)
+        varIcon = GetFileIcon.GetIcon(path, False)
         ' A Nothing result from GetIcon falls back to the same string; otherwise the icon is
         ' turned into a picture for the button.
         If varIcon Is Nothing Then
