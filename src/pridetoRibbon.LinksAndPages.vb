@@ -23,7 +23,7 @@ Partial Public Class pridetoRibbon
                     ' Alerts and screen updating are off so that creating, saving and closing the
                     ' hidden document shows no prompts or flicker; the Finally block turns both
                     ' back on even when a step throws.
-                    .DisplayAlerts = 0
+                    .DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
                     .ScreenUpdating = False
 
                     Dim DOC As Word.Document = Globals.ThisAddIn.Application.ActiveDocument
@@ -53,7 +53,7 @@ Partial Public Class pridetoRibbon
                     rng1.Copy()
                     newdoc.ActiveWindow.Selection.Paste()
 
-                    .DisplayAlerts = 0
+                    .DisplayAlerts = Word.WdAlertLevel.wdAlertsNone
                     ' Saving as wdFormatText drops all formatting; with InsertLineBreaks True and
                     ' wdCRLF, Word writes a CRLF at the end of each displayed line, so a paragraph
                     ' that wraps over three lines comes out as three text lines.

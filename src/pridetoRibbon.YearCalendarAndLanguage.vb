@@ -308,7 +308,7 @@ Partial Public Class pridetoRibbon
         My.Computer.Registry.SetValue(RegLanguageKey, RegLanguageValue, control.Tag)
         Dim the_language As Integer = AddinCommon.CommonModule.GetUILanguage()
         Select Case the_language
-            Case 1028, 2052, 1033
+            Case AddinCommon.WordConstant.LanguageUI.zh_TW, AddinCommon.WordConstant.LanguageUI.zh_CN, AddinCommon.WordConstant.LanguageUI.en_US
                 Thread.CurrentThread.CurrentUICulture = CultureInfo.GetCultureInfo(the_language)
         End Select
         ' Makes Word query the ribbon again, so every language button refreshes its pressed state
