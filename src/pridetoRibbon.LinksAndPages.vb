@@ -16,7 +16,7 @@ Partial Public Class pridetoRibbon
     ''' restoring the user's selection.
     ''' </summary>
     Public Sub btnReturnOnRow_Click(control As Office.IRibbonControl)
-        ' The whole action runs only when Check returns True; otherwise the click does nothing.
+        ' The whole action runs only when IsEnabled(400) is True; otherwise the click does nothing.
         If StringProtection.StringTable.IsEnabled(400) Then
             Try
                 With Globals.ThisAddIn.Application

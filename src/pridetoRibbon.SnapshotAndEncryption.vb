@@ -238,8 +238,8 @@ Partial Public Class pridetoRibbon
                             Exit Sub
                         End If
                         Dim frm As frmFileEncrypt = New frmFileEncrypt
-                        ' ShowType 3 and the decrypt form are used here, while the other case
-                        ' passes ShowType 2 to the encrypt form. Both get the filtered list.
+                        ' ShowType 3 makes the same form decrypt the files, while the other case
+                        ' passes ShowType 2 to encrypt them. Both get the filtered list.
                         frm.ShowType = 3
                         frm.FileName = lstFiles
                         frm.Show()
