@@ -33,19 +33,19 @@ Partial Public Class pridetoRibbon
 
 #Region "swift通用"
     Public Sub btnVOA_Click(ByVal control As Microsoft.Office.Core.IRibbonControl)
-        ' Reloads the info XML on every click, without showing any dialog first.
-        Call VoaLoadInfoXml()
+        ' Applies the stored title formats on every click, without showing any dialog first.
+        Call ApplyVoaTitleFormats()
 
     End Sub
 
 
     Public Sub btnVoaSetting_Click(ByVal control As IRibbonControl)
         Dim frmVoaSetting As New frmVOASetting()
-        ' ShowDialog blocks until the settings form closes. Only OK triggers a reload, so any
-        ' other result leaves the loaded data as it was.
+        ' ShowDialog blocks until the settings form closes. Only OK applies the formats again, so
+        ' any other result leaves the paragraphs as they were.
         Dim varDSR As DialogResult = frmVoaSetting.ShowDialog()
         If varDSR = DialogResult.OK Then
-            Call VoaLoadInfoXml()
+            Call ApplyVoaTitleFormats()
         End If
 
     End Sub
@@ -55,7 +55,7 @@ Partial Public Class pridetoRibbon
     ''' the replace font and the stored indent in characters; paragraphs that already carry the
     ''' replace font's name and size take the restore font and lose the indent.
     ''' </summary>
-    Private Sub VoaLoadInfoXml()
+    Private Sub ApplyVoaTitleFormats()
         Dim strSetting As String = "software\" & My.Application.Info.CompanyName & "\zaltavel\setting\"
         Dim varRange As Microsoft.Office.Interop.Word.Range = Globals.ThisAddIn.Application.Selection.Range
         varRange.Expand(Microsoft.Office.Interop.Word.WdUnits.wdParagraph)
@@ -408,11 +408,11 @@ Partial Public Class pridetoRibbon
 
 
     ''' <summary>
-    ''' Finds the slot among 1 to 8 whose text equals strPath. With boolEdit True it deletes that
+    ''' Finds the slot among 1 to 8 whose text equals strPath. With boolDelete True it deletes that
     ''' slot; otherwise, after the tag dialog, it rewrites the slot's label and path. A path found
     ''' in no slot changes nothing.
     ''' </summary>
-    Private Sub UpdateCustomFile(ByVal strPath As String, ByVal strNewValue As String, Optional ByVal boolEdit As Boolean = False)
+    Private Sub UpdateCustomFile(ByVal strPath As String, ByVal strNewValue As String, Optional ByVal boolDelete As Boolean = False)
         If (CommonFunctions.GetUserAuthLevel() <= 0) = True Then Return
         Dim intCount As Integer
         Dim boolFind As Boolean = False
@@ -443,9 +443,9 @@ Partial Public Class pridetoRibbon
         ' the slot-specific code below.
         If boolFind And varNode IsNot Nothing Then
 
-            ' With boolEdit set, the matching slot is removed outright and no dialog is shown. The
+            ' With boolDelete set, the matching slot is removed outright and no dialog is shown. The
             ' ribbon is refreshed only if the delete succeeded.
-            If boolEdit Then
+            If boolDelete Then
                 If DeleteCustomFileNode(customFileGroup, customFileSecondary & intCount.ToString(), "") Then
                     ribbon.InvalidateControl(customFileGroup)
                     ribbon.InvalidateControl(customFileBtnTagStr & intCount.ToString())
