@@ -141,77 +141,77 @@ Public Class CommonFunctions
         Return CInt(realdpi)
     End Function
 
-    Public Shared Function Invalid(ByVal [value] As RegexType, ByVal text As String) As Boolean
-        Invalid = False
+    Public Shared Function IsValid(ByVal [value] As RegexType, ByVal text As String) As Boolean
+        IsValid = False
         Select Case [value]
             Case RegexType.Custom
-                Invalid = True
+                IsValid = True
             Case RegexType.Number '数字
-                Invalid = Validation(text, StringProtection.StringTable.GetString(422))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(422))
             Case RegexType.CNString '汉字
-                Invalid = Validation(text, StringProtection.StringTable.GetString(436))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(436))
             Case RegexType.Zip 'ZIP 编码
-                Invalid = Validation(text, StringProtection.StringTable.GetString(474))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(474))
             Case RegexType.Email 'E-mail
-                Invalid = Validation(text, StringProtection.StringTable.GetString(502))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(502))
             Case RegexType.Phone '固定电话
-                Invalid = Validation(text, StringProtection.StringTable.GetString(596))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(596))
             Case RegexType.CNPhone '中文格式固定电话
-                Invalid = Validation(text, StringProtection.StringTable.GetString(754))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(754))
             Case RegexType.Mobile '手机号码
-                Invalid = Validation(text, StringProtection.StringTable.GetString(808))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(808))
             Case RegexType.iInteger '整数或负整数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(876))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(876))
             Case RegexType.NInteger '非负数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(894))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(894))
             Case RegexType.Float '浮点数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(938))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(938))
             Case RegexType.NNFloat '非负浮点数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(976))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(976))
             Case RegexType.PFloat '正浮点数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1006))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1006))
             Case RegexType.NPFloat '非正浮点数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1168))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1168))
             Case RegexType.NFloat '负浮点数
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1232))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1232))
             Case RegexType.ENChar '英文字母
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1400))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1400))
             Case RegexType.ENUChar '大写字母
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1426))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1426))
             Case RegexType.ENLChar '小写字母
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1446))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1446))
             Case RegexType.MixChar '英文字母和数字
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1466))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1466))
             Case RegexType.MixLineChar '英文字母, 数字和下划线
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1498))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1498))
             Case RegexType.Url 'URL
-                Invalid = Validation(text, StringProtection.StringTable.GetString(1512))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(1512))
             Case RegexType.QQ 'QQ号码
-                Invalid = Validation(text, StringProtection.StringTable.GetString(2336))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(2336))
             Case RegexType.DCard '身份证
-                Invalid = Validation(text, StringProtection.StringTable.GetString(2372))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(2372))
             Case RegexType.IP 'IP地址
-                Invalid = Validation(text, StringProtection.StringTable.GetString(2844))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(2844))
             Case RegexType.DateTime '日期 时间
-                Invalid = Validation(text, StringProtection.StringTable.GetString(3120))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(3120))
             Case RegexType.iDate '一般日期
-                Invalid = Validation(text, StringProtection.StringTable.GetString(3768))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(3768))
             Case RegexType.Year '年
-                Invalid = Validation(text, StringProtection.StringTable.GetString(4334))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(4334))
             Case RegexType.Month '月
-                Invalid = Validation(text, StringProtection.StringTable.GetString(4388))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(4388))
             Case RegexType.Day '日
-                Invalid = Validation(text, StringProtection.StringTable.GetString(4440))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(4440))
             Case RegexType.Time '时间
-                Invalid = Validation(text, StringProtection.StringTable.GetString(4492))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(4492))
             Case RegexType.DateTimeAm '时间 上下午标记 XP
-                Invalid = Validation(text, StringProtection.StringTable.GetString(4580))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(4580))
             Case RegexType.Date2 '日期，使用-、/、.分隔符 XP
-                Invalid = Validation(text, StringProtection.StringTable.GetString(5628))
+                IsValid = Validation(text, StringProtection.StringTable.GetString(5628))
             Case RegexType.FileName '文件名 XP
-                Invalid = (Validation(text, StringProtection.StringTable.GetString(6200)) = False)
+                IsValid = (Validation(text, StringProtection.StringTable.GetString(6200)) = False)
         End Select
-        Return Invalid
+        Return IsValid
     End Function
 
     Public Shared Function Validation(ByVal validValue As String, ByVal regularExpression As String) As Boolean
@@ -308,7 +308,7 @@ Public Class CommonFunctions
     ''' <param name="Title"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function GetFileSavePath2(Optional ByVal InitFolder As String = "", Optional ByVal Title As String = "") As String
+    Public Shared Function GetFileSavePathByWordDialog(Optional ByVal InitFolder As String = "", Optional ByVal Title As String = "") As String
         Dim dia As Office.FileDialog
         dia = Globals.ThisAddIn.Application.FileDialog(Office.MsoFileDialogType.msoFileDialogSaveAs)
         With dia

@@ -47,9 +47,9 @@ Public Class frmRenameEncoding
             MsgBox(AddinCommon.CommonModule.GetLocalizedResource("FileNameNotNull"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Return
         End If
-        ' The name is rejected when CommonFunctions.Invalid returns False for the FileName
+        ' The name is rejected when CommonFunctions.IsValid returns False for the FileName
         ' pattern.
-        If Not CommonFunctions.Invalid(CommonFunctions.RegexType.FileName, txtNewFileName.Text.Trim) Then
+        If Not CommonFunctions.IsValid(CommonFunctions.RegexType.FileName, txtNewFileName.Text.Trim) Then
             MsgBox(AddinCommon.CommonModule.GetLocalizedResource("InvalidFileName"), MsgBoxStyle.Exclamation, Globals.ThisAddIn.GetMsgTitle())
             Return
         End If

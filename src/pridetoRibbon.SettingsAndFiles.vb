@@ -335,7 +335,7 @@ Partial Public Class pridetoRibbon
                 ' An empty Path means the document has no file on disk, so a built-in Mso command
                 ' runs instead.
                 If filepath <> "" Then
-                    topath = CommonFunctions.GetFileSavePath2(source, hfilter)
+                    topath = CommonFunctions.GetFileSavePathByWordDialog(source, hfilter)
                     ' An empty result from the path dialog skips both the copy and the move.
                     If topath <> "" Then
                         Select Case [control].Id
